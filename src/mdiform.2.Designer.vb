@@ -1,0 +1,59 @@
+Partial Class mdiform
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents CustomerEntryToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PendingResultsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents EventLog1 As System.Diagnostics.EventLog
+    Friend WithEvents ToolStripPending As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStripStatusLabel1 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents BillToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DataSet1 As torreBex.DataSet1
+    Friend WithEvents CustomerdetailBindingSource As System.Windows.Forms.BindingSource
+    Friend WithEvents CustomerdetailTableAdapter As torreBex.DataSet1TableAdapters.customerdetailTableAdapter
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents Calendar1 As System.Windows.Forms.MonthCalendar
+    Friend WithEvents LockScreen1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolS1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Settings As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents About As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Backup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TestGroupEditer As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DoctorsList As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DGW1 As System.Windows.Forms.DataGridView
+    Friend WithEvents TestEdit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LoginPanel As System.Windows.Forms.Panel
+    Friend WithEvents Login1 As System.Windows.Forms.GroupBox
+    Friend WithEvents LinkLabel1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents Password As System.Windows.Forms.TextBox
+    Friend WithEvents UserName As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents BtnGo As System.Windows.Forms.Button
+    Friend WithEvents UserAdmin As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EditLabinfo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents dtRpt As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents dailycollection As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EditDefaultValuesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CreateDataStructureToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CbcPort As System.IO.Ports.SerialPort
+    Friend WithEvents CBCTimer As System.Windows.Forms.Timer
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents HidePrinted As System.Windows.Forms.CheckBox
+    Friend WithEvents HideCalendar As System.Windows.Forms.CheckBox
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents LblLegend As System.Windows.Forms.Label
+    Friend WithEvents LblStatus As System.Windows.Forms.Label
+    Friend WithEvents ExtendLicense1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CBCStat As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents Locations As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Bill As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CName As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Age As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents sTime As System.Windows.Forms.DataGridViewTextBoxColumn
+
+End Class
