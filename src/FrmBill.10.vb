@@ -45,10 +45,10 @@ Partial Public Class FrmBill
             Dim bpass As String = InputBox("Please Enter Password To Upload Bill to Server: " & TxtBill.Text,
                                           "ENTER PASSWORD TO UPLOAD BILL")
             ' The expected password is the first six characters of a hash over today's date
-            ' formatted together with the last four characters of LanviVanCode and the bill number.
-            ' It changes each day and for each bill. LanviVanCode must be at least four characters
+            ' formatted together with the last four characters of BioLineCode and the bill number.
+            ' It changes each day and for each bill. BioLineCode must be at least four characters
             ' long, or Substring throws.
-            Dim pass As String = Licensing.GenerateHash("01" & Format(Now, "yyyyMMdd" & mdiform.LanviVanCode.Substring(Len(mdiform.LanviVanCode) - 4) & TxtBill.Text)).Replace("/", "B").Replace("+", "P").Replace("=", "E").Replace("0", "O").Replace("I", "1")
+            Dim pass As String = Licensing.GenerateHash("01" & Format(Now, "yyyyMMdd" & mdiform.BioLineCode.Substring(Len(mdiform.BioLineCode) - 4) & TxtBill.Text)).Replace("/", "B").Replace("+", "P").Replace("=", "E").Replace("0", "O").Replace("I", "1")
             If bpass.ToUpper = Mid(pass, 1, 6) Then
                 ' Order matters: the existing order for this bill is removed before its tests are
                 ' gathered again, and only then is the bill uploaded.

@@ -229,10 +229,10 @@ Partial Public Class FrmPayments
         Dim pwcode, pwMin As String
 
         pwcode = InputBox("Please Enter Password To Enable Editing VNO : " & lblExec.Text, "ENTER PASSWORD TO ENABLE EDITING")
-        ' The expected code is built from today's date, the last four characters of LanviVanCode
-        ' and the number in lblExec. It only matches on the day it was made. LanviVanCode must have
+        ' The expected code is built from today's date, the last four characters of BioLineCode
+        ' and the number in lblExec. It only matches on the day it was made. BioLineCode must have
         ' at least four characters for Substring.
-        pwMin = Licensing.GenerateHash("04" & Format(Now(), "yyyyMMdd" & mdiform.LanviVanCode.Substring(Len(mdiform.LanviVanCode) - 4) & lblExec.Text)).Replace("/", "B").Replace("+", "P").Replace("=", "E").Replace("0", "O").Replace("I", "1")
+        pwMin = Licensing.GenerateHash("04" & Format(Now(), "yyyyMMdd" & mdiform.BioLineCode.Substring(Len(mdiform.BioLineCode) - 4) & lblExec.Text)).Replace("/", "B").Replace("+", "P").Replace("=", "E").Replace("0", "O").Replace("I", "1")
 
         ' Only the first six characters are checked. The typed text is upper-cased before the
         ' check.
@@ -329,7 +329,7 @@ Partial Public Class FrmPayments
                     'CHECK THE AUTHENTICATION FOR DELETE
                     Dim pwcode As String
                     pwcode = InputBox("Please Enter Password To Delete : " & DataGridView1.SelectedRows(0).Cells(1).Value, "ENTER PASSWORD TO DELETE")
-                    Dim pwMin As String = Licensing.GenerateHash("04" & Format(Now(), "yyyyMMdd" & mdiform.LanviVanCode.Substring(Len(mdiform.LanviVanCode) - 4) & lblExec.Text)).Replace("/", "B").Replace("+", "P").Replace("=", "E").Replace("0", "O").Replace("I", "1")
+                    Dim pwMin As String = Licensing.GenerateHash("04" & Format(Now(), "yyyyMMdd" & mdiform.BioLineCode.Substring(Len(mdiform.BioLineCode) - 4) & lblExec.Text)).Replace("/", "B").Replace("+", "P").Replace("=", "E").Replace("0", "O").Replace("I", "1")
 
                     ' On the password path the correct password takes the place of the Yes/No
                     ' prompt, and a wrong one deletes nothing.

@@ -1,4 +1,5 @@
 Imports MySql.Data.MySqlClient
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class FrmPayments
     Inherits System.Windows.Forms.Form
 
@@ -31,11 +32,11 @@ Partial Public Class FrmPayments
     Friend WithEvents BtnNext As System.Windows.Forms.Button
     Friend WithEvents BtnPre As System.Windows.Forms.Button
 
-    Private Sub FrmPayments_GotFocus(sender As Object, e As EventArgs)
+    Private Sub FrmPayments_GotFocus(sender As Object, e As EventArgs) Handles Me.GotFocus
         Me.BringToFront()
     End Sub
 
-    Private Sub FrmPayments_Load(sender As Object, e As EventArgs)
+    Private Sub FrmPayments_Load(sender As Object, e As EventArgs) Handles Me.Load
         Me.MdiParent = mdiform
         Me.Left = (50)
         Me.Top = (50)

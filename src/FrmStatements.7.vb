@@ -15,10 +15,10 @@ Partial Public Class FrmStatements
                 Dim OTP As String
                 Dim GenPass As Boolean = False
                 ' The hashed text is "05" plus a format of the current date, with the last four
-                ' characters of LanviVanCode appended to the format pattern, so the password
-                ' changes each day. LanviVanCode needs at least four characters or Substring
+                ' characters of BioLineCode appended to the format pattern, so the password
+                ' changes each day. BioLineCode needs at least four characters or Substring
                 ' throws.
-                OTP = ("05" & Format(Now, "yyyyMMdd" & mdiform.LanviVanCode.Substring(Len(mdiform.LanviVanCode) - 4)))
+                OTP = ("05" & Format(Now, "yyyyMMdd" & mdiform.BioLineCode.Substring(Len(mdiform.BioLineCode) - 4)))
                 OTP = Licensing.GenerateHash(OTP)
                 ' These swaps remove characters that are awkward to read or type, so the password
                 ' can be keyed in by hand.
@@ -68,7 +68,7 @@ Partial Public Class FrmStatements
             If btnEmailAcc.Enabled Then
                 Dim OTP As String
                 Dim GenPass As Boolean = False
-                OTP = ("05" & Format(Now, "yyyyMMdd" & mdiform.LanviVanCode.Substring(Len(mdiform.LanviVanCode) - 4)))
+                OTP = ("05" & Format(Now, "yyyyMMdd" & mdiform.BioLineCode.Substring(Len(mdiform.BioLineCode) - 4)))
                 OTP = Licensing.GenerateHash(OTP)
                 OTP = OTP.Replace("/", "B")
                 OTP = OTP.Replace("+", "P")

@@ -139,10 +139,10 @@ Public Class OtherLab
         End If
         Dim p As String = InputBox("This Test is Already Added Before" + vbNewLine + "Please Enter Password To Add Test Again" + vbNewLine + "For IDNO : " & s, "ENTER PASSWORD TO ADD TEST AGAIN")
         ' The expected key is hashed from "04", today's date as yyyyMMdd, the last four characters
-        ' of LanviVanCode and the ID number. "/", "+" and "=" are replaced, and "0" and "I" are
+        ' of BioLineCode and the ID number. "/", "+" and "=" are replaced, and "0" and "I" are
         ' mapped to "O" and "1". Only the first six characters are compared, against the
         ' upper-cased entry.
-        Dim Key As String = Licensing.GenerateHash("04" & Format(Now, "yyyyMMdd" & mdiform.LanviVanCode.Substring(Len(mdiform.LanviVanCode) - 4) & s)).Replace("/", "B").Replace("+", "P").Replace("=", "E").Replace("0", "O").Replace("I", "1")
+        Dim Key As String = Licensing.GenerateHash("04" & Format(Now, "yyyyMMdd" & mdiform.BioLineCode.Substring(Len(mdiform.BioLineCode) - 4) & s)).Replace("/", "B").Replace("+", "P").Replace("=", "E").Replace("0", "O").Replace("I", "1")
         If p.ToUpper = Mid(Key, 1, 6) Then
             Status = True
         Else
@@ -389,9 +389,9 @@ Public Class OtherLab
                 ' By column index: 1 is the test ID, 3 is the bill number and 4 is the patient.
                 ' lblBranchCode goes in as an Integer LabCode, so "0012" is stored as 12.
                 InsertLabTest(cn, lblBranchCode.Text, row.cells(1).value, row.cells(3).value, row.cells(4).value, DtpFromDate.Value, VNO)
-                ' The last four characters of LanviVanCode identify this branch to the server.
-                ' LanviVanCode must be at least four characters long or Substring throws.
-                If Insert_Test_To_Server(mdiform.LanviVanCode.Substring(Len(mdiform.LanviVanCode) - 4), row.cells(3).value, row.cells(1).value, Format(DtpFromDate.Value, "yyyy-MM-dd"), lblBranchCode.Text, VNO.ToString) = False Then
+                ' The last four characters of BioLineCode identify this branch to the server.
+                ' BioLineCode must be at least four characters long or Substring throws.
+                If Insert_Test_To_Server(mdiform.BioLineCode.Substring(Len(mdiform.BioLineCode) - 4), row.cells(3).value, row.cells(1).value, Format(DtpFromDate.Value, "yyyy-MM-dd"), lblBranchCode.Text, VNO.ToString) = False Then
                     MsgBox("Failed To Upload To Server. Please contact The Administrator", MsgBoxStyle.Information)
 
                 End If
@@ -410,10 +410,10 @@ Public Class OtherLab
             ' An edit replaces the whole voucher. All its local rows for the date are deleted,
             ' then the server copy, then every grid row is inserted again under the same number.
             If RemoveItemsByVNOAndDate(cn, lblIDNo.Text, DtpFromDate.Value) = True Then
-                Delete_Tests_From_Server(mdiform.LanviVanCode.Substring(Len(mdiform.LanviVanCode) - 4), "", "", Format(DtpFromDate.Value, "yyyy-MM-dd"), lblBranchCode.Text, lblIDNo.Text)
+                Delete_Tests_From_Server(mdiform.BioLineCode.Substring(Len(mdiform.BioLineCode) - 4), "", "", Format(DtpFromDate.Value, "yyyy-MM-dd"), lblBranchCode.Text, lblIDNo.Text)
                 For Each row In DGW1.Rows
                     InsertLabTest(cn, lblBranchCode.Text, row.cells(1).value, row.cells(3).value, row.cells(4).value, DtpFromDate.Value, lblIDNo.Text)
-                    If Insert_Test_To_Server(mdiform.LanviVanCode.Substring(Len(mdiform.LanviVanCode) - 4), row.cells(3).value, row.cells(1).value, Format(DtpFromDate.Value, "yyyy-MM-dd"), lblBranchCode.Text, lblIDNo.Text) = False Then
+                    If Insert_Test_To_Server(mdiform.BioLineCode.Substring(Len(mdiform.BioLineCode) - 4), row.cells(3).value, row.cells(1).value, Format(DtpFromDate.Value, "yyyy-MM-dd"), lblBranchCode.Text, lblIDNo.Text) = False Then
                         MsgBox("Failed To Upload To Server. Please contact The Administrator", MsgBoxStyle.Information)
 
                     End If
@@ -619,7 +619,7 @@ Public Class OtherLab
     ''' </summary>
     Private Sub btnEdit_Click(sender As System.Object, e As System.EventArgs) Handles btnEdit.Click
         Dim s As String = InputBox("Please Enter Password To Unlock the IDNo :  " & lblIDNo.Text, "ENTER PASSWORD TO UNLOCK ITEM")
-        Dim Key As String = Licensing.GenerateHash("04" & Format(Now, "yyyyMMdd" & mdiform.LanviVanCode.Substring(Len(mdiform.LanviVanCode) - 4) & lblIDNo.Text)).Replace("/", "B").Replace("+", "P").Replace("=", "E").Replace("0", "O").Replace("I", "1")
+        Dim Key As String = Licensing.GenerateHash("04" & Format(Now, "yyyyMMdd" & mdiform.BioLineCode.Substring(Len(mdiform.BioLineCode) - 4) & lblIDNo.Text)).Replace("/", "B").Replace("+", "P").Replace("=", "E").Replace("0", "O").Replace("I", "1")
         If s.ToUpper = Mid(Key, 1, 6) Then
             BtnSave.Enabled = True
             cboLabs.Enabled = True
@@ -766,11 +766,11 @@ Public Class OtherLab
         Dim s As String = InputBox("Please Enter Password To Delete the IDNo :  " & lblIDNo.Text, "ENTER PASSWORD TO DELETE ITEM")
         ' This uses the same scheme as the edit key but with prefix "03", so a delete key and an
         ' edit key for the same voucher are computed differently.
-        Dim Key As String = Licensing.GenerateHash("03" & Format(Now, "yyyyMMdd" & mdiform.LanviVanCode.Substring(Len(mdiform.LanviVanCode) - 4) & lblIDNo.Text)).Replace("/", "B").Replace("+", "P").Replace("=", "E").Replace("0", "O").Replace("I", "1")
+        Dim Key As String = Licensing.GenerateHash("03" & Format(Now, "yyyyMMdd" & mdiform.BioLineCode.Substring(Len(mdiform.BioLineCode) - 4) & lblIDNo.Text)).Replace("/", "B").Replace("+", "P").Replace("=", "E").Replace("0", "O").Replace("I", "1")
 
         If s.ToUpper = Mid(Key, 1, 6) Then
             If RemoveItemsByVNOAndDate(cn, lblIDNo.Text, DtpFromDate.Value) = True Then
-                Delete_Tests_From_Server(mdiform.LanviVanCode.Substring(Len(mdiform.LanviVanCode) - 4), "", "", Format(DtpFromDate.Value, "yyyy-MM-dd"), lblBranchCode.Text, lblIDNo.Text)
+                Delete_Tests_From_Server(mdiform.BioLineCode.Substring(Len(mdiform.BioLineCode) - 4), "", "", Format(DtpFromDate.Value, "yyyy-MM-dd"), lblBranchCode.Text, lblIDNo.Text)
                 MsgBox("DNo :  " & lblIDNo.Text & " Successfully Deleted!!!", MsgBoxStyle.Information)
                 btnClear.PerformClick()
                 btnDeleteV.Enabled = False

@@ -183,7 +183,7 @@ Partial Public Class customer1
     Private Sub UpdateCustomerData()
         Dim BillPart As String = My.Settings.OnlineServer & "/customer_update?Api_key=YOUR_API_KEY&"
 
-        Dim CusPart = "data=" & Uri.EscapeDataString(mdiform.LanviVanCode.Substring(Len(mdiform.LanviVanCode) - 4) & "¦" & Me.CusID.Text & "¦" & Me.CusName.Text & "¦" & Str(Val(Me.CusAge.Text)) & "¦" & Me.CusMonth.Text & "¦" & Me.cboSex.Text & "¦" & Me.CusMob.Text & "¦" & txtIP.Text & "¦" & Me.CusEmail.Text & "¦" & Me.cusAdd.Text & "¦" & Me.Passwd.Text & "¦" & Me.CusTitle.Text & "¦" & Me.cboDoc.Text & "|" & Me.txtDoc.Text & "¦0.00")
+        Dim CusPart = "data=" & Uri.EscapeDataString(mdiform.BioLineCode.Substring(Len(mdiform.BioLineCode) - 4) & "¦" & Me.CusID.Text & "¦" & Me.CusName.Text & "¦" & Str(Val(Me.CusAge.Text)) & "¦" & Me.CusMonth.Text & "¦" & Me.cboSex.Text & "¦" & Me.CusMob.Text & "¦" & txtIP.Text & "¦" & Me.CusEmail.Text & "¦" & Me.cusAdd.Text & "¦" & Me.Passwd.Text & "¦" & Me.CusTitle.Text & "¦" & Me.cboDoc.Text & "|" & Me.txtDoc.Text & "¦0.00")
         BillPart = BillPart & CusPart
 
         Query1 = "INSERT INTO  `" + mdiform.ClientID + "`.`Commands`(`Date`,`Command`,`BillNo`)" + "VALUES(@date,@command,@billno)"

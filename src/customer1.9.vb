@@ -86,7 +86,7 @@ Partial Public Class customer1
         End If
         ' Glucoses is cleared so the next bill does not reuse these samples.
         Glucoses = ""
-        For Each test In NeethiTests.Split(New Char() {"|"c})
+        For Each test As String In IxberiaTests.Split(New Char() {"|"c})
             Dim tName As String 'Name of the test
             Select Case test.Split(New Char() {"^"c})(0)
                 ' These codes become a PAGE BREAK entry, which joins the biochemistry group below
@@ -267,7 +267,7 @@ Partial Public Class customer1
             ' BarcodeTextToPrint.
             PrintThisBarcodeNew(i)
         End If
-        ' NeethiTests is cleared after printing so the next bill starts empty.
-        NeethiTests = ""
+        ' IxberiaTests is cleared after printing so the next bill starts empty.
+        IxberiaTests = ""
     End Sub
 End Class

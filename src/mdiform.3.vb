@@ -337,7 +337,7 @@ Partial Public Class mdiform
 
         End Try
     End Function
-    Private Sub LoadDoctor()
+    Friend Sub LoadDoctor()
 
         Query = "SELECT Distinct `Name` FROM `" & ClientID & "`.`Doctors` ;"
 

@@ -409,7 +409,7 @@ Partial Public Class mdiform
         End With
     End Sub
 
-    Private Sub btnContinue_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnContinue_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExtendLicense1.Click
         ExtendLicense()
     End Sub
 

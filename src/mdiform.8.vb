@@ -141,7 +141,7 @@ Partial Public Class mdiform
 
 
     Private Sub SnoozeTimer_Tick(sender As System.Object, e As System.EventArgs) Handles SnoozeTimer.Tick
-
+        CheckReminders()
     End Sub
 
 

@@ -927,7 +927,6 @@ Partial Class mdiform
         'CbcPort
         '
         Me.CbcPort.PortName = "COM2"
-        Me.CbcPort.ReceivedBytesThreshold = 30
         '
         'CBCTimer
         '

@@ -75,7 +75,7 @@ Partial Public Class tech
                 Dim client = New Net.WebClient()
 
                 client.Headers("content-type") = "application/x-www-form-urlencoded"
-                Dim encoding As Text.Encoding = Text.Encoding.UTF8
+                Dim encoding As System.Text.Encoding = System.Text.Encoding.UTF8
                 Dim CoData = encoding.GetBytes(result)
                 Dim bytes() As Byte = System.Text.Encoding.UTF8.GetBytes(result)
                 Dim resp = client.UploadData(uri, "POST", CoData)
@@ -84,13 +84,13 @@ Partial Public Class tech
                 If ResultS = "File Saved" Then
                     UploadStatus = True
                 Else
-                    UploadStatus = True
+                    UploadStatus = False
                     MsgBox("File Not Uploaded Please Contact Administrator", MsgBoxStyle.Information)
                 End If
             End If
             System.IO.File.Delete(Application.StartupPath + "\" + CustomerName + "_" + TxtSid.Text + ".pdf")
             Me.StatusPanel.Visible = False
-            Return True
+            Return Resultf <> "" And UploadStatus
         Catch ex As Exception
             UpLoadPdf = False
             MsgBox(ex.ToString)
@@ -223,7 +223,7 @@ Partial Public Class tech
     End Sub
 
 
-    Private Sub chkPrinter_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkPrinter_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkPrinter.CheckedChanged
         mdiform.AskForPrinter = chkPrinter.Checked
     End Sub
 
@@ -265,7 +265,7 @@ Partial Public Class tech
         End If
     End Sub
 
-    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         If Button8.Text = ">" Then
 
             Button8.Text = "<"
@@ -277,7 +277,7 @@ Partial Public Class tech
         End If
     End Sub
 
-    Private Sub PrnEnvelop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PrnEnvelop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrnEnvelop.Click
         Dim i As Int32
         For i = 0 To PrintDocument2.PrinterSettings.PaperSizes.Count - 1
             If PrintDocument2.PrinterSettings.PaperSizes(i).PaperName.Contains("Envelope DL") Or PrintDocument2.PrinterSettings.PaperSizes(i).PaperName.Contains("DL Envelope") Then
@@ -289,7 +289,7 @@ Partial Public Class tech
         PrintDocument2.Print()
     End Sub
 
-    Private Sub PrintDocument2_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+    Private Sub PrintDocument2_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument2.PrintPage
         SetCustomerDetails(TxtSid.Text)
         e.Graphics.DrawString(TxtSid.Text, bFont, Brushes.Black, 500, 100)
         e.Graphics.DrawString(CustomerName, bFont, Brushes.Black, 500, 120)
@@ -301,7 +301,7 @@ Partial Public Class tech
         Me.LstHistory.Visible = False
     End Sub
 
-    Private Sub chkSample_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkSample_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkSample.CheckedChanged
         btnPrint.PerformClick()
     End Sub
 End Class

@@ -12,7 +12,7 @@ Imports System.Security.Cryptography
 Partial Public Class tech
     Inherits System.Windows.Forms.Form
 
-    Private Sub btnGet_Click(sender As Object, e As EventArgs)
+    Private Sub btnGet_Click(sender As Object, e As EventArgs) Handles btnGet.Click
         If mdiform.BillStatus = 9 Or mdiform.BillStatus = 10 Then
             Dim dres As MsgBoxResult = MsgBox("This Report is already APPROVED." & vbNewLine & "Do you want to Download the Results again?", MsgBoxStyle.Question + MsgBoxStyle.YesNo)
             If dres = MsgBoxResult.No Then Exit Sub
@@ -233,19 +233,19 @@ Partial Public Class tech
         End Try
     End Sub
 
-    Private Sub chkNormal_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chkNormal_CheckedChanged(sender As Object, e As EventArgs) Handles chkNormal.CheckedChanged
         If chkNormal.Checked = True Then btnPrint.PerformClick()
     End Sub
 
-    Private Sub chkSpecial_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chkSpecial_CheckedChanged(sender As Object, e As EventArgs) Handles chkSpecial.CheckedChanged
         If chkSpecial.Checked = True Then btnPrint.PerformClick()
     End Sub
 
-    Private Sub chkAll_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chkAll_CheckedChanged(sender As Object, e As EventArgs) Handles chkAll.CheckedChanged
         If chkAll.Checked = True Then btnPrint.PerformClick()
     End Sub
 
-    Private Sub chkHidePhoto_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chkHidePhoto_CheckedChanged(sender As Object, e As EventArgs) Handles chkHidePhoto.CheckedChanged
         btnPrint.PerformClick()
     End Sub
 
@@ -264,11 +264,11 @@ Partial Public Class tech
         End If
     End Sub
 
-    Private Sub btnEdit_Click(sender As Object, e As EventArgs)
+    Private Sub btnEdit_Click(sender As Object, e As EventArgs) Handles btnEdit.Click
         BtnSave.Enabled = True
     End Sub
 
-    Private Sub btnWhatsapp_Click(sender As Object, e As EventArgs)
+    Private Sub btnWhatsapp_Click(sender As Object, e As EventArgs) Handles btnWhatsapp.Click
         If mdiform.BillStatus < 10 Then MsgBox("Please Upload The Report Before Sending Link To Customer!!!", MsgBoxStyle.Information) : Exit Sub
         Dim ph As String = InputBox("Please Enter Phone Number...", "ENTER PHONE NUMBER", Mobile)
         If Len(ph) <> 10 Then MsgBox("Phone Number Incorrect") : Exit Sub

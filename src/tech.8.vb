@@ -14,7 +14,7 @@ Imports System.Drawing.Printing
 Partial Public Class tech
     Inherits System.Windows.Forms.Form
 
-    Private Sub btnWPdf_Click(sender As Object, e As EventArgs)
+    Private Sub btnWPdf_Click(sender As Object, e As EventArgs) Handles btnWPdf.Click
         ' Without a QR match, sending goes ahead with no upload check; with one, a BillStatus
         ' under 10 warns and continues only when mdiform.Status is 1.
         If QRFound Then
@@ -52,7 +52,7 @@ Partial Public Class tech
     Private Sub chkWhatsapp_CheckedChanged(sender As Object, e As EventArgs)
     End Sub
 
-    Private Sub chkWhatsapp_Click(sender As Object, e As EventArgs)
+    Private Sub chkWhatsapp_Click(sender As Object, e As EventArgs) Handles chkWhatsapp.Click
         ' Click is used because it fires only on user clicks, so setting Checked in code saves
         ' nothing.
         My.Settings.UseWAPP = chkWhatsapp.Checked
