@@ -61,7 +61,15 @@ Friend Module Lab
         Dim Employees As String = Path.Combine(Path.GetTempPath(), "employees.txt")
         File.WriteAllText(Employees, "{1$Staff}")
         Main.FilePath = Employees
-        If Not Ready Then Main.CreateControl()
+        If Not Ready Then
+            ' The window is shown without its Load, which holds the licence check: the tests
+            ' begin behind it and do below what the start does after it.
+            Dim Key As Object = GetType(Form).GetField("LoadEvent", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
+            Dim Handlers = CType(GetType(System.ComponentModel.Component).GetProperty("Events", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Main), System.ComponentModel.EventHandlerList)
+            Handlers.RemoveHandler(Key, Handlers(Key))
+            Main.Show()
+            Main.LoginPanel.Visible = False
+        End If
         Main.LoadSettings()
         Main.SnoozeTimer.Enabled = False
         Invoke(Main, "LoadDayEndDate")
@@ -79,5 +87,45 @@ Friend Module Lab
 
     Public Function Field(ByVal Target As Object, ByVal Name As String) As Object
         Return Target.GetType().GetField(Name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Target)
+    End Function
+End Module
+
+Friend Module Catalogue
+    ''' <summary>A few tests and a group, as the server's download leaves them.</summary>
+    Public Sub Seed()
+        Lab.Sql("INSERT INTO testdetails (TestID, `Name`, Section, Rate, TestCode, Units, NormalRanges, Methord, LowValue, HighValue, VeryLowValue, VeryHighValue, MRate, Category) VALUES " &
+                "(1,'Haemoglobin','HAEMATOLOGY',100,'HB','g/dL','13 - 17','Cyanmeth','13','17','7','20',100,0)," &
+                "(12,'Total Cholesterol','BIOCHEMISTRY',150,'CHOL','mg/dL','Below 200','CHOD','0','200','','',150,0)," &
+                "(13,'HDL Cholesterol','BIOCHEMISTRY',150,'HDL','mg/dL','40 - 60','Direct','40','60','','',150,0)," &
+                "(14,'Triglycerides','BIOCHEMISTRY',150,'TG','mg/dL','Below 150','GPO','0','150','','',150,0)," &
+                "(15,'LDL Cholesterol','BIOCHEMISTRY',0,'LDL','mg/dL','Below 130','Calc','0','130','','',0,0)," &
+                "(17,'TSH','THYROCARE',350,'TSH','uIU/mL','0.4 - 4.2','CLIA','0.4','4.2','','',350,0)," &
+                "(18,'Culture','MICROBIOLOGY',500,'CS','','','Culture','','','','',500,2)")
+        Lab.Sql("INSERT INTO testgroup (ID, GroupName, Tests, Rate, GroupCode, Section, MRate, Notes) VALUES (2,'Lipid Profile','T12,T13,T14,T15,',600,'LIPID','BIOCHEMISTRY',600,'Fasting sample.')")
+    End Sub
+End Module
+
+Friend Module Printed
+    Private ReadOnly Folder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+
+    Public Function Count() As Integer
+        Return If(Directory.Exists(Folder), Directory.GetFiles(Folder, "*.pdf").Length, 0)
+    End Function
+
+    ''' <summary>The text of the PDFs that CUPS writes after Before, once Expected of them are there.</summary>
+    Public Function Since(ByVal Before As Integer, ByVal Expected As Integer) As String
+        Dim Until As Date = Now.AddSeconds(20)
+        While Count() < Before + Expected And Now < Until
+            Threading.Thread.Sleep(200)
+        End While
+        Threading.Thread.Sleep(500)
+        Dim Text As New Text.StringBuilder
+        For Each Pdf In Directory.GetFiles(Folder, "*.pdf").OrderBy(Function(f) File.GetLastWriteTime(f)).Skip(Before)
+            Dim Tool As New Process With {.StartInfo = New ProcessStartInfo("pdftotext", """" & Pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}}
+            Tool.Start()
+            Text.Append(Tool.StandardOutput.ReadToEnd())
+            Tool.WaitForExit()
+        Next
+        Return Text.ToString
     End Function
 End Module

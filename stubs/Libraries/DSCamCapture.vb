@@ -61,7 +61,7 @@ Public Class DSCamCapture
     Public Sub SaveCurrentFrame(path As String, format As ImageFormat)
         If Not IsConnected Then Return
         Dim frame = NextFrame()
-        frame.Save(path, format)
+        ImageFiles.Save(frame, path, format)
         RaiseEvent FrameSaved(frame, path)
     End Sub
 

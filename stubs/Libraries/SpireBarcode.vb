@@ -49,7 +49,7 @@ Namespace Spire.Barcode.Forms
                     Case ".jpg", ".jpeg" : format = ImageFormat.Jpeg
                     Case ".bmp" : format = ImageFormat.Bmp
                 End Select
-                bmp.Save(path, format)
+                ImageFiles.Save(bmp, path, format)
             End Using
         End Sub
     End Class
