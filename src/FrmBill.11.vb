@@ -30,6 +30,7 @@ Partial Public Class FrmBill
         Dim Found As Boolean = False
         Dim Paid As Decimal = 0
         DgPAY.Rows.Clear()
+        LoadedPayments = 0
         LoadingBill = True
         Query = "SELECT `Date`, `Recieved` FROM `" & mdiform.ClientID & "`.`billreceipt` WHERE `BillNo` = @BillNo ORDER BY `Date`"
         Try
@@ -40,6 +41,7 @@ Partial Public Class FrmBill
             While read.Read
                 DgPAY.Rows.Add(Format(read("Date"), "dd-MM-yyyy"), FormatNumber(read("Recieved"), 2))
                 Paid += read("Recieved")
+                LoadedPayments += 1
                 Found = True
             End While
             cn.Close()
@@ -48,7 +50,6 @@ Partial Public Class FrmBill
         Finally
             cn.Dispose()
         End Try
-        LoadedPayments = DgPAY.Rows.Count
         DgPAY.Rows.Add(Format(Now, "dd-MM-yyyy"), "")
         txtAdv.Text = FormatNumber(Paid, 2)
         updateTotal()
@@ -640,6 +641,7 @@ Partial Public Class FrmBill
             End If
         Next
         For i As Integer = LoadedPayments To DgPAY.Rows.Count - 1
+            If DgPAY.Rows(i).IsNewRow Then Continue For
             Dim Paid As Decimal = Val(("" & DgPAY.Rows(i).Cells(1).Value).Replace(",", ""))
             If Paid <> 0 Then
                 RunCommand("INSERT INTO `" & mdiform.ClientID & "`.`billreceipt` (`BillNo`,`CID`,`Date`,`Amount`,`Discount`,`Recieved`,`Balance`) VALUES (@BillNo,@CID,@Date,@Amount,@Discount,@Recieved,@Balance)",

@@ -139,7 +139,7 @@ Partial Public Class FrmBill
                     GlucoseSelect.ComboBox1.Text = GlucoseSelect.ComboBox1.Items(0)
                     GlucoseSelect.ShowDialog()
                     If GlucoseSelect.DialogResult = DialogResult.OK Then
-                        testTN = GetTestName("T" & GluTests(GlucoseSelect.ComboBox1.Text.Split(":")(0))).ToUpper
+                        testTN = GetTestName("T" & GluTests(GlucoseSelect.ComboBox1.Text.Split(":")(0)).Split("^")(0)).ToUpper
                         testGlu = GluTests(GlucoseSelect.ComboBox1.Text.Split(":")(0))
                         BioTCode = GluTests(GlucoseSelect.ComboBox1.Text.Split(":")(0)).Split("^")(1)
                     End If

@@ -101,8 +101,8 @@ Public Class FrmDia
         Try
             cn.Open()
             If FirtsBill.Text <> "" And LastBill.Text <> "" Then
-                ' Row 0 is a caption row. The print and barcode loops start at TStart, which is 1,
-                ' to skip it.
+                ' Row 0 is a caption row. The print loop starts at TStart, which is 1, and the barcode
+                ' loops start at 1, to skip it.
                 raw = New String() {"BillNo", "Barcode", "PatientName"}
                 DataGridView1.Rows.Add(raw)
                 DataGridView1.Rows(0).DefaultCellStyle.BackColor = Color.AliceBlue
@@ -430,7 +430,7 @@ ExitPoint:
         Dim PrintAllBarcodes As MsgBoxResult = MsgBox("Do You Want To Print Barcode For All Bills ?", MsgBoxStyle.YesNo)
         If PrintAllBarcodes = MsgBoxResult.Yes Then
             PrintAll = True
-            For i = TStart To DataGridView1.Rows.Count - 1
+            For i = 1 To DataGridView1.Rows.Count - 1
                 If CurrCode <> DataGridView1.Rows(i).Cells(2).Value Then
                     If DataGridView1.Rows(i).DefaultCellStyle.BackColor = Color.LightGray Then
                         If CurrCode <> "" Then
@@ -465,7 +465,7 @@ ExitPoint:
         Dim sb As New System.Text.StringBuilder
         Dim PrintSelBarcodes As MsgBoxResult = MsgBox("Do You Want To Print Barcode For Selected Bills ?", MsgBoxStyle.YesNo)
         If PrintSelBarcodes = MsgBoxResult.Yes Then
-            For i = TStart To DataGridView1.Rows.Count - 1
+            For i = 1 To DataGridView1.Rows.Count - 1
                 If CurrCode <> DataGridView1.Rows(i).Cells(2).Value Then
                     If DataGridView1.Rows(i).DefaultCellStyle.BackColor = Color.LightGray Then
                         If CurrCode <> "" Then

@@ -177,9 +177,6 @@ Partial Public Class mdiform
     End Sub
 
     Private Sub tlsCancelDayEnd_Click(sender As Object, e As EventArgs) Handles tlsCancelDayEnd.Click
-        DayEndDate = Now.Date.AddDays(-1)
-        My.Settings.DayEndDate = CDate(DayEndDate)
-        My.Settings.Save()
         Dim IsItime As Boolean = False
         Dim Sig As String = Licensing.GenerateHash("05" & Format(Now, "yyyyMMdd" & BioLineCode.Substring(Len(BioLineCode) - 4))).Replace("/", "B").Replace("+", "P").Replace("=", "E").Replace("0", "O").Replace("I", "1")
 
@@ -189,6 +186,9 @@ Partial Public Class mdiform
             MsgBox("Password Wrong, Please Try Again.", MsgBoxStyle.Information)
             Exit Sub
         End If
+        DayEndDate = Now.Date.AddDays(-1)
+        My.Settings.DayEndDate = CDate(DayEndDate)
+        My.Settings.Save()
         CancelDayEnd(Format(Now, "dd-MMM-yyyy"))
         MsgBox("Day End Cancelled, Please Do Day End After the Corrections", MsgBoxStyle.Information)
     End Sub

@@ -496,7 +496,7 @@ Public Class TestGroup
         ' skipped and an empty list is saved.
         If Not (s = "") Then
             ' Blocks a group that lists itself directly.
-            If (s.Contains("G" & Trim(SelectedGroup))) Then
+            If (s.Contains("G" & Trim(SelectedGroup) & ",")) Then
                 MsgBox("Group Repeats. Please correct and continue...")
                 Exit Sub
             End If

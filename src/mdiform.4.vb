@@ -167,7 +167,7 @@ Partial Public Class mdiform
                     For Each item In TestArray
                         ' Field 0 is the test code. Prefixing "T" matches the form used in the
                         ' lock list.
-                        If Not TestToUPD.Contains("T" & item.split("¦")(0)) Then
+                        If Not ("|" & TestToUPD).Contains("|T" & item.split("¦")(0) & "|") Then
                             UpdateTest(item)
                         End If
                     Next
@@ -204,7 +204,7 @@ Partial Public Class mdiform
                     Dim TestData As String = read.Replace("}<br>{", "$").Replace("}<br>", "").Replace("{", "").Replace("}", "").Replace("}<br>", "")
                     Dim TestArray As Object = TestData.Split("$")
                     For Each item In TestArray
-                        If Not TestToUPD.Contains("G" & item.split("¦")(0)) Then
+                        If Not ("|" & TestToUPD).Contains("|G" & item.split("¦")(0) & "|") Then
                             UpdateGroup(item)
                         End If
                     Next

@@ -1,20 +1,30 @@
 ''' <summary>
 ''' Answers the message boxes and input boxes that a job raises, in order, as a user would: a
 ''' button's text ("OK", "Yes", "No", "Cancel"), or "=text" typed into an input box and OK. What
-''' each box said is kept in Seen.
+''' each box said is kept in Seen. A box that no test expected is closed and reported.
 ''' </summary>
 Friend Class Dialogs
     Implements IDisposable
 
-    Private ReadOnly Answers As New Queue(Of String)
-    Private ReadOnly Handled As New HashSet(Of Form)
-    Private WithEvents Clock As New Timer With {.Interval = 50}
+    Private Shared ReadOnly Answers As New Queue(Of String)
+    Private Shared ReadOnly Handled As New HashSet(Of Form)
+    Private Shared WithEvents Clock As Timer
+    Private Shared Current As Dialogs
+    Public Shared ReadOnly Unexpected As New List(Of String)
     Public ReadOnly Seen As New List(Of String)
 
     Public Sub New(ParamArray Replies() As String)
+        Current = Me
+        Answers.Clear()
         For Each Reply In Replies
             Answers.Enqueue(Reply)
         Next
+    End Sub
+
+    ''' <summary>Starts watching on the thread that holds the forms.</summary>
+    Public Shared Sub Watch()
+        If Clock IsNot Nothing Then Return
+        Clock = New Timer With {.Interval = 50}
         Clock.Start()
     End Sub
 
@@ -22,15 +32,21 @@ Friend Class Dialogs
         Return Parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(AllControls(c)))
     End Function
 
-    Private Sub Clock_Tick(sender As Object, e As EventArgs) Handles Clock.Tick
+    Private Shared Sub Clock_Tick(sender As Object, e As EventArgs) Handles Clock.Tick
         For Each Box As Form In Application.OpenForms.Cast(Of Form).ToList
             If Not Box.Modal Or Handled.Contains(Box) Or Not Box.Visible Then Continue For
             Dim Inside = AllControls(Box).ToList
             If Not Inside.OfType(Of Button).Any Then Continue For
             Handled.Add(Box)
             Dim Message = Box.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-            Seen.Add(Box.Text & ": " & If(Message Is Nothing, String.Join(" ", Inside.OfType(Of Label).Select(Function(l) l.Text)), Message.GetValue(Box)))
-            Dim Reply As String = If(Answers.Count > 0, Answers.Dequeue(), "OK")
+            Dim Said As String = Box.Text & ": " & If(Message Is Nothing, String.Join(" ", Inside.OfType(Of Label).Select(Function(l) l.Text)), Message.GetValue(Box))
+            Dim Reply As String = "OK"
+            If Current IsNot Nothing And Answers.Count > 0 Then
+                Current.Seen.Add(Said)
+                Reply = Answers.Dequeue()
+            Else
+                Unexpected.Add(Said)
+            End If
             If Reply.StartsWith("=") Then
                 Inside.OfType(Of TextBox).First().Text = Reply.Substring(1)
                 Reply = "OK"
@@ -42,7 +58,7 @@ Friend Class Dialogs
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        Clock.Stop()
-        Clock.Dispose()
+        Answers.Clear()
+        Current = Nothing
     End Sub
 End Class

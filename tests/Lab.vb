@@ -68,6 +68,7 @@ Friend Module Lab
             Dim Handlers = CType(GetType(System.ComponentModel.Component).GetProperty("Events", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Main), System.ComponentModel.EventHandlerList)
             Handlers.RemoveHandler(Key, Handlers(Key))
             Main.Show()
+            AddHandler Application.ThreadException, Sub(sender, e) If Not TypeOf e.Exception Is ObjectDisposedException Then Unhandled.Add(e.Exception)
             Main.LoginPanel.Visible = False
         End If
         Main.LoadSettings()
@@ -77,6 +78,49 @@ Friend Module Lab
         torreBex.mdiform.Technician = "ADMIN"
         Invoke(Main, "UpdateDayStartDate")
         Ready = True
+    End Sub
+
+    Private ReadOnly Unhandled As New List(Of Exception)
+    Private UiThread As Threading.Thread
+    Private ReadOnly Work As New Concurrent.BlockingCollection(Of Action)
+
+    ''' <summary>
+    ''' Runs a test's body on the one thread that holds the program's forms, as the program runs
+    ''' them all on its UI thread (the default instances are kept per thread).
+    ''' </summary>
+    Public Sub Run(ByVal Body As Action)
+        If UiThread Is Nothing Then
+            UiThread = New Threading.Thread(Sub()
+                                                For Each Job In Work.GetConsumingEnumerable()
+                                                    Job()
+                                                Next
+                                            End Sub) With {.IsBackground = True}
+            UiThread.SetApartmentState(Threading.ApartmentState.STA)
+            UiThread.Start()
+        End If
+        Dim Failure As Runtime.ExceptionServices.ExceptionDispatchInfo = Nothing
+        Dim Done As New Threading.ManualResetEventSlim
+        Work.Add(Sub()
+                     Try
+                         Unhandled.Clear()
+                         Dialogs.Unexpected.Clear()
+                         Dialogs.Watch()
+                         Body()
+                         If Unhandled.Count > 0 Then Throw New AggregateException("Raised while windows were handled", Unhandled)
+                         If Dialogs.Unexpected.Count > 0 Then Throw New Exception("Unexpected dialogs: " & String.Join(" / ", Dialogs.Unexpected))
+                     Catch ex As Exception
+                         Failure = Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(ex)
+                     Finally
+                         Done.Set()
+                     End Try
+                 End Sub)
+        Done.Wait()
+        If Failure IsNot Nothing Then Failure.Throw()
+    End Sub
+
+    ''' <summary>Closes a form as a user does, once the window has handled what it was sent.</summary>
+    Public Sub Close(ByVal Form As Form)
+        Form.Close()
     End Sub
 
     ''' <summary>A private or friend member of a form, as the form's own code calls it.</summary>

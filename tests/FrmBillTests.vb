@@ -1,0 +1,81 @@
+Public Class FrmBillTests
+    ''' <summary>A saved bill 100002 of Haemoglobin and the lipid group, 200 paid, as customer1 leaves it.</summary>
+    Private Shared Sub SavedBill()
+        Lab.Open()
+        Catalogue.Seed()
+        Lab.Sql("INSERT INTO customer (CID, `Date`, NAME, AGE, Sex, Phone) VALUES (500001, now(), 'Anil Kumar', '45', 'True', '9876543210')")
+        Lab.Sql("INSERT INTO bill (BillNo, CID, `Date`, RepDate, Doctor, Discount, Amount, `Status`, Agent) VALUES (100002, 500001, now(), now(), 'Dr. Rao', 0, 700, 0, 'Desk|OP77')")
+        Lab.Sql("INSERT INTO tests (BillNo, TestID, TestName, Rate, TOrder) VALUES (100002,'1','Haemoglobin',100,0),(100002,'G2','Lipid Profile',600,1),(100002,'12','Total Cholesterol',0,2),(100002,'13','HDL Cholesterol',0,3),(100002,'14','Triglycerides',0,4),(100002,'15','LDL Cholesterol',0,5)")
+        Lab.Sql("INSERT INTO billreceipt (BillNo, CID, `Date`, Amount, Recieved, Balance) VALUES (100002, 500001, now(), 700, 200, 500)")
+    End Sub
+
+    Private Shared Function Open(ByVal Bill As String) As torreBex.FrmBill
+        Dim Form = Lab.Frm.FrmBill
+        Form.Show()
+        Form.TxtBill.Text = Bill
+        Return Form
+    End Function
+
+    <Fact>
+    Public Sub EditedBillKeepsAddedRemovedTestsAndNewPayment()
+        Lab.Run(Sub()
+            SavedBill()
+            Dim Form = Open("100002")
+            Assert.Equal("Anil Kumar", Form.LblName.Text)
+            Assert.Equal(2, Form.DGW1.Rows.Count)
+            Assert.Equal("200.00", Form.txtAdv.Text)
+            Assert.Equal("500.00", Form.TxtBalance.Text)
+            ' Take off Haemoglobin, add TSH, pay 300.
+            Form.DGW1.CurrentCell = Form.DGW1.Rows(0).Cells(2)
+            Lab.Invoke(Form, "DGW1_KeyDown", Form.DGW1, New KeyEventArgs(Keys.Delete))
+            Lab.Invoke(Form, "AddTests", "17", "Test")
+            Lab.Invoke(Form, "updateTotal")
+            Dim Pay As Integer = Form.DgPAY.Rows.Count - 2
+            Form.DgPAY.Rows(Pay).Cells(1).Value = "300"
+            Lab.Invoke(Form, "DgPAY_CellEndEdit", Form.DgPAY, New DataGridViewCellEventArgs(1, Pay))
+            Assert.Equal("450.00", Form.TxtBalance.Text)
+            Using Answers As New Dialogs("OK")
+                Form.BtnSave.PerformClick()
+            End Using
+            Assert.Equal("Removed", Lab.Sql("SELECT `Next` FROM tests WHERE BillNo=100002 and TestID='1'"))
+            Assert.Equal(350D, CDec(Lab.Sql("SELECT Rate FROM tests WHERE BillNo=100002 and TestID='17' and `Next`<>'Removed'")))
+            Assert.Equal(950D, CDec(Lab.Sql("SELECT Amount FROM bill WHERE BillNo=100002")))
+            Assert.Equal(500D, CDec(Lab.Sql("SELECT sum(Recieved) FROM billreceipt WHERE BillNo=100002")))
+            ' Read back as it was saved.
+            Assert.Equal(2, Form.DGW1.Rows.Count)
+            Assert.Equal("TSH", Form.DGW1.Rows(1).Cells(2).Value)
+            Assert.Equal("500.00", Form.txtAdv.Text)
+            Lab.Close(Form)
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CancelledBillIsLeftOutOfTheDayList()
+        Lab.Run(Sub()
+            SavedBill()
+            Dim Form = Open("100002")
+            Using Answers As New Dialogs("Yes")
+                Form.btnTRemove.PerformClick()
+            End Using
+            Assert.Equal(-1, CInt(Lab.Sql("SELECT `Status` FROM bill WHERE BillNo=100002")))
+            Assert.False(Form.BtnSave.Enabled)
+            Lab.Frm.mdiform.PopulateTree()
+            Assert.Equal(0, Lab.Frm.mdiform.DGW1.Rows.Count)
+            Lab.Close(Form)
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub NextAndPreviousWalkTheBills()
+        Lab.Run(Sub()
+            SavedBill()
+            Dim Form = Open("100002")
+            Form.BtnPre.PerformClick()
+            Assert.Equal("100001", Form.TxtBill.Text)
+            Form.BtnNext.PerformClick()
+            Assert.Equal("100002", Form.TxtBill.Text)
+            Assert.Equal("Anil Kumar", Form.LblName.Text)
+            Lab.Close(Form)
+                End Sub)
+    End Sub
+End Class
