@@ -67,6 +67,7 @@ Partial Public Class tech
     ''' groups inside them as LightSkyBlue sub-heads, tests with their unit, range and method.
     ''' </summary>
     Private Sub LoadResults(ByVal Sid As String)
+        DGW1.AllowUserToAddRows = False
         DGW1.Rows.Clear()
         For Each Row In BillStore.TestRows(Sid, Nothing, cn)
             Dim TestID As String = Row("TestID")

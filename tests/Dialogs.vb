@@ -7,7 +7,7 @@ Friend Class Dialogs
     Implements IDisposable
 
     Private Shared ReadOnly Answers As New Queue(Of String)
-    Private Shared ReadOnly Handled As New HashSet(Of Form)
+    Private Shared ReadOnly Handled As New Dictionary(Of Form, String)
     Private Shared WithEvents Clock As Timer
     Private Shared Current As Dialogs
     Public Shared ReadOnly Unexpected As New List(Of String)
@@ -34,10 +34,14 @@ Friend Class Dialogs
 
     Private Shared Sub Clock_Tick(sender As Object, e As EventArgs) Handles Clock.Tick
         For Each Box As Form In Application.OpenForms.Cast(Of Form).ToList
-            If Not Box.Modal Or Handled.Contains(Box) Or Not Box.Visible Then Continue For
+            If Not Box.Modal Or Not Box.Visible Then Continue For
             Dim Inside = AllControls(Box).ToList
             If Not Inside.OfType(Of Button).Any Then Continue For
-            Handled.Add(Box)
+            ' A box still open after its answer did not take the click yet: it is given again.
+            If Handled.ContainsKey(Box) Then
+                Press(Box, Inside, Handled(Box))
+                Continue For
+            End If
             Dim Message = Box.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
             Dim Said As String = Box.Text & ": " & If(Message Is Nothing, String.Join(" ", Inside.OfType(Of Label).Select(Function(l) l.Text)), Message.GetValue(Box))
             Dim Reply As String = "OK"
@@ -47,14 +51,19 @@ Friend Class Dialogs
             Else
                 Unexpected.Add(Said)
             End If
-            If Reply.StartsWith("=") Then
-                Inside.OfType(Of TextBox).First().Text = Reply.Substring(1)
-                Reply = "OK"
-            End If
-            Dim Target = Inside.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = Reply)
-            If Target Is Nothing Then Target = Inside.OfType(Of Button).First()
-            Target.PerformClick()
+            Handled(Box) = Reply
+            Press(Box, Inside, Reply)
         Next
+    End Sub
+
+    Private Shared Sub Press(ByVal Box As Form, ByVal Inside As List(Of Control), ByVal Reply As String)
+        If Reply.StartsWith("=") Then
+            Inside.OfType(Of TextBox).First().Text = Reply.Substring(1)
+            Reply = "OK"
+        End If
+        Dim Target = Inside.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = Reply)
+        If Target Is Nothing Then Target = Inside.OfType(Of Button).First()
+        Target.PerformClick()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

@@ -46,6 +46,9 @@ Friend Module Lab
 
     ''' <summary>Reloads db/ and brings the main window to where login leaves it.</summary>
     Public Sub Open()
+        For Each Window As Form In Application.OpenForms.Cast(Of Form).ToList
+            If Window.IsMdiChild Then Window.Close()
+        Next
         For Each Script In {"schema.sql", "settings.sql"}
             Using Cn As New MySqlConnection("server=localhost;Port=3306;user id=laboratory;password=test;AllowUserVariables=true")
                 Cn.Open()
@@ -114,7 +117,7 @@ Friend Module Lab
                          Done.Set()
                      End Try
                  End Sub)
-        Done.Wait()
+        If Not Done.Wait(TimeSpan.FromSeconds(120)) Then Throw New TimeoutException("The program's windows did not answer within two minutes.")
         If Failure IsNot Nothing Then Failure.Throw()
     End Sub
 
@@ -165,11 +168,17 @@ Friend Module Printed
         Threading.Thread.Sleep(500)
         Dim Text As New Text.StringBuilder
         For Each Pdf In Directory.GetFiles(Folder, "*.pdf").OrderBy(Function(f) File.GetLastWriteTime(f)).Skip(Before)
-            Dim Tool As New Process With {.StartInfo = New ProcessStartInfo("pdftotext", """" & Pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}}
-            Tool.Start()
-            Text.Append(Tool.StandardOutput.ReadToEnd())
-            Tool.WaitForExit()
+            Text.Append(Printed.Text(Pdf))
         Next
         Return Text.ToString
+    End Function
+
+    ''' <summary>The text of a PDF file.</summary>
+    Public Function Text(ByVal Pdf As String) As String
+        Dim Tool As New Process With {.StartInfo = New ProcessStartInfo("pdftotext", """" & Pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}}
+        Tool.Start()
+        Dim Output As String = Tool.StandardOutput.ReadToEnd()
+        Tool.WaitForExit()
+        Return Output
     End Function
 End Module
