@@ -18,7 +18,7 @@ Partial Public Class mdiform
         CnWeb = New MySqlConnection(ConString)
         CBCcn = New MySqlConnection(ConString)
         ' Every text setting starts empty, so a missing row never leaves Nothing to compare.
-        For Each field In GetType(mdiform).GetFields(BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.Static)
+        For Each field In GetType(mdiform).GetFields(BindingFlags.Public Or BindingFlags.Instance)
             If field.FieldType Is GetType(String) AndAlso field.GetValue(Me) Is Nothing Then field.SetValue(Me, "")
         Next
         Try

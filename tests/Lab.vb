@@ -76,6 +76,8 @@ Friend Module Lab
         End If
         Main.LoadSettings()
         Main.SnoozeTimer.Enabled = False
+        ' The screen lock after a second without input is left out of the tests.
+        Main.Timer1.Enabled = False
         Invoke(Main, "LoadDayEndDate")
         Main.Status = 1
         torreBex.mdiform.Technician = "ADMIN"
