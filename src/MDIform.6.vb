@@ -284,6 +284,7 @@ Partial Public Class mdiform
             Dim dataStream As Stream = response.GetResponseStream()
             Dim reader As New StreamReader(dataStream)
             Dim Responsefromserver As String = reader.ReadToEnd()
+            reader.Close()
             If Responsefromserver <> "0" Then
                 message2 = Responsefromserver.Replace("{", "").Replace("}", "")
             Else
