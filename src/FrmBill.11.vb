@@ -59,25 +59,7 @@ Partial Public Class FrmBill
 
     ''' <summary>The name of a "T" test or "G" group code.</summary>
     Private Function GetTestName(ByVal Code As String) As String
-        Dim Name As String = ""
-        If Mid(Code, 1, 1) = "G" Then
-            Query1 = "SELECT `GroupName` as `Name` FROM `" & mdiform.ClientID & "`.`testgroup` where `ID`=@ID limit 1"
-        Else
-            Query1 = "SELECT `Name` FROM `" & mdiform.ClientID & "`.`TestDetails` where `TestID`=@ID limit 1"
-        End If
-        Try
-            cn1.Open()
-            Dim cmd As New MySqlCommand(Query1, cn1)
-            cmd.Parameters.AddWithValue("@ID", Mid(Code, 2))
-            read1 = cmd.ExecuteReader
-            If read1.Read Then Name = Trim(read1("Name"))
-            cn1.Close()
-        Catch myerror As MySqlException
-            MessageBox.Show("Cannot connect to database: " & myerror.Message, "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Warning)
-        Finally
-            cn1.Dispose()
-        End Try
-        Return Name
+        Return Trim(BillStore.TestNameOf(If(Mid(Code, 1, 1) = "G", Code, Mid(Code, 2)), cn1))
     End Function
 
     Private Function GetTRTestName(ByVal Code As String) As String
