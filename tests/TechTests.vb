@@ -64,6 +64,7 @@ Public Class TechTests
             Form.TxtSid.Text = "100002"
             ' The preview, then Export PDF without the letterhead.
             Form.btnPrint.PerformClick()
+            Directory.CreateDirectory(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "Desktop"))
             Dim Desktop As String = My.Computer.FileSystem.SpecialDirectories.Desktop
             Using Answers As New Dialogs("No", "OK")
                 Form.Button7.PerformClick()
