@@ -19,6 +19,8 @@ Public Class FrmDrList
     End Sub
 
     Protected Overrides Sub Saved()
+        mdiform.AutoDr.Clear()
+        mdiform.AutoLoc.Clear()
         mdiform.LoadDoctor()
     End Sub
 End Class

@@ -45,9 +45,6 @@ Partial Public Class mdiform
         tlsCollection.Visible = My.Settings.Collection
         tlsPDFConversion.Checked = My.Settings.PdfConvert
         processPDF.Visible = My.Settings.PdfConvert
-        AutoDr.Clear()
-        AutoLoc.Clear()
-        LoadDoctor()
         loadEmployees()
         SnoozeTimer.Enabled = True
     End Sub
