@@ -48,4 +48,36 @@ Public Class MainWindowTests
             Lab.Close(Tech)
         End Sub)
     End Sub
+    <Fact>
+    Public Sub DownloadsFillTheCatalogueSettingsSignaturesAndPictures()
+        Lab.Run(Sub()
+            Lab.Open()
+            Dim Main = Lab.Frm.mdiform
+            Using Answers As New Dialogs("Yes", "OK", "OK", "OK", "OK", "OK")
+                Main.TestsToolStripMenuItem.PerformClick()
+            End Using
+            Assert.Equal("Haemoglobin", Lab.Sql("SELECT `Name` FROM testdetails WHERE TestID=1"))
+            Assert.Equal("T12,T13,T14,T15,T16,", Lab.Sql("SELECT Tests FROM testgroup WHERE ID=2"))
+            Using Answers As New Dialogs("Yes", "OK")
+                Main.DefaultValuesToolStripMenuItem.PerformClick()
+            End Using
+            Assert.Equal("02", Lab.Sql("SELECT `Value` FROM defaultvalues WHERE ID=2"))
+            Using Answers As New Dialogs("OK")
+                Main.SettingsToolStripMenuItem.PerformClick()
+            End Using
+            Assert.Equal("Thank you for choosing us", Main.Greeting)
+            Using Answers As New Dialogs("Yes", "OK")
+                Main.UsersToolStripMenuItem.PerformClick()
+            End Using
+            Assert.Equal("Dr. Meera Das", Lab.Sql("SELECT `Name` FROM sign WHERE ID=1"))
+            Using Answers As New Dialogs("Yes", "OK")
+                Main.CollectionPictureToolStripMenuItem.PerformClick()
+            End Using
+            Assert.True(CLng(Lab.Sql("SELECT count(*) FROM advtimages WHERE Image IS NOT NULL")) >= 1)
+            Using Answers As New Dialogs("OK")
+                Main.UPDATEBRANCHESToolStripMenuItem.PerformClick()
+            End Using
+            Assert.Contains("|", torreBex.My.Settings.Branches)
+        End Sub)
+    End Sub
 End Class
