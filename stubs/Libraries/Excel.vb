@@ -97,8 +97,17 @@ Namespace Microsoft.Office.Interop.Excel
             Me.Cells = cells
         End Sub
 
-        Public ReadOnly Property Interior As New Interior(Cells)
-        Public ReadOnly Property Font As New Font(Cells)
+        Public ReadOnly Property Interior As Interior
+            Get
+                Return New Interior(Cells)
+            End Get
+        End Property
+
+        Public ReadOnly Property Font As Font
+            Get
+                Return New Font(Cells)
+            End Get
+        End Property
 
         Public Sub AutoFit()
             Cells.AutoFitColumns()

@@ -1,0 +1,40 @@
+Imports System.Net.Mail
+Partial Public Class FrmStatements
+
+    ''' <summary>
+    ''' The day end (EMAIL TO ACC., a detailed one-day DAILY STATEMENT): the statement is saved as
+    ''' a workbook and mailed to the accounts address with the day's amounts as its text, the
+    ''' accounts SMS goes out when SMS are sent automatically, and the day is closed.
+    ''' </summary>
+    Private Sub btnEmailAcc_Click(sender As Object, e As EventArgs) Handles btnEmailAcc.Click
+        ExportXL(True)
+        ' The path ExportXL(True) saves to.
+        Dim Workbook As String = Application.CommonAppDataPath & "\" & mdiform.LabName & "_" & mdiform.LabCode & "_" & Format(DtpFromDate.Value, "dd-MMM-yyyy") & ".xls"
+        Try
+            Using Mail As New MailMessage(mdiform.FromEmail, mdiform.AccountsEmail)
+                Mail.Subject = "Day End " & Format(DtpFromDate.Value, "dd-MMM-yyyy") & " - " & mdiform.LabName & " (" & mdiform.LabCode & ")"
+                Mail.Body = SMSAmounts
+                If IO.File.Exists(Workbook) Then Mail.Attachments.Add(New Attachment(Workbook))
+                Using Client As New SmtpClient(mdiform.EmailServer, mdiform.SMTPPort)
+                    Client.EnableSsl = mdiform.SSLEnabled.ToLower = "yes"
+                    Client.Credentials = New Net.NetworkCredential(mdiform.FromEmail, mdiform.EmailPassword)
+                    Client.Send(Mail)
+                End Using
+            End Using
+        Catch ex As Exception
+            MsgBox("Error Sending Mail : " & ex.Message, MsgBoxStyle.Information)
+            Exit Sub
+        End Try
+        If mdiform.AutoSendSMS.ToLower = "yes" Then
+            mdiform.SMSType = "ACCOUNTS"
+            SMSStatus.AccountsData = "mobile=" & My.Settings.AdminPhone & "&text=" & SMSAmounts
+            SMSStatus.Show()
+        End If
+        SaveDayEnd()
+        mdiform.DayEndDate = Format(DtpFromDate.Value, "yyyy-MM-dd")
+        lblDayEnd.Text = mdiform.DayEndDate
+        btnEmailAcc.Enabled = False
+        MsgBox("Day End Completed for " & Format(DtpFromDate.Value, "dd-MMM-yyyy"), MsgBoxStyle.Information)
+    End Sub
+
+End Class
