@@ -61,11 +61,11 @@ Public Class FrmTestEdit
 
     Private Sub LoadTests(ByVal tFilter As String)
         ' Clearing the columns and rebinding lets AutoGenerateColumns rebuild the grid from the
-        ' fresh schema that Fill loads.
+        ' fresh schema that Fill loads (unbound first: Mono's grid misses a schema change).
         Me.DT.Clear()
         da = Nothing
         DT.Columns.Clear()
-        DGW1.DataSource = DT
+        DGW1.DataSource = Nothing
         Me.Query = "SELECT * FROM `" & mdiform.ClientID & "`.`TestDetails` where `Section` like @Section order by `Name` Asc;"
         Try
             cn.Open()
@@ -230,7 +230,7 @@ Public Class FrmTestEdit
         Me.DT.Clear()
         da = Nothing
         DT.Columns.Clear()
-        DGW1.DataSource = DT
+        DGW1.DataSource = Nothing
         Me.Query = "SELECT * FROM `" & mdiform.ClientID & "`.`TestDetails` where `Name` like @Name and `Section` like @Section order by `Name` Asc;"
         Try
             cn.Open()

@@ -22,11 +22,12 @@ Public Class frmOutLabs
         LoadLabs()
     End Sub
     Private Sub LoadLabs()
-        ' The columns are cleared so that AutoGenerateColumns rebuilds them from the new result.
+        ' The columns are cleared so that AutoGenerateColumns rebuilds them from the new result
+        ' (unbound first: Mono's grid misses a schema change).
         DT.Clear()
         da = Nothing
         DT.Columns.Clear()
-        DGW1.DataSource = DT
+        DGW1.DataSource = Nothing
         ' The schema name is joined into the text because identifiers cannot be passed as
         ' parameters.
         Query = "SELECT * FROM `" & mdiform.ClientID & "`.`labs`;"

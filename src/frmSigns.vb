@@ -20,7 +20,7 @@ Public Class frmSigns
         DT.Columns.Clear()
 
 
-        Me.DGW1.DataSource = DT
+        Me.DGW1.DataSource = Nothing
 
         ' The table is read from the schema named by mdiform.ClientID, not the connection's
         ' default database.
@@ -55,7 +55,8 @@ Public Class frmSigns
             DGW1.Columns(4).SortMode = DataGridViewColumnSortMode.NotSortable
             DGW1.Columns(5).Width = 60
             DGW1.Columns(5).SortMode = DataGridViewColumnSortMode.NotSortable
-            DGW1.Columns(6).Visible = False
+            ' Mono's grid makes no column for the picture (bytes), so there is none to hide there.
+            If DGW1.Columns.Count > 6 Then DGW1.Columns(6).Visible = False
 
             cmd.Dispose()
             cmd = Nothing
