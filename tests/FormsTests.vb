@@ -26,3 +26,33 @@ Public Class FormsTests
         End Sub)
     End Sub
 End Class
+
+Public Class CatalogueTests
+    <Fact>
+    Public Sub GroupTakesAnotherGroupWhoseIdStartsWithItsOwn()
+        Lab.Run(Sub()
+            Lab.Open()
+            Catalogue.Seed()
+            Lab.Sql("INSERT INTO testgroup (ID, GroupName, Tests, Rate, GroupCode, Section) VALUES (1,'CBC','T1,',350,'CBC','HAEMATOLOGY'), (12,'Renal Profile','T13,',400,'RFT','BIOCHEMISTRY')")
+            Lab.Frm.mdiform.TestGroupEditer.PerformClick()
+            Dim Form = Lab.Frm.TestGroup
+            Dim Row = Form.DGW1.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = "1")
+            Form.DGW1.CurrentCell = Row.Cells(1)
+            Assert.Equal(1, Form.DgwTestList.Rows.Count)
+            Form.BtnAdd.PerformClick()
+            Form.TxtTests.Text = "Renal"
+            Lab.Invoke(Form, "loadTestsAndGroups")
+            Form.DgwTests.CurrentCell = Form.DgwTests.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = "Renal Profile").Cells(1)
+            Form.BtnAddTest.PerformClick()
+            ' The member group goes first.
+            Form.DgwTestList.CurrentCell = Form.DgwTestList.Rows(1).Cells(1)
+            Form.BtnUp.PerformClick()
+            Using Answers As New Dialogs("OK")
+                Form.BtnSave.PerformClick()
+                Assert.Equal({"torreBex: Group Successfully Updated"}, Answers.Seen)
+            End Using
+            Assert.Equal("G12,T1,", Lab.Sql("SELECT Tests FROM testgroup WHERE ID=1"))
+            Lab.Close(Form)
+        End Sub)
+    End Sub
+End Class
