@@ -25,6 +25,43 @@ Public Class FormsTests
             Next
         End Sub)
     End Sub
+
+    <Fact>
+    Public Sub UserAddedInManageUsersLogsInOffline()
+        Lab.Run(Sub()
+            Lab.Open()
+            Dim Main = Lab.Frm.mdiform
+            Main.UserAdmin.PerformClick()
+            Dim Users = Lab.Frm.FrmUsers
+            Users.BtnAdd.PerformClick()
+            Dim Row = Users.DGW1.Rows(Users.DGW1.Rows.Count - 1)
+            Row.Cells("USER").Value = "ravi"
+            Row.Cells("PASSWORD").Value = "ravi123"
+            Row.Cells("MODE").Value = "T"
+            Row.Cells("UserName").Value = "Ravi Nair"
+            Users.BtnSave.PerformClick()
+            Lab.Close(Users)
+            ' The lab server cannot be reached: the login falls back to the lab's own users.
+            Dim Server = torreBex.My.Settings.OnlineServer
+            torreBex.My.Settings.OnlineServer = "http://127.0.0.1:9"
+            Try
+                Main.LoginPanel.Visible = True
+                Main.Login1.Visible = True
+                Main.Status = 0
+                Main.UserName.Text = "ravi"
+                Main.Password.Text = "ravi123"
+                Using Answers As New Dialogs("OK")
+                    Main.BtnGo.PerformClick()
+                    Assert.Contains(Answers.Seen, Function(s) s.Contains("Offline"))
+                End Using
+            Finally
+                torreBex.My.Settings.OnlineServer = Server
+            End Try
+            Assert.False(Main.LoginPanel.Visible)
+            Assert.Equal(3, Main.Status)
+            Main.Timer1.Enabled = False
+        End Sub)
+    End Sub
 End Class
 
 Public Class CatalogueTests
