@@ -62,6 +62,22 @@ Public Class FormsTests
             Main.Timer1.Enabled = False
         End Sub)
     End Sub
+
+    <Fact>
+    Public Sub DoctorAddedInDoctorsListIsOfferedOnTheNextBill()
+        Lab.Run(Sub()
+            Lab.Open()
+            Dim Main = Lab.Frm.mdiform
+            Main.DoctorsList.PerformClick()
+            Dim List = Lab.Frm.FrmDrList
+            Assert.Equal("Doctors", List.Text)
+            List.BtnAdd.PerformClick()
+            List.DGW1.Rows(List.DGW1.Rows.Count - 1).Cells("Name").Value = "Dr. Sunil Menon"
+            List.BtnSave.PerformClick()
+            Lab.Close(List)
+            Assert.Contains("Dr. Sunil Menon", Main.AutoDr.Cast(Of String))
+        End Sub)
+    End Sub
 End Class
 
 Public Class CatalogueTests
