@@ -155,7 +155,7 @@ Partial Public Class FrmStatements
                 Exit Sub
             End Try
             If Save = True Then
-                Dim Mypath As String = Application.CommonAppDataPath & "\" & mdiform.LabName & "_" & mdiform.LabCode & "_" & Format(DtpFromDate.Value, "dd-MMM-yyyy") & ".xls"
+                Dim Mypath As String = StatementWorkbook()
                 ' xlWorkbookNormal is the legacy workbook format that matches the .xls extension.
                 oBook.SaveAs(Mypath, Excel.XlFileFormat.xlWorkbookNormal)
                 'Closing The Excel Workbook and releasing memory

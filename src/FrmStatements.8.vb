@@ -1,6 +1,11 @@
 Imports System.Net.Mail
 Partial Public Class FrmStatements
 
+    ''' <summary>The workbook that ExportXL(True) saves the statement of the from-day as.</summary>
+    Private Function StatementWorkbook() As String
+        Return Application.CommonAppDataPath & "\" & mdiform.LabName & "_" & mdiform.LabCode & "_" & Format(DtpFromDate.Value, "dd-MMM-yyyy") & ".xls"
+    End Function
+
     ''' <summary>
     ''' The day end (EMAIL TO ACC., a detailed one-day DAILY STATEMENT): the statement is saved as
     ''' a workbook and mailed to the accounts address with the day's amounts as its text, the
@@ -8,18 +13,13 @@ Partial Public Class FrmStatements
     ''' </summary>
     Private Sub btnEmailAcc_Click(sender As Object, e As EventArgs) Handles btnEmailAcc.Click
         ExportXL(True)
-        ' The path ExportXL(True) saves to.
-        Dim Workbook As String = Application.CommonAppDataPath & "\" & mdiform.LabName & "_" & mdiform.LabCode & "_" & Format(DtpFromDate.Value, "dd-MMM-yyyy") & ".xls"
+        Dim Workbook As String = StatementWorkbook()
         Try
             Using Mail As New MailMessage(mdiform.FromEmail, mdiform.AccountsEmail)
                 Mail.Subject = "Day End " & Format(DtpFromDate.Value, "dd-MMM-yyyy") & " - " & mdiform.LabName & " (" & mdiform.LabCode & ")"
                 Mail.Body = SMSAmounts
                 If IO.File.Exists(Workbook) Then Mail.Attachments.Add(New Attachment(Workbook))
-                Using Client As New SmtpClient(mdiform.EmailServer, mdiform.SMTPPort)
-                    Client.EnableSsl = mdiform.SSLEnabled.ToLower = "yes"
-                    Client.Credentials = New Net.NetworkCredential(mdiform.FromEmail, mdiform.EmailPassword)
-                    Client.Send(Mail)
-                End Using
+                mdiform.SendMail(Mail)
             End Using
         Catch ex As Exception
             MsgBox("Error Sending Mail : " & ex.Message, MsgBoxStyle.Information)

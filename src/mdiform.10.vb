@@ -169,6 +169,15 @@ Partial Public Class mdiform
         UploadStatus.Text = If(Uploading, "Uploading...", WebUploadStatus)
     End Sub
 
+    ''' <summary>Sends a mail through the lab's mail server (the e-mail settings).</summary>
+    Friend Sub SendMail(ByVal Mail As Net.Mail.MailMessage)
+        Using Client As New Net.Mail.SmtpClient(EmailServer, SMTPPort)
+            Client.EnableSsl = SSLEnabled.ToLower = "yes"
+            Client.Credentials = New Net.NetworkCredential(FromEmail, EmailPassword)
+            Client.Send(Mail)
+        End Using
+    End Sub
+
 #Region "Menus"
     Private Sub dailycollection_Click(sender As Object, e As EventArgs) Handles dailycollection.Click
         With FrmStatements

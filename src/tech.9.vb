@@ -433,11 +433,7 @@ Partial Public Class tech
                     Mail.Body = "Dear " & CustomerName & "," & vbNewLine & vbNewLine & "Please find attached your test report." & vbNewLine & vbNewLine & mdiform.LabName
                 End If
                 Mail.Attachments.Add(New Attachment(PdfFile))
-                Using Client As New SmtpClient(mdiform.EmailServer, mdiform.SMTPPort)
-                    Client.EnableSsl = mdiform.SSLEnabled.ToLower = "yes"
-                    Client.Credentials = New Net.NetworkCredential(mdiform.FromEmail, mdiform.EmailPassword)
-                    Client.Send(Mail)
-                End Using
+                mdiform.SendMail(Mail)
             End Using
             stsEmail.Text = "Email Sent to " & EmailID
             MsgBox("Email Sent Successfully to " & EmailID, MsgBoxStyle.Information)
