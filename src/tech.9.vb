@@ -118,7 +118,6 @@ Partial Public Class tech
                 BilledDate.Value = read("Date")
                 RepDate.Value = If(read("RepDate") < read("Date"), read("Date"), read("RepDate"))
                 Mobile = Trim(read("Phone"))
-                EmailID = Trim(read("Email"))
                 If Trim(read("Referrer")).Contains("|") Then DocumentNo = Trim(read("Referrer"))
                 If Trim(read("Agent")).Contains("|") Then RSBY = Trim(read("Agent"))
                 If Not IsDBNull(read("Photo")) Then CusPhoto = New IO.MemoryStream(CType(read("Photo"), Byte()))

@@ -47,4 +47,64 @@ Public Class Customer1Tests
             Lab.Close(Form)
                 End Sub)
     End Sub
+    <Fact>
+    Public Sub PatientFoundByNameIsLoadedWithTheirBills()
+        Lab.Run(Sub()
+            Lab.Open()
+            Lab.Sql("INSERT INTO customer (CID, `Date`, NAME, AGE, Month, Sex, Phone, Email, Location) VALUES (500001, now(), 'Anil Kumar', '45', '', 'True', '9876543210', '', 'Town'), (500002, now(), 'Sunita Rao', '30', '', 'False', '9123456789', '', 'Town')")
+            Lab.Sql("INSERT INTO bill (BillNo, CID, `Date`, RepDate, Doctor, Amount, `Status`, Agent) VALUES (100002, 500001, now(), now(), 'Dr. Rao', 100, 0, '|')")
+            Dim Form = Lab.Frm.customer1
+            Form.Show()
+            Form.CusName.Text = "Sunita"
+            Lab.Invoke(Form, "CusName_KeyUp", Form.CusName, New KeyEventArgs(Keys.A))
+            Assert.Equal(1, Form.DataGridView1.Rows.Count)
+            Form.CusName.Text = "Anil"
+            Lab.Invoke(Form, "CusName_KeyUp", Form.CusName, New KeyEventArgs(Keys.L))
+            Assert.True(Form.DataGridView1.Visible)
+            Lab.Invoke(Form, "DataGridView1_CellClick1", Form.DataGridView1, New DataGridViewCellEventArgs(0, 0))
+            Assert.Equal("500001", Form.CusID.Text)
+            Assert.Equal("9876543210", Form.CusMob.Text)
+            Assert.Equal("100002", Form.GrdHistory(0, 0).Value.ToString)
+            Lab.Close(Form)
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub QuotationPrintsTheTestsAndSavesNothing()
+        Lab.Run(Sub()
+            Lab.Open()
+            Catalogue.Seed()
+            Dim Form = NewPatient()
+            Lab.Invoke(Form, "AddTests", "17", "Test")
+            Lab.Invoke(Form, "updateTotal")
+            Dim Before As Integer = Printed.Count()
+            ' The button is hidden in the form's design; its click prints the quotation.
+            Lab.Invoke(Form, "BtnQuote_Click", Form.BtnQuote, EventArgs.Empty)
+            Dim Page As String = Printed.Since(Before, 1)
+            Assert.Contains("Quotation", Page)
+            Assert.Contains("TSH", Page)
+            Assert.Equal(1L, CLng(Lab.Sql("SELECT count(*) FROM bill")))
+            Lab.Close(Form)
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GlucoseSampleChosenNowIsTheFirstOrderAndTheOtherWaitsForItsTime()
+        Lab.Run(Sub()
+            Lab.Open()
+            Lab.Sql("INSERT INTO testdetails (TestID, `Name`, Section, Rate, TestCode) VALUES (101,'Glucose Fasting','BIOCHEMISTRY',60,'GLUF'),(102,'Glucose PP','BIOCHEMISTRY',60,'GLUPP')")
+            Dim Form = NewPatient()
+            Lab.Invoke(Form, "AddTests", "101", "Test")
+            Lab.Invoke(Form, "AddTests", "102", "Test")
+            Lab.Invoke(Form, "updateTotal")
+            Form.ChkPrint.Checked = False
+            Using Answers As New Dialogs("=1:  Glucose PP")
+                Form.btnSaveBill.PerformClick()
+                Assert.Contains("Glucose Sample", Answers.Seen(0))
+            End Using
+            Assert.Equal("1", Lab.Sql("SELECT OrdCode FROM ordtrack WHERE BillNo=100002 and TCode='102'"))
+            Assert.Equal("4", Lab.Sql("SELECT OrdCode FROM ordtrack WHERE BillNo=100002 and TCode='101'"))
+            Lab.Close(Form)
+        End Sub)
+    End Sub
 End Class

@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Answers the message boxes and input boxes that a job raises, in order, as a user would: a
-''' button's text ("OK", "Yes", "No", "Cancel"), or "=text" typed into an input box and OK. What
-''' each box said is kept in Seen. A box that no test expected is closed and reported.
+''' button's text ("OK", "Yes", "No", "Cancel"), or "=text" typed or chosen in the box's first
+''' text or list box and OK. What each box said is kept in Seen. A box that no test expected is closed and reported.
 ''' </summary>
 Friend Class Dialogs
     Implements IDisposable
@@ -58,7 +58,7 @@ Friend Class Dialogs
 
     Private Shared Sub Press(ByVal Box As Form, ByVal Inside As List(Of Control), ByVal Reply As String)
         If Reply.StartsWith("=") Then
-            Inside.OfType(Of TextBox).First().Text = Reply.Substring(1)
+            Inside.Where(Function(c) TypeOf c Is TextBox Or TypeOf c Is ComboBox).First().Text = Reply.Substring(1)
             Reply = "OK"
         End If
         Dim Target = Inside.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = Reply)

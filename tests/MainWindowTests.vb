@@ -80,4 +80,89 @@ Public Class MainWindowTests
             Assert.Contains("|", torreBex.My.Settings.Branches)
         End Sub)
     End Sub
+    <Fact>
+    Public Sub BackupWritesTheDumpAndItsArchive()
+        Lab.Run(Sub()
+            Lab.Open()
+            Dim Main = Lab.Frm.mdiform
+            Dim Folder As String = Path.Combine(Path.GetTempPath(), "backup" & Now.Ticks) & "/"
+            Using Answers As New Dialogs("=" & Folder, "=" & Folder & "copy/")
+                Main.CreateDataStructureToolStripMenuItem.PerformClick()
+            End Using
+            ' The backup runs mysqldump.exe in the program's folder, which under the test runner is
+            ' the test host's: the stand-in is copied there, as the build puts it beside torreBex.exe.
+            Dim Dumper As String = Path.Combine(Application.StartupPath, "mysqldump.exe")
+            Dim Copied As Boolean = Not File.Exists(Dumper)
+            If Copied Then File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "mysqldump.exe"), Dumper)
+            Dim Here As String = Environment.CurrentDirectory
+            Environment.CurrentDirectory = Application.StartupPath
+            Try
+                Using Answers As New Dialogs("OK")
+                    Main.Backup.PerformClick()
+                    Assert.Contains("Backup Completed", Answers.Seen(0))
+                End Using
+                Dim Dump As String = File.ReadAllText(Folder & Format(Now, "dd-MMM-yy") & "-obratec-Backup.sql")
+                Assert.Contains("CREATE TABLE `bill`", Dump)
+                Using Archive As New IO.Compression.GZipStream(File.OpenRead(Folder & "copy/" & Main.LabCode & "-obratec-Backup.sql.gz"), IO.Compression.CompressionMode.Decompress), Reader As New StreamReader(Archive)
+                    Assert.Equal(Dump, Reader.ReadToEnd())
+                End Using
+            Finally
+                Environment.CurrentDirectory = Here
+                If Copied Then File.Delete(Dumper)
+                torreBex.My.Settings.BackupFolder = ""
+                torreBex.My.Settings.BackupFolder2 = ""
+                torreBex.My.Settings.Save()
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PriceListIsWrittenAsPdf()
+        Lab.Run(Sub()
+            Lab.Open()
+            Catalogue.Seed()
+            Dim Desktop As String = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)
+            Directory.CreateDirectory(Desktop)
+            Dim Pdf As String = Path.Combine(Desktop, "Price-List-" & Format(Now.Date, "dd-MM-yyyy") & ".pdf")
+            File.Delete(Pdf)
+            Using Answers As New Dialogs("Yes", "OK")
+                Lab.Frm.mdiform.EXPORTPRICELISTToolStripMenuItem.PerformClick()
+            End Using
+            Dim Text As String = Printed.Text(Pdf)
+            Assert.Contains("PRICE LIST AS ON", Text)
+            Assert.Contains("Lipid Profile", Text)
+            Assert.Contains("Haemoglobin", Text)
+        End Sub)
+    End Sub
+    <Fact>
+    Public Sub SearchCustomerOpensThePatientAndViewReportOpensTheSample()
+        Lab.Run(Sub()
+            Lab.Open()
+            Catalogue.Seed()
+            Lab.Sql("INSERT INTO customer (CID, `Date`, NAME, AGE, Sex, Phone) VALUES (500001, now(), 'Anil Kumar', '45', 'True', '9876543210'), (500002, now(), 'Sunita Rao', '30', 'False', '9123456789')")
+            Lab.Sql("INSERT INTO bill (BillNo, CID, `Date`, RepDate, Doctor, Amount, `Status`, Agent) VALUES (100002, 500001, now(), now(), 'Dr. Rao', 100, 0, '|')")
+            Lab.Sql("INSERT INTO tests (BillNo, TestID, TestName, Rate, TOrder) VALUES (100002,'1','Haemoglobin',100,0)")
+            Dim Main = Lab.Frm.mdiform
+            Main.TlsCustomer.Text = "91234"
+            Lab.Invoke(Main, "TlsCustomer_KeyUp", Main.TlsCustomer, New KeyEventArgs(Keys.D4))
+            Assert.Equal(1, Main.DataGridView1.Rows.Count)
+            Assert.Equal("Sunita Rao", Main.DataGridView1(1, 0).Value)
+            Main.TlsCustomer.Text = "Anil"
+            Lab.Invoke(Main, "TlsCustomer_KeyUp", Main.TlsCustomer, New KeyEventArgs(Keys.L))
+            Assert.Equal("500001", Main.DataGridView1(0, 0).Value.ToString)
+            Main.DataGridView1.CurrentCell = Main.DataGridView1(0, 0)
+            Lab.Invoke(Main, "DataGridView1_KeyDown", Main.DataGridView1, New KeyEventArgs(Keys.Enter))
+            Assert.False(Main.PnlSearch.Visible)
+            Dim Patient = Lab.Frm.customer1
+            Assert.Equal("Anil Kumar", Patient.CusName.Text)
+            Assert.Equal("9876543210", Patient.CusMob.Text)
+            Lab.Close(Patient)
+            Main.tlsReport.Text = "100002"
+            Lab.Invoke(Main, "tlsReport_KeyUp", Main.tlsReport, New KeyEventArgs(Keys.Enter))
+            Dim Report = Lab.Frm.tech
+            Assert.Equal("100002", Report.TxtSid.Text)
+            Assert.Equal("Haemoglobin", Report.DGW1.Rows(0).Cells(1).Value)
+            Lab.Close(Report)
+        End Sub)
+    End Sub
 End Class

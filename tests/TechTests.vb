@@ -16,6 +16,18 @@ Public Class TechTests
         Form.DGW1.Rows(Row).Cells(2).Value = Value
     End Sub
 
+    ''' <summary>
+    ''' The preview of the normal tests sets what approval reads: no special tests, so approving
+    ''' the normal part approves the whole report (8).
+    ''' </summary>
+    Private Shared Sub Preview(ByVal Form As torreBex.tech)
+        Form.chkNormal.Checked = True
+        Form.PrintPreviewControl1.InvalidatePreview()
+        Dim Page As New Bitmap(830, 1170)
+        Dim Ev As New Drawing.Printing.PrintPageEventArgs(Graphics.FromImage(Page), New Rectangle(0, 0, 830, 1170), New Rectangle(0, 0, 830, 1170), New Drawing.Printing.PageSettings)
+        Lab.Invoke(Form, "PrintDocument1_PrintPage", Form.PrintDocument1, Ev)
+    End Sub
+
     <Fact>
     Public Sub ResultsAreCalculatedColouredSavedAndApproved()
         Lab.Run(Sub()
@@ -35,19 +47,58 @@ Public Class TechTests
             Assert.Equal("250", Lab.Sql("SELECT `Value` FROM tests WHERE BillNo=100002 and TestID='12'"))
             Assert.Equal(2, CInt(Lab.Sql("SELECT `Status` FROM bill WHERE BillNo=100002")))
             Assert.True(CLng(Lab.Sql("SELECT count(*) FROM commands WHERE BillNo='100002' and Command like '%/cpy_uord_new%'")) > 0)
-            ' The preview of the normal tests sets what approval reads: no special tests, so
-            ' approving the normal part approves the whole report (8).
-            Form.chkNormal.Checked = True
-            Form.PrintPreviewControl1.InvalidatePreview()
-            Dim Page As New Bitmap(830, 1170)
-            Dim Ev As New Drawing.Printing.PrintPageEventArgs(Graphics.FromImage(Page), New Rectangle(0, 0, 830, 1170), New Rectangle(0, 0, 830, 1170), New Drawing.Printing.PageSettings)
-            Lab.Invoke(Form, "PrintDocument1_PrintPage", Form.PrintDocument1, Ev)
+            Preview(Form)
             Lab.Frm.mdiform.AbnormalAlert = "yes"
             Using Answers As New Dialogs("Yes")
                 Form.BtnApprove.PerformClick()
                 Assert.Contains(Answers.Seen, Function(s) s.Contains("Total Cholesterol : 250"))
             End Using
             Assert.Equal(8, CInt(Lab.Sql("SELECT `Status` FROM bill WHERE BillNo=100002")))
+            Lab.Close(Form)
+        End Sub)
+    End Sub
+    <Fact>
+    Public Sub ReportIsMailedUploadedOnceTheQueueDrainsAndItsResultsComeBack()
+        Lab.Run(Sub()
+            Dim Form = Sample()
+            Enter(Form, 1, "250")
+            Form.BtnSave.PerformClick()
+            Preview(Form)
+            Form.BtnApprove.PerformClick()
+            Dim Mail As String = Path.Combine(Lab.Root, "run", "labserver", "mail")
+            Dim Mails As Integer = If(Directory.Exists(Mail), Directory.GetFiles(Mail).Length, 0)
+            Using Answers As New Dialogs("=anil@lab.org", "OK")
+                Form.BtnEmail.PerformClick()
+                Assert.Contains("Email Sent Successfully to anil@lab.org", Answers.Seen(1))
+            End Using
+            Dim Sent As String = File.ReadAllText(Directory.GetFiles(Mail).OrderBy(Function(f) File.GetLastWriteTime(f)).Last)
+            Assert.Equal(Mails + 1, Directory.GetFiles(Mail).Length)
+            Assert.Contains("anil@lab.org", Sent)
+            Assert.Contains("Anil Kumar_100002.pdf", Sent)
+            ' The saved results are still queued: the upload waits for them.
+            Using Answers As New Dialogs("OK")
+                Form.BtnUpload.PerformClick()
+                Assert.Contains("Error Uploading", Answers.Seen(0))
+            End Using
+            Dim Main = Lab.Frm.mdiform
+            Lab.Invoke(Main, "WebTimer_Tick", Main.WebTimer, EventArgs.Empty)
+            Dim Until As Date = Now.AddSeconds(20)
+            While CLng(Lab.Sql("SELECT count(*) FROM commands WHERE BillNo='100002'")) > 0 And Now < Until
+                Application.DoEvents()
+                Threading.Thread.Sleep(100)
+            End While
+            Assert.Equal(0L, CLng(Lab.Sql("SELECT count(*) FROM commands WHERE BillNo='100002'")))
+            Using Answers As New Dialogs("Yes")
+                Form.BtnUpload.PerformClick()
+            End Using
+            Assert.Equal(10, CInt(Lab.Sql("SELECT `Status` FROM bill WHERE BillNo=100002")))
+            Assert.True(Directory.GetFiles(Path.Combine(Lab.Root, "run", "labserver", "uploads")).Any(Function(f) File.GetLastWriteTime(f) > Now.AddMinutes(-1)))
+            ' Get Result takes back what the server holds for the bill.
+            Enter(Form, 1, "")
+            Using Answers As New Dialogs("Yes")
+                Form.btnGet.PerformClick()
+            End Using
+            Assert.Equal("250", Form.DGW1.Rows(1).Cells(2).Value)
             Lab.Close(Form)
         End Sub)
     End Sub
