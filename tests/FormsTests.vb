@@ -78,6 +78,75 @@ Public Class FormsTests
             Assert.Contains("Dr. Sunil Menon", Main.AutoDr.Cast(Of String))
         End Sub)
     End Sub
+
+    <Fact>
+    Public Sub SettingsAndLabDetailsSavedAreUsedAtOnce()
+        Lab.Run(Sub()
+            Lab.Open()
+            Dim Main = Lab.Frm.mdiform
+            Main.Settings.PerformClick()
+            Dim Settings = Lab.Frm.FrmSettings
+            Settings.DGW1.Rows.Cast(Of DataGridViewRow).First(Function(r) "" & r.Cells("Item").Value = "Greeting").Cells("Value").Value = "Get well soon"
+            Settings.BtnSave.PerformClick()
+            Lab.Close(Settings)
+            Assert.Equal("Get well soon", Main.Greeting)
+            Main.EditLabinfo.PerformClick()
+            Dim Details = Lab.Frm.FrmLabSettings
+            Dim Fields = CType(Lab.Field(Details, "Fields"), Dictionary(Of String, TextBox))
+            Fields("LabName").Text = "City Diagnostics"
+            Fields("LabAddress").Text = "1 Main Road|Town"
+            Using Answers As New Dialogs("OK")
+                Details.BtnSave.PerformClick()
+            End Using
+            Lab.Close(Details)
+            Assert.Equal("City Diagnostics", Main.LabName)
+            Assert.Equal("1 Main Road|Town", Lab.Sql("SELECT `Value` FROM settings WHERE Item='LabAddress'"))
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub OutSourcingListsAndPrintsTheTestsSentOut()
+        Lab.Run(Sub()
+            Lab.Open()
+            Catalogue.Seed()
+            Lab.Sql("INSERT INTO customer (CID, `Date`, NAME, AGE, Sex) VALUES (500001, now(), 'Anil Kumar', '45', 'True')")
+            Lab.Sql("INSERT INTO bill (BillNo, CID, `Date`, RepDate, Amount, `Status`, Agent) VALUES (100002, 500001, now(), now(), 450, 0, '|'), (100003, 500001, now(), now(), 350, -1, '|')")
+            Lab.Sql("INSERT INTO tests (BillNo, TestID, TestName, Rate, TOrder) VALUES (100002,'17','TSH',350,0),(100002,'1','Haemoglobin',100,1),(100003,'17','TSH',350,0)")
+            Lab.Frm.mdiform.OutSourcingToolStripMenuItem.PerformClick()
+            Dim Form = Lab.Frm.FrmOutStt
+            Form.BtnView.PerformClick()
+            ' Only the outside lab's test of the bill that stands; the cancelled bill is left out.
+            Assert.Equal(1, Form.DataGridView1.Rows.Count)
+            Assert.Equal("THYROCARE", Form.DataGridView1.Rows(0).Cells(4).Value)
+            Dim Before As Integer = Printed.Count()
+            Form.BtnPrint.PerformClick()
+            Assert.Contains("Anil Kumar", Printed.Since(Before, 1))
+            Lab.Close(Form)
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PatientReviewListsEarlierBillsAndOpensOne()
+        Lab.Run(Sub()
+            Lab.Open()
+            Catalogue.Seed()
+            Lab.Sql("INSERT INTO customer (CID, `Date`, NAME, AGE, Sex) VALUES (500001, now(), 'Anil Kumar', '45', 'True')")
+            Lab.Sql("INSERT INTO bill (BillNo, CID, `Date`, RepDate, Amount, `Status`, Agent) VALUES (100002, 500001, now() - interval 30 day, now() - interval 30 day, 100, 8, '|'), (100003, 500001, now(), now(), 100, 0, '|')")
+            Lab.Sql("INSERT INTO tests (BillNo, TestID, TestName, Rate, TOrder, `Value`) VALUES (100002,'1','Haemoglobin',100,0,'11.2'),(100003,'1','Haemoglobin',100,0,'')")
+            Dim Report = Lab.Frm.tech
+            Report.Show()
+            Report.TxtSid.Text = "100003"
+            Report.btnHistory.PerformClick()
+            Dim Review = Lab.Frm.frmHistory
+            Dim Earlier = Review.DGW1.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells(0).Value.ToString = "100002")
+            Assert.Equal("11.2", Earlier.Cells(3).Value)
+            Lab.Invoke(Review, "DGW1_CellDoubleClick", Review.DGW1, New DataGridViewCellEventArgs(0, Earlier.Index))
+            Assert.Equal("100002", Report.TxtSid.Text)
+            Assert.Equal("11.2", Report.DGW1.Rows(0).Cells(2).Value)
+            Lab.Close(Review)
+            Lab.Close(Report)
+        End Sub)
+    End Sub
 End Class
 
 Public Class CatalogueTests

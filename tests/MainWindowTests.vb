@@ -74,6 +74,19 @@ Public Class MainWindowTests
                 Main.CollectionPictureToolStripMenuItem.PerformClick()
             End Using
             Assert.True(CLng(Lab.Sql("SELECT count(*) FROM advtimages WHERE Image IS NOT NULL")) >= 1)
+            ' The Collection window shows them (it is modal: it is looked at and closed from a timer).
+            Dim Pictures As Integer = 0
+            Dim Look As New Timer With {.Interval = 200}
+            AddHandler Look.Tick, Sub()
+                                      If Not Lab.Frm.frmCollection.Visible Then Return
+                                      Look.Stop()
+                                      Pictures = Lab.Frm.frmCollection.PnlImages.Controls.Count
+                                      Lab.Frm.frmCollection.Close()
+                                  End Sub
+            Look.Start()
+            Main.tlsCollection.Visible = True
+            Main.tlsCollection.PerformClick()
+            Assert.True(Pictures >= 1)
             Using Answers As New Dialogs("OK")
                 Main.UPDATEBRANCHESToolStripMenuItem.PerformClick()
             End Using

@@ -81,6 +81,9 @@ Public Class TechTests
                 Assert.Contains("Error Uploading", Answers.Seen(0))
             End Using
             Dim Main = Lab.Frm.mdiform
+            Main.PendingUploads.PerformClick()
+            Assert.Contains(Lab.Frm.frmStatus.DGW1.Rows.Cast(Of DataGridViewRow), Function(r) r.Cells("BillNo").Value.ToString = "100002")
+            Lab.Close(Lab.Frm.frmStatus)
             Lab.Invoke(Main, "WebTimer_Tick", Main.WebTimer, EventArgs.Empty)
             Dim Until As Date = Now.AddSeconds(20)
             While CLng(Lab.Sql("SELECT count(*) FROM commands WHERE BillNo='100002'")) > 0 And Now < Until
