@@ -569,7 +569,8 @@ Public Class OtherLab
                 ' LoadDataToDataGridView reads rows on cn while GetTestName runs its lookup on
                 ' cn1. MySQL allows only one open reader per connection, so the name lookup needs
                 ' the second connection.
-                Dim row() As String = {(DGW1.Rows.Count + 1), reader("TestCode").ToString, GetTestName(reader("TestCode").ToString), reader("BillNo").ToString, reader("Patient").ToString, reader("VNO").ToString}
+                ' One value for each of the grid's five columns (Mono's grid refuses a value beyond them).
+                Dim row() As String = {(DGW1.Rows.Count + 1), reader("TestCode").ToString, GetTestName(reader("TestCode").ToString), reader("BillNo").ToString, reader("Patient").ToString}
                 ' Populate DataGridView with data from the reader
                 cboLabs.Text = mdiform.BranchCode(reader("LabCode").ToString.PadLeft(4, "0"))
                 ' Assigning a value that differs from the picker's current one raises

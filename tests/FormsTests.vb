@@ -147,6 +147,89 @@ Public Class FormsTests
             Lab.Close(Report)
         End Sub)
     End Sub
+
+    <Fact>
+    Public Sub DiasureListsTheDaysSamplesPrintsTheChartAndEveryBillsLabel()
+        Lab.Run(Sub()
+            Lab.Open()
+            Lab.Sql("INSERT INTO testdetails (TestID, `Name`, Section, Rate, Category) VALUES (31,'Haemoglobin','HAEMATOLOGY',100,1),(32,'Total WBC Count','HAEMATOLOGY',100,1),(33,'Platelet Count','HAEMATOLOGY',100,1),(34,'ESR','HAEMATOLOGY',100,1),(35,'Urine Routine','URINE',100,2)")
+            ' Six bills of four blood tests each: the chart runs over two pages.
+            For Bill As Integer = 100002 To 100007
+                Lab.Sql("INSERT INTO customer (CID, `Date`, NAME, AGE, Month, Sex) VALUES (@C, now(), @N, '40', '', 'True')", "@C", Bill + 400000, "@N", "Patient " & Bill)
+                Lab.Sql("INSERT INTO bill (BillNo, CID, `Date`, RepDate, Amount, `Status`, Agent) VALUES (@B, @C, now(), now(), 400, 0, '|')", "@B", Bill, "@C", Bill + 400000)
+                Lab.Sql("INSERT INTO tests (BillNo, TestID, TestName, Rate, TOrder) VALUES (@B,'31','Haemoglobin',100,0),(@B,'32','Total WBC Count',100,1),(@B,'33','Platelet Count',100,2),(@B,'34','ESR',100,3),(@B,'35','Urine Routine',100,4)", "@B", Bill)
+            Next
+            Lab.Frm.mdiform.BarcodesToolStripMenuItem.PerformClick()
+            Dim Form = Lab.Frm.FrmDia
+            Form.CAT1.Checked = True
+            Form.BtnView.PerformClick()
+            ' A caption row, then a header and four tests for each bill; the urine test is in the other list.
+            Assert.Equal(31, Form.DataGridView1.Rows.Count)
+            Assert.DoesNotContain(Form.DataGridView1.Rows.Cast(Of DataGridViewRow), Function(r) "" & r.Cells(2).Value = "Urine Routine")
+            Dim Before As Integer = Printed.Count()
+            Form.BtnPrint.PerformClick()
+            Dim Chart As String = Printed.Since(Before, 1)
+            Assert.Contains("6- ESR", Chart.Replace(vbLf, " "))
+            Assert.Contains("PATIENT 100007", Chart.ToUpper)
+            Before = Printed.Count()
+            Using Answers As New Dialogs("Yes")
+                Form.CmdAllBarcodes.PerformClick()
+            End Using
+            Printed.Since(Before, 6)
+            Assert.Equal(Before + 6, Printed.Count())
+            Lab.Close(Form)
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub OtherLabVoucherIsSavedSentListedReopenedAndPrinted()
+        Lab.Run(Sub()
+            Lab.Open()
+            Catalogue.Seed()
+            Lab.Sql("INSERT INTO customer (CID, `Date`, NAME, AGE, Month, Sex) VALUES (500001, now(), 'Anil Kumar', '45', '', 'True')")
+            Lab.Sql("INSERT INTO bill (BillNo, CID, `Date`, RepDate, Amount, `Status`, Agent) VALUES (100002, 500001, now(), now(), 450, 0, '|')")
+            Lab.Sql("INSERT INTO tests (BillNo, TestID, TestName, Rate, TOrder) VALUES (100002,'17','TSH',350,0),(100002,'1','Haemoglobin',100,1)")
+            Dim Main = Lab.Frm.mdiform
+            Using Answers As New Dialogs("OK")
+                Main.UPDATEBRANCHESToolStripMenuItem.PerformClick()
+            End Using
+            Lab.Invoke(Main, "LOAD_BRANCHES")
+            Main.OtherLABToolStripMenuItem.PerformClick()
+            Dim Form = Lab.Frm.OtherLab
+            Form.cboLabs.Text = "CITY BRANCH"
+            Assert.Equal("5678", Form.lblBranchCode.Text)
+            Dim Pick = Sub(Test As String)
+                           Form.txtBillNo.Text = "100002"
+                           Lab.Invoke(Form, "TxtItem_KeyUp", Form.txtBillNo, New KeyEventArgs(Keys.D2))
+                           Form.DgwTests.CurrentCell = Form.DgwTests.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells(1).Value = Test).Cells(0)
+                           Lab.Invoke(Form, "DgwTests_KeyDown", Form.DgwTests, New KeyEventArgs(Keys.Enter))
+                       End Sub
+            Pick("TSH")
+            Assert.Equal(1, Form.DGW1.Rows.Count)
+            Using Answers As New Dialogs("OK")
+                Form.BtnSave.PerformClick()
+            End Using
+            Assert.Equal("100001", Form.lblIDNo.Text)
+            Assert.Equal(1L, CLng(Lab.Sql("SELECT count(*) FROM otherlabtests WHERE VNO=100001 and BillNo=100002 and TestCode='17' and LabCode=5678")))
+            Assert.Contains("100002" & ChrW(166) & "17", File.ReadAllText(Path.Combine(Lab.Root, "run", "labserver", "labtests.txt")))
+            ' The same sample's test cannot go to the same lab twice.
+            Form.btnClear.PerformClick()
+            Form.cboLabs.Text = "CITY BRANCH"
+            Using Answers As New Dialogs("OK")
+                Pick("TSH")
+                Assert.Contains("Already Send to CITY BRANCH", Answers.Seen(0))
+            End Using
+            Assert.Equal(0, Form.DGW1.Rows.Count)
+            ' The day's list reopens the voucher, which prints.
+            Form.DgwList.CurrentCell = Form.DgwList(0, 0)
+            Lab.Invoke(Form, "DgwList_CellDoubleClick", Form.DgwList, New DataGridViewCellEventArgs(0, 0))
+            Assert.Equal("TSH", Form.DGW1.Rows(0).Cells(2).Value)
+            Dim Before As Integer = Printed.Count()
+            Form.btnPrint.PerformClick()
+            Assert.Contains("Anil Kumar", Printed.Since(Before, 1))
+            Lab.Close(Form)
+        End Sub)
+    End Sub
 End Class
 
 Public Class CatalogueTests
