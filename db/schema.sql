@@ -237,7 +237,7 @@ CREATE TABLE testdetails (
   Field1 VARCHAR(100) NOT NULL DEFAULT '',
   Field2 VARCHAR(100) NOT NULL DEFAULT '',
   Field3 VARCHAR(100) NOT NULL DEFAULT '',
-  UDate DATE
+  UDate DATE NOT NULL DEFAULT (curdate())
 );
 
 CREATE TABLE testgroup (

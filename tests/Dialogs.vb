@@ -1,7 +1,8 @@
 ''' <summary>
 ''' Answers the message boxes and input boxes that a job raises, in order, as a user would: a
 ''' button's text ("OK", "Yes", "No", "Cancel"), or "=text" typed or chosen in the box's first
-''' text or list box and OK. What each box said is kept in Seen. A box that no test expected is closed and reported.
+''' text or list box and accepted. What each box said is kept in Seen. A box that no test
+''' expected is closed and reported.
 ''' </summary>
 Friend Class Dialogs
     Implements IDisposable
@@ -58,8 +59,10 @@ Friend Class Dialogs
 
     Private Shared Sub Press(ByVal Box As Form, ByVal Inside As List(Of Control), ByVal Reply As String)
         If Reply.StartsWith("=") Then
-            Inside.Where(Function(c) TypeOf c Is TextBox Or TypeOf c Is ComboBox).First().Text = Reply.Substring(1)
-            Reply = "OK"
+            ' A text box, else a box that takes typing (a file dialog's name), else a list.
+            Dim Typed = Inside.Where(Function(c) TypeOf c Is TextBox OrElse (TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle <> ComboBoxStyle.DropDownList))
+            Typed.Concat(Inside.OfType(Of ComboBox)).First().Text = Reply.Substring(1)
+            Reply = If(Box.AcceptButton Is Nothing, "OK", CType(Box.AcceptButton, Button).Text.Replace("&", ""))
         End If
         Dim Target = Inside.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = Reply)
         If Target Is Nothing Then Target = Inside.OfType(Of Button).First()

@@ -230,6 +230,117 @@ Public Class FormsTests
             Lab.Close(Form)
         End Sub)
     End Sub
+
+    <Fact>
+    Public Sub TestAddedAndEditedInEditTestsIsBilled()
+        Lab.Run(Sub()
+            Lab.Open()
+            Catalogue.Seed()
+            Lab.Frm.mdiform.TestEdit.PerformClick()
+            Dim Form = Lab.Frm.FrmTestEdit
+            Using Answers As New Dialogs("=Ferritin", "OK")
+                Form.BtnAdd.PerformClick()
+                Assert.Contains("Test Added Successfully", Answers.Seen(1))
+            End Using
+            Dim Row = Form.DGW1.Rows.Cast(Of DataGridViewRow).First(Function(r) "" & r.Cells("Name").Value = "Ferritin")
+            Row.Cells("Section").Value = "BIOCHEMISTRY"
+            Row.Cells("Rate").Value = 450
+            Row.Cells("TestCode").Value = "FER"
+            ' The row is left for another, which keeps its edits, before Save.
+            Form.DGW1.CurrentCell = Form.DGW1.Rows(If(Row.Index = 0, 1, 0)).Cells(1)
+            Using Answers As New Dialogs("OK")
+                Form.BtnSave.PerformClick()
+            End Using
+            Lab.Close(Form)
+            Assert.Equal(450D, CDec(Lab.Sql("SELECT Rate FROM testdetails WHERE `Name`='Ferritin'")))
+            Dim Id As String = Lab.Sql("SELECT TestID FROM testdetails WHERE `Name`='Ferritin'").ToString
+            Dim Bill = Lab.Frm.customer1
+            Bill.Show()
+            Lab.Invoke(Bill, "SearchTestsNGroups", "Ferr")
+            Assert.Equal(Id, Bill.DgwTests.Rows(0).Cells(0).Value.ToString)
+            Lab.Invoke(Bill, "AddTests", Id, "Test")
+            Lab.Invoke(Bill, "updateTotal")
+            Assert.Equal("450.00", Bill.TxtTotal.Text)
+            Lab.Close(Bill)
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub OutsourcingLabSignatureAndLockedTestAreKept()
+        Lab.Run(Sub()
+            Lab.Open()
+            Catalogue.Seed()
+            Dim Main = Lab.Frm.mdiform
+            Main.TlsOutLabs.PerformClick()
+            Dim Labs = Lab.Frm.frmOutLabs
+            Using Answers As New Dialogs("=Metro Reference Lab", "OK")
+                Labs.BtnAdd.PerformClick()
+            End Using
+            Assert.Contains(Labs.DGW1.Rows.Cast(Of DataGridViewRow), Function(r) "" & r.Cells(1).Value = "Metro Reference Lab")
+            Lab.Close(Labs)
+            ' A signatory with the picture of the signature.
+            Dim Picture As String = Path.Combine(Path.GetTempPath(), "signature.jpg")
+            Using Image As New Bitmap(120, 40)
+                Image.Save(Picture, Imaging.ImageFormat.Jpeg)
+            End Using
+            Main.tlsSigns.PerformClick()
+            Dim Signs = Lab.Frm.frmSigns
+            Using Answers As New Dialogs("=Dr. Asha Pillai", "=1", "=MD Pathology", "=Reg. 1234", "OK")
+                Signs.Button1.PerformClick()
+            End Using
+            Dim Row = Signs.DGW1.Rows.Cast(Of DataGridViewRow).First(Function(r) "" & r.Cells("Name").Value = "Dr. Asha Pillai")
+            Signs.DGW1.CurrentCell = Row.Cells(1)
+            Using Answers As New Dialogs("=" & Picture, "OK")
+                Signs.BntUpload.PerformClick()
+                Assert.Contains("Uploaded Successfully", Answers.Seen(1))
+            End Using
+            Lab.Close(Signs)
+            Assert.Equal(1L, CLng(Lab.Sql("SELECT count(*) FROM sign WHERE `Name`='Dr. Asha Pillai' and Line1='MD Pathology' and Signature IS NOT NULL")))
+            ' Total Cholesterol is locked: the download leaves its local name, and updates Haemoglobin
+            ' (T1), whose code begins the locked one's.
+            Lab.Sql("UPDATE testdetails SET `Name`=concat(`Name`, ' (local)') WHERE TestID IN (1, 12)")
+            Main.tlsLocks.PerformClick()
+            Dim Locks = Lab.Frm.frmTestLocks
+            Locks.BtnAdd.PerformClick()
+            Locks.TxtTests.Text = "CHOL"
+            Lab.Invoke(Locks, "TxtTests_KeyUp", Locks.TxtTests, New KeyEventArgs(Keys.L))
+            Locks.DgwTests.CurrentCell = Locks.DgwTests.Rows.Cast(Of DataGridViewRow).First(Function(r) "" & r.Cells(4).Value = "TEST").Cells(1)
+            Locks.BtnAddTest.PerformClick()
+            Assert.Equal("T12", Lab.Sql("SELECT TestCode FROM locks"))
+            Lab.Close(Locks)
+            Using Answers As New Dialogs("Yes", "OK", "OK", "OK", "OK", "OK")
+                Main.TestsToolStripMenuItem.PerformClick()
+            End Using
+            Assert.Equal("Total Cholesterol (local)", Lab.Sql("SELECT `Name` FROM testdetails WHERE TestID=12"))
+            Assert.Equal("Haemoglobin", Lab.Sql("SELECT `Name` FROM testdetails WHERE TestID=1"))
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PrinterSettingsListTheQueuesAndKeepTheChoice()
+        Lab.Run(Sub()
+            Lab.Open()
+            Dim Main = Lab.Frm.mdiform
+            Main.Printer_Settings.PerformClick()
+            Dim Form = Lab.Frm.FrmPrinterSetting
+            Assert.Contains("ReportPrinter", Form.cboBarcode.Items.Cast(Of String))
+            Form.cboBarcode.Text = "ReportPrinter"
+            Try
+                Using Answers As New Dialogs("OK")
+                    Form.BtnSave.PerformClick()
+                End Using
+                Lab.Close(Form)
+                torreBex.My.Settings.Reload()
+                Assert.Equal("ReportPrinter", torreBex.My.Settings.BarcodePrinter)
+                Main.Printer_Settings.PerformClick()
+                Assert.Equal("ReportPrinter", Lab.Frm.FrmPrinterSetting.cboBarcode.Text)
+                Lab.Close(Lab.Frm.FrmPrinterSetting)
+            Finally
+                torreBex.My.Settings.BarcodePrinter = "BarcodePrinter"
+                torreBex.My.Settings.Save()
+            End Try
+        End Sub)
+    End Sub
 End Class
 
 Public Class CatalogueTests
