@@ -107,4 +107,22 @@ Public Class Customer1Tests
             Lab.Close(Form)
         End Sub)
     End Sub
+    <Fact>
+    Public Sub PhotoTakenIsStoredWithThePatient()
+        Lab.Run(Sub()
+            Lab.Open()
+            Dim Form = NewPatient()
+            Using Answers As New Dialogs("Take Photo")
+                Form.btnPhoto.PerformClick()
+                Assert.StartsWith("TakePicture", Answers.Seen(0))
+            End Using
+            Assert.Equal("ImageSaved", Form.CusPhoto.Tag)
+            Form.BtnSave.PerformClick()
+            Dim Photo = CType(Lab.Sql("SELECT Photo FROM customer WHERE NAME='Anil Kumar'"), Byte())
+            Using Picture = Image.FromStream(New MemoryStream(Photo))
+                Assert.Equal(Form.CusPhoto.ClientSize, Picture.Size)
+            End Using
+            Lab.Close(Form)
+        End Sub)
+    End Sub
 End Class

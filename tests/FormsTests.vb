@@ -341,6 +341,28 @@ Public Class FormsTests
             End Try
         End Sub)
     End Sub
+
+    <Fact>
+    Public Sub DueReminderPopsUpAndALaterOneWaits()
+        Lab.Run(Sub()
+            Lab.Open()
+            Dim Main = Lab.Frm.mdiform
+            Lab.Sql("INSERT INTO reminders (DueDate, Reminder) VALUES (now() + interval 3 day, 'Renew the analyser contract'), (now() + interval 1 hour, 'Calibrate the analyser')")
+            Using Answers As New Dialogs("SNOOZE !!!")
+                Lab.Invoke(Main, "SnoozeTimer_Tick", Main.SnoozeTimer, EventArgs.Empty)
+                Assert.StartsWith("REMINDER", Answers.Seen(0))
+            End Using
+            Dim Due = Lab.Frm.DlgReminder.DGW2
+            Assert.Equal(1, Due.Rows.Count)
+            Assert.Equal("Calibrate the analyser", Due.Rows(0).Cells(1).Value)
+            Assert.True(Main.SnoozeTimer.Enabled)
+            ' Once it is done, nothing is due within twelve hours: no window, and the timer runs on.
+            Lab.Sql("UPDATE reminders SET `Status`='Done' WHERE Reminder='Calibrate the analyser'")
+            Lab.Invoke(Main, "SnoozeTimer_Tick", Main.SnoozeTimer, EventArgs.Empty)
+            Assert.True(Main.SnoozeTimer.Enabled)
+            Main.SnoozeTimer.Enabled = False
+        End Sub)
+    End Sub
 End Class
 
 Public Class CatalogueTests

@@ -105,4 +105,22 @@ Public Class TechTests
             Lab.Close(Form)
         End Sub)
     End Sub
+    <Fact>
+    Public Sub ReportReadySmsReachesTheGateway()
+        Lab.Run(Sub()
+            Dim Form = Sample()
+            Dim Log As String = Path.Combine(Lab.Root, "run", "labserver", "sms.log")
+            Dim Before As Integer = If(File.Exists(Log), File.ReadAllLines(Log).Length, 0)
+            ' SMS is on the preview.
+            Form.btnPrint.PerformClick()
+            Using Answers As New Dialogs("=9123456789")
+                Form.BtnSms.PerformClick()
+            End Using
+            Dim Sent = File.ReadAllLines(Log).Skip(Before).ToList
+            Assert.Single(Sent)
+            Assert.Contains("9123456789" & vbTab & "Dear Anil Kumar, Your Test Report is ready", Sent(0))
+            Lab.Close(Lab.Frm.SMSStatus)
+            Lab.Close(Form)
+        End Sub)
+    End Sub
 End Class
