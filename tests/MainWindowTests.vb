@@ -34,8 +34,21 @@ Public Class MainWindowTests
             Lab.Sql("INSERT INTO customer (CID, `Date`, NAME, AGE, Sex) VALUES (500001, now(), 'Anil Kumar', '45', 'True')")
             Lab.Sql("INSERT INTO bill (BillNo, CID, `Date`, RepDate, Doctor, Amount, `Status`, Agent) VALUES (100002, 500001, now(), now(), 'Dr. Rao', 350, 0, '|')")
             Lab.Sql("INSERT INTO tests (BillNo, TestID, TestName, Rate, TOrder) VALUES (100002,'G1','CBC',350,0),(100002,'1','Haemoglobin',0,1)")
-            ' One result message as the analyser sends it: the sample is "1", the lab's four, the bill.
-            Lab.Frm.mdiform.SaveCBCMessage("MSH|^~\&|BC|Lab" & vbCr & "OBR|1||11234100002|" & vbCr & "OBX|1|NM|718-7^HGB^LN||13.5|g/dL" & vbCr & "OBX|2|NM|6690-2^WBC^LN||7200|cells")
+            ' The main window listens on the serial line; the analyser stand-in sends one result
+            ' message for the sample "1", the lab's four, the bill.
+            Dim Main = Lab.Frm.mdiform
+            Main.CBCLISTENToolStripMenuItem.PerformClick()
+            Assert.True(Main.CBCLISTENToolStripMenuItem.Checked, Main.CBCStat.Text)
+            Try
+                Process.Start(New ProcessStartInfo(Path.Combine(Lab.Root, "scripts", "analyser"), "11234100002 13.5") With {.UseShellExecute = False}).WaitForExit()
+                Dim Until As Date = Now.AddSeconds(10)
+                While Not Main.CBCStat.Text.Contains("Received") And Now < Until
+                    Application.DoEvents()
+                    Threading.Thread.Sleep(100)
+                End While
+            Finally
+                Main.CBCLISTENToolStripMenuItem.PerformClick()
+            End Try
             Assert.Equal("13.5", Lab.Sql("SELECT t.`Value` FROM sysmex.tests t JOIN sysmex.sample s ON s.id=t.Sid WHERE s.sid='100002' and t.TestCode='HGB '"))
             Dim Tech = Lab.Frm.tech
             Tech.Show()
