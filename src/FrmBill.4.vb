@@ -143,7 +143,7 @@ Partial Public Class FrmBill
                             ' Contains is a substring test, so a code that already appears inside
                             ' a listed code is not added again.
                             If Not BioTestList.Contains(Ordcode.Split(",")(0).ToUpper) Then
-                                If Ordcode.Split(",")(0) = "633" Then
+                                If item.Split("^")(0) = "633" Then
                                     BioTestList = BioTestList & "|" & Ordcode.Split(",")(0).ToUpper
                                     OtherTestList1 = OtherTestList1 & "|" & item
                                 Else
@@ -151,14 +151,14 @@ Partial Public Class FrmBill
                                     BioTestList1 = BioTestList1 & "|" & item
                                 End If
                             Else
-                                If Ordcode.Split(",")(0) = "633" Then
+                                If item.Split("^")(0) = "633" Then
                                     OtherTestList1 = OtherTestList1 & "|" & item
                                 Else
                                     BioTestList1 = BioTestList1 & "|" & item
                                 End If
                             End If
                         Else
-                            If Ordcode.Split(",")(0) = "633" Then
+                            If item.Split("^")(0) = "633" Then
                                 BioTestList = Ordcode.Split(",")(0).ToUpper
                                 OtherTestList1 = item
                             Else

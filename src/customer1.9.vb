@@ -107,17 +107,17 @@ Partial Public Class customer1
                             If BioPrint.Contains(SingleTest.Split(New Char() {","c})(0).ToUpper) = False Then
                                 ' Covid goes to its own order (type 9) but still shares the
                                 ' biochemistry label.
-                                If SingleTest.Split(New Char() {","c})(0) = "633" Then 'For Covid Test
+                                If test.Split(New Char() {"^"c})(0) = "633" Then 'For Covid Test
                                     BioPrint = BioPrint + "|" + SingleTest.Split(New Char() {","c})(0).ToUpper : CovidPrint = CovidPrint + "|" + test
                                 Else : BioPrint = BioPrint + "|" + SingleTest.Split(New Char() {","c})(0).ToUpper : DPrint = DPrint + "|" + test
                                 End If
                             Else
-                                If SingleTest.Split(New Char() {","c})(0) = "633" Then : CovidPrint = CovidPrint + "|" + test
+                                If test.Split(New Char() {"^"c})(0) = "633" Then : CovidPrint = CovidPrint + "|" + test
                                 Else : DPrint = DPrint + "|" + test
                                 End If
                             End If
                         Else
-                            If SingleTest.Split(New Char() {","c})(0) = "633" Then : BioPrint = SingleTest.Split(New Char() {","c})(0).ToUpper : CovidPrint = test
+                            If test.Split(New Char() {"^"c})(0) = "633" Then : BioPrint = SingleTest.Split(New Char() {","c})(0).ToUpper : CovidPrint = test
                             Else : BioPrint = SingleTest.Split(New Char() {","c})(0).ToUpper : DPrint = test
                             End If
                         End If

@@ -48,10 +48,10 @@ Public Class Customer1Tests
                 End Sub)
     End Sub
     <Fact>
-    Public Sub PatientFoundByNameIsLoadedWithTheirBills()
+    Public Sub PatientFoundByNamePhoneOrIpNumberIsLoadedWithTheirBills()
         Lab.Run(Sub()
             Lab.Open()
-            Lab.Sql("INSERT INTO customer (CID, `Date`, NAME, AGE, Month, Sex, Phone, Email, Location) VALUES (500001, now(), 'Anil Kumar', '45', '', 'True', '9876543210', '', 'Town'), (500002, now(), 'Sunita Rao', '30', '', 'False', '9123456789', '', 'Town')")
+            Lab.Sql("INSERT INTO customer (CID, `Date`, NAME, AGE, Month, Sex, Phone, Email, Location, Whatsapp) VALUES (500001, now(), 'Anil Kumar', '45', '', 'True', '9876543210', '', 'Town', 'OP77'), (500002, now(), 'Sunita Rao', '30', '', 'False', '9123456789', '', 'Town', '')")
             Lab.Sql("INSERT INTO bill (BillNo, CID, `Date`, RepDate, Doctor, Amount, `Status`, Agent) VALUES (100002, 500001, now(), now(), 'Dr. Rao', 100, 0, '|')")
             Dim Form = Lab.Frm.customer1
             Form.Show()
@@ -65,6 +65,22 @@ Public Class Customer1Tests
             Assert.Equal("500001", Form.CusID.Text)
             Assert.Equal("9876543210", Form.CusMob.Text)
             Assert.Equal("100002", Form.GrdHistory(0, 0).Value.ToString)
+            Lab.Close(Form)
+            ' A new patient's phone, as it is typed, offers the patient with that number.
+            Form = Lab.Frm.customer1
+            Form.Show()
+            Form.Activate()
+            Form.CusMob.Focus()
+            Form.CusMob.Text = "91234"
+            Assert.Equal(1, Form.DataGridView1.Rows.Count)
+            Assert.Equal("500002", Form.DataGridView1(0, 0).Value)
+            Lab.Close(Form)
+            ' The IP/OP number finds the patient it was given to.
+            Form = Lab.Frm.customer1
+            Form.Show()
+            Form.txtIP.Text = "OP77"
+            Lab.Invoke(Form, "txtIP_KeyDown", Form.txtIP, New KeyEventArgs(Keys.Enter))
+            Assert.Equal("500001", Form.CusID.Text)
             Lab.Close(Form)
         End Sub)
     End Sub
@@ -122,6 +138,63 @@ Public Class Customer1Tests
             Using Picture = Image.FromStream(New MemoryStream(Photo))
                 Assert.Equal(Form.CusPhoto.ClientSize, Picture.Size)
             End Using
+            Lab.Close(Form)
+        End Sub)
+    End Sub
+    <Fact>
+    Public Sub OrdersAndLabelsFollowTheTestsSections()
+        Lab.Run(Sub()
+            Lab.Open()
+            Catalogue.Seed()
+            Lab.Sql("INSERT INTO testdetails (TestID, `Name`, Section, Rate, TestCode) VALUES (633,'SARS-CoV-2 Antigen','BIOCHEMISTRY',500,'COV')")
+            Lab.Frm.mdiform.BarcodePrinting = "yes"
+            Dim Form = NewPatient()
+            Lab.Invoke(Form, "AddTests", "633", "Test")
+            Lab.Invoke(Form, "AddTests", "12", "Test")
+            Lab.Invoke(Form, "AddTests", "1", "Test")
+            Lab.Invoke(Form, "updateTotal")
+            Form.ChkPrint.Checked = False
+            Dim Before As Integer = Printed.Count()
+            Form.btnSaveBill.PerformClick()
+            ' Test 633 has its own order (9); cholesterol the biochemistry one (3); haemoglobin the blood one (1).
+            Dim Orders = Function(Type As String) Lab.Sql("SELECT group_concat(Command) FROM commands WHERE Command like @C", "@C", "%/Add_tst%data=" & Type & "1234100002%").ToString
+            Assert.Contains("633^", Orders("9"))
+            Assert.DoesNotContain("633^", Orders("3"))
+            Assert.Contains("12^", Orders("3"))
+            Assert.Contains("1^", Orders("1"))
+            ' One label for the biochemistry sample (both its tests) and one for the blood sample.
+            Dim Labels As String = Printed.Since(Before, 1)
+            Assert.Equal(2, Labels.Split({"Anil Kumar"}, StringSplitOptions.None).Length - 1)
+            Lab.Close(Form)
+        End Sub)
+    End Sub
+    <Fact>
+    Public Sub BillIsRefusedWithoutDoctorOrTestsOrWithDiscountOverTheTotal()
+        Lab.Run(Sub()
+            Lab.Open()
+            Catalogue.Seed()
+            Dim Form = NewPatient()
+            Form.cbodr.Text = ""
+            Lab.Invoke(Form, "AddTests", "1", "Test")
+            Lab.Invoke(Form, "updateTotal")
+            Using Answers As New Dialogs("OK")
+                Form.btnSaveBill.PerformClick()
+                Assert.Contains("Referred Doctor", Answers.Seen(0))
+            End Using
+            Form.cbodr.Text = "Dr. Rao"
+            Form.TxtDiscount.Text = "150"
+            Using Answers As New Dialogs("OK")
+                Form.btnSaveBill.PerformClick()
+                Assert.Contains("Minus Balance", Answers.Seen(0))
+            End Using
+            Form.TxtDiscount.Text = "0"
+            Form.DGW1.Rows.Clear()
+            Lab.Invoke(Form, "updateTotal")
+            Using Answers As New Dialogs("OK")
+                Form.btnSaveBill.PerformClick()
+                Assert.Contains("No Tests Selected", Answers.Seen(0))
+            End Using
+            Assert.Equal(1L, CLng(Lab.Sql("SELECT count(*) FROM bill")))
             Lab.Close(Form)
         End Sub)
     End Sub
