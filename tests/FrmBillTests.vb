@@ -50,7 +50,7 @@ Public Class FrmBillTests
     End Sub
 
     <Fact>
-    Public Sub CancelledBillIsLeftOutOfTheDayList()
+    Public Sub CancelledBillIsLeftOutOfTheDayListAndListedAsCancelled()
         Lab.Run(Sub()
             SavedBill()
             Dim Form = Open("100002")
@@ -62,6 +62,14 @@ Public Class FrmBillTests
             Lab.Frm.mdiform.PopulateTree()
             Assert.Equal(0, Lab.Frm.mdiform.DGW1.Rows.Count)
             Lab.Close(Form)
+            ' Daily Collection lists it among the cancelled bills.
+            Lab.Frm.mdiform.dailycollection.PerformClick()
+            Dim Statements = Lab.Frm.FrmStatements
+            Statements.chkDetailed.Checked = True
+            Statements.cboType.Text = "CANCELLED BILLS"
+            Statements.BtnView.PerformClick()
+            Assert.Contains(Statements.DataGridView1.Rows.Cast(Of DataGridViewRow), Function(r) "" & r.Cells(1).Value = "100002")
+            Lab.Close(Statements)
                 End Sub)
     End Sub
 
@@ -77,5 +85,34 @@ Public Class FrmBillTests
             Assert.Equal("Anil Kumar", Form.LblName.Text)
             Lab.Close(Form)
                 End Sub)
+    End Sub
+    <Fact>
+    Public Sub BillTestRequestAndLabelsPrintAndReportOpens()
+        Lab.Run(Sub()
+            SavedBill()
+            Lab.Frm.mdiform.BarcodePrinting = "yes"
+            Dim Form = Open("100002")
+            Dim Before As Integer = Printed.Count()
+            Form.btnPrint.PerformClick()
+            Assert.Contains("DL100002", Printed.Since(Before, 1))
+            Before = Printed.Count()
+            Form.btnTR.PerformClick()
+            Dim Request As String = Printed.Since(Before, 1)
+            Assert.Contains("TEST REQUEST", Request)
+            Assert.Contains("Triglycerides", Request)
+            ' A label for the blood sample and one for the biochemistry sample.
+            Before = Printed.Count()
+            Using Answers As New Dialogs("Yes", "Yes")
+                Form.BtnBarcode.PerformClick()
+                Assert.Equal(2, Answers.Seen.Count)
+            End Using
+            Printed.Since(Before, 2)
+            Assert.Equal(Before + 2, Printed.Count())
+            Form.BtnReport.PerformClick()
+            Assert.Equal("100002", Lab.Frm.tech.TxtSid.Text)
+            Assert.Equal("Haemoglobin", Lab.Frm.tech.DGW1.Rows(0).Cells(1).Value)
+            Lab.Close(Lab.Frm.tech)
+            Lab.Close(Form)
+        End Sub)
     End Sub
 End Class
