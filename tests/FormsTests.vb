@@ -80,7 +80,7 @@ Public Class FormsTests
     End Sub
 
     <Fact>
-    Public Sub SettingsAndLabDetailsSavedAreUsedAtOnce()
+    Public Sub SettingsAndLabDetailsSavedAreUsedAtOnceAndOnTheNextBill()
         Lab.Run(Sub()
             Lab.Open()
             Dim Main = Lab.Frm.mdiform
@@ -101,6 +101,17 @@ Public Class FormsTests
             Lab.Close(Details)
             Assert.Equal("City Diagnostics", Main.LabName)
             Assert.Equal("1 Main Road|Town", Lab.Sql("SELECT `Value` FROM settings WHERE Item='LabAddress'"))
+            ' The next bill printed carries the new name.
+            Lab.Sql("INSERT INTO customer (CID, `Date`, NAME, AGE, Sex) VALUES (500001, now(), 'Anil Kumar', '45', 'True')")
+            Lab.Sql("INSERT INTO bill (BillNo, CID, `Date`, RepDate, Doctor, Amount, `Status`, Agent) VALUES (100002, 500001, now(), now(), 'Dr. Rao', 100, 0, '|')")
+            Lab.Sql("INSERT INTO tests (BillNo, TestID, TestName, Rate, TOrder) VALUES (100002,'1','Haemoglobin',100,0)")
+            Dim Bill = Lab.Frm.FrmBill
+            Bill.Show()
+            Bill.TxtBill.Text = "100002"
+            Dim Before As Integer = Printed.Count()
+            Bill.btnPrint.PerformClick()
+            Assert.Contains("City Diagnostics", Printed.Since(Before, 1))
+            Lab.Close(Bill)
         End Sub)
     End Sub
 

@@ -123,4 +123,30 @@ Public Class TechTests
             Lab.Close(Form)
         End Sub)
     End Sub
+    <Fact>
+    Public Sub ReportPrintsToTheReportQueueAndExportsAsPdf()
+        Lab.Run(Sub()
+            Dim Form = Sample()
+            Enter(Form, 1, "250")
+            Form.BtnSave.PerformClick()
+            Form.btnPrint.PerformClick()
+            Assert.True(Form.Panel1.Visible)
+            Dim Before As Integer = Printed.Count()
+            Form.Button2.PerformClick()
+            Dim Page As String = Printed.Since(Before, 1)
+            Assert.Contains("Total Cholesterol", Page)
+            Assert.Contains("250", Page)
+            Dim Desktop As String = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)
+            Directory.CreateDirectory(Desktop)
+            Dim Pdf As String = Path.Combine(Desktop, "Anil Kumar_100002.pdf")
+            File.Delete(Pdf)
+            Using Answers As New Dialogs("Yes", "OK")
+                Form.Button7.PerformClick()
+            End Using
+            Dim Text As String = Printed.Text(Pdf)
+            Assert.Contains("Total Cholesterol", Text)
+            Assert.Contains("250", Text)
+            Lab.Close(Form)
+        End Sub)
+    End Sub
 End Class
