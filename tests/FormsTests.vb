@@ -64,7 +64,7 @@ Public Class FormsTests
     End Sub
 
     <Fact>
-    Public Sub DoctorAddedInDoctorsListIsOfferedOnTheNextBill()
+    Public Sub DoctorAndLocationAddedInTheirListsAreOfferedOnTheNextBill()
         Lab.Run(Sub()
             Lab.Open()
             Dim Main = Lab.Frm.mdiform
@@ -76,6 +76,14 @@ Public Class FormsTests
             List.BtnSave.PerformClick()
             Lab.Close(List)
             Assert.Contains("Dr. Sunil Menon", Main.AutoDr.Cast(Of String))
+            Main.Locations.PerformClick()
+            List = Lab.Frm.FrmDrList
+            Assert.Equal("Locations", List.Text)
+            List.BtnAdd.PerformClick()
+            List.DGW1.Rows(List.DGW1.Rows.Count - 1).Cells("Location").Value = "Harbour Road"
+            List.BtnSave.PerformClick()
+            Lab.Close(List)
+            Assert.Contains("Harbour Road", Main.AutoLoc.Cast(Of String))
         End Sub)
     End Sub
 

@@ -191,4 +191,51 @@ Public Class MainWindowTests
             Lab.Close(Report)
         End Sub)
     End Sub
+    <Fact>
+    Public Sub WrongOneTimeCodeNeitherReopensTheDayNorExtendsTheLicence()
+        Lab.Run(Sub()
+            Lab.Open()
+            Dim Main = Lab.Frm.mdiform
+            Lab.Sql("INSERT INTO closing (`Date`, Receipt) VALUES (now(), 750)")
+            Lab.Sql("UPDATE client SET Expired='1'")
+            torreBex.mdiform.DayEndDate = Format(Now, "yyyy-MM-dd")
+            Main.tlsCancelDayEnd.Enabled = True
+            Using Answers As New Dialogs("=WRONG1", "OK")
+                Main.tlsCancelDayEnd.PerformClick()
+                Assert.Contains("Password Wrong", Answers.Seen(1))
+            End Using
+            Assert.Equal(Format(Now, "yyyy-MM-dd"), torreBex.mdiform.DayEndDate)
+            Assert.Equal(1L, CLng(Lab.Sql("SELECT count(*) FROM closing")))
+            Main.ExtendLicense1.Visible = True
+            Using Answers As New Dialogs("=WRONG1", "OK")
+                Main.ExtendLicense1.PerformClick()
+                Assert.Contains("Wrong Code", Answers.Seen(1))
+            End Using
+            Assert.Equal("1", Lab.Sql("SELECT Expired FROM client"))
+        End Sub)
+    End Sub
+    <Fact>
+    Public Sub DayListShowsTheDaysBillsAndOpensTheBillAndItsReport()
+        Lab.Run(Sub()
+            Lab.Open()
+            Catalogue.Seed()
+            Lab.Sql("INSERT INTO customer (CID, `Date`, NAME, AGE, Sex) VALUES (500001, now(), 'Anil Kumar', '45', 'True')")
+            Lab.Sql("INSERT INTO bill (BillNo, CID, `Date`, RepDate, Doctor, Amount, `Status`, Agent) VALUES (100002, 500001, now(), now(), 'Dr. Rao', 100, 0, '|'), (100003, 500001, now() - interval 2 day, now(), 'Dr. Rao', 100, 0, '|')")
+            Lab.Sql("INSERT INTO tests (BillNo, TestID, TestName, Rate, TOrder) VALUES (100002,'1','Haemoglobin',100,0),(100003,'1','Haemoglobin',100,0)")
+            Dim Main = Lab.Frm.mdiform
+            Main.PopulateTree()
+            Dim Today = Main.DGW1.Rows.Cast(Of DataGridViewRow).Select(Function(r) "" & r.Cells(0).Value).ToList
+            Assert.Contains("100002", Today)
+            Assert.DoesNotContain("100003", Today)
+            Dim Row As Integer = Today.IndexOf("100002")
+            Main.DGW1.CurrentCell = Main.DGW1(0, Row)
+            Lab.Invoke(Main, "DGW1_CellClick", Main.DGW1, New DataGridViewCellEventArgs(0, Row))
+            Assert.Equal("Anil Kumar", Lab.Frm.FrmBill.LblName.Text)
+            Lab.Close(Lab.Frm.FrmBill)
+            Main.DGW1.CurrentCell = Main.DGW1(1, Row)
+            Lab.Invoke(Main, "DGW1_CellClick", Main.DGW1, New DataGridViewCellEventArgs(1, Row))
+            Assert.Equal("Haemoglobin", Lab.Frm.tech.DGW1.Rows(0).Cells(1).Value)
+            Lab.Close(Lab.Frm.tech)
+        End Sub)
+    End Sub
 End Class
