@@ -386,7 +386,7 @@ End Class
 
 Public Class CatalogueTests
     <Fact>
-    Public Sub GroupTakesAnotherGroupWhoseIdStartsWithItsOwn()
+    Public Sub GroupTakesAnotherGroupWhoseIdStartsWithItsOwnAndIsBilledWithIt()
         Lab.Run(Sub()
             Lab.Open()
             Catalogue.Seed()
@@ -410,6 +410,20 @@ Public Class CatalogueTests
             End Using
             Assert.Equal("G12,T1,", Lab.Sql("SELECT Tests FROM testgroup WHERE ID=1"))
             Lab.Close(Form)
+            ' Billed, the group brings its member group's test and its own.
+            Dim Bill = Lab.Frm.customer1
+            Bill.Show()
+            Bill.CusName.Text = "Anil Kumar"
+            Bill.CusAge.Text = "45"
+            Bill.cboSex.Text = "Male"
+            Bill.CusMob.Text = "9876543210"
+            Bill.cbodr.Text = "Dr. Rao"
+            Lab.Invoke(Bill, "AddTests", "1", "Group")
+            Lab.Invoke(Bill, "updateTotal")
+            Bill.ChkPrint.Checked = False
+            Bill.btnSaveBill.PerformClick()
+            Assert.Equal("1,13,G1,G12", Lab.Sql("SELECT group_concat(TestID ORDER BY TestID) FROM tests WHERE BillNo=100002"))
+            Lab.Close(Bill)
         End Sub)
     End Sub
 End Class
