@@ -426,4 +426,23 @@ Public Class CatalogueTests
             Lab.Close(Bill)
         End Sub)
     End Sub
+    <Fact>
+    Public Sub NewGroupIsMadeOnceByItsName()
+        Lab.Run(Sub()
+            Lab.Open()
+            Catalogue.Seed()
+            Lab.Frm.mdiform.TestGroupEditer.PerformClick()
+            Dim Form = Lab.Frm.TestGroup
+            Using Answers As New Dialogs("=Thyroid Profile", "=THYROCARE", "=TFT")
+                Form.BtnAddGroup.PerformClick()
+            End Using
+            Assert.Contains(Form.DGW1.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells(1).Value) = "Thyroid Profile")
+            Using Answers As New Dialogs("=Thyroid Profile", "=THYROCARE", "=TFT", "OK")
+                Form.BtnAddGroup.PerformClick()
+                Assert.Contains("Already Exists", Answers.Seen(3))
+            End Using
+            Assert.Equal(1L, CLng(Lab.Sql("SELECT count(*) FROM testgroup WHERE GroupName='Thyroid Profile' and GroupCode='TFT'")))
+            Lab.Close(Form)
+        End Sub)
+    End Sub
 End Class
