@@ -1,5 +1,5 @@
 Public Class Customer1Tests
-    Private Shared Function NewPatient() As torreBex.customer1
+    Friend Shared Function NewPatient() As torreBex.customer1
         Dim Form = Lab.Frm.customer1
         Form.Show()
         Form.CusName.Text = "Anil Kumar"

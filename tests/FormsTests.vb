@@ -45,11 +45,7 @@ Public Class FormsTests
             Dim Server = torreBex.My.Settings.OnlineServer
             torreBex.My.Settings.OnlineServer = "http://127.0.0.1:9"
             Try
-                Main.LoginPanel.Visible = True
-                Main.Login1.Visible = True
-                Main.Status = 0
-                Main.UserName.Text = "ravi"
-                Main.Password.Text = "ravi123"
+                Lab.LoginBox("ravi", "ravi123")
                 Using Answers As New Dialogs("OK")
                     Main.BtnGo.PerformClick()
                     Assert.Contains(Answers.Seen, Function(s) s.Contains("Offline"))
@@ -411,13 +407,7 @@ Public Class CatalogueTests
             Assert.Equal("G12,T1,", Lab.Sql("SELECT Tests FROM testgroup WHERE ID=1"))
             Lab.Close(Form)
             ' Billed, the group brings its member group's test and its own.
-            Dim Bill = Lab.Frm.customer1
-            Bill.Show()
-            Bill.CusName.Text = "Anil Kumar"
-            Bill.CusAge.Text = "45"
-            Bill.cboSex.Text = "Male"
-            Bill.CusMob.Text = "9876543210"
-            Bill.cbodr.Text = "Dr. Rao"
+            Dim Bill = Customer1Tests.NewPatient()
             Lab.Invoke(Bill, "AddTests", "1", "Group")
             Lab.Invoke(Bill, "updateTotal")
             Bill.ChkPrint.Checked = False

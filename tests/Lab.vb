@@ -123,6 +123,25 @@ Friend Module Lab
         If Failure IsNot Nothing Then Failure.Throw()
     End Sub
 
+    ''' <summary>The login box as the start and the screen lock leave it, filled in.</summary>
+    Public Sub LoginBox(ByVal User As String, ByVal Password As String)
+        Dim Main = Frm.mdiform
+        Main.LoginPanel.Visible = True
+        Main.Login1.Visible = True
+        Main.Status = 0
+        Main.UserName.Text = User
+        Main.Password.Text = Password
+    End Sub
+
+    ''' <summary>Lets the windows run until Done holds or the seconds pass (background work, a port).</summary>
+    Public Sub WaitFor(ByVal Done As Func(Of Boolean), ByVal Seconds As Integer)
+        Dim Until As Date = Now.AddSeconds(Seconds)
+        While Not Done() And Now < Until
+            Application.DoEvents()
+            Threading.Thread.Sleep(100)
+        End While
+    End Sub
+
     ''' <summary>Closes a form as a user does, once the window has handled what it was sent.</summary>
     Public Sub Close(ByVal Form As Form)
         Form.Close()
@@ -173,6 +192,14 @@ Friend Module Printed
             Text.Append(Printed.Text(Pdf))
         Next
         Return Text.ToString
+    End Function
+
+    ''' <summary>A file the program saves to the desktop, with no copy left from before.</summary>
+    Public Function OnDesktop(ByVal Name As String) As String
+        Dim Desktop As String = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)
+        Directory.CreateDirectory(Desktop)
+        File.Delete(Path.Combine(Desktop, Name))
+        Return Path.Combine(Desktop, Name)
     End Function
 
     ''' <summary>The text of a PDF file.</summary>

@@ -4,12 +4,7 @@ Public Class MainWindowTests
         Lab.Run(Sub()
             Lab.Open()
             Dim Main = Lab.Frm.mdiform
-            ' The login box as the start leaves it.
-            Main.LoginPanel.Visible = True
-            Main.Login1.Visible = True
-            Main.Status = 0
-            Main.UserName.Text = "tech"
-            Main.Password.Text = "wrong"
+            Lab.LoginBox("tech", "wrong")
             Using Answers As New Dialogs("OK")
                 Main.BtnGo.PerformClick()
                 Assert.Contains(Answers.Seen, Function(s) s.Contains("incorrect"))
@@ -41,11 +36,7 @@ Public Class MainWindowTests
             Assert.True(Main.CBCLISTENToolStripMenuItem.Checked, Main.CBCStat.Text)
             Try
                 Process.Start(New ProcessStartInfo(Path.Combine(Lab.Root, "scripts", "analyser"), "11234100002 13.5") With {.UseShellExecute = False}).WaitForExit()
-                Dim Until As Date = Now.AddSeconds(10)
-                While Not Main.CBCStat.Text.Contains("Received") And Now < Until
-                    Application.DoEvents()
-                    Threading.Thread.Sleep(100)
-                End While
+                Lab.WaitFor(Function() Main.CBCStat.Text.Contains("Received"), 10)
             Finally
                 Main.CBCLISTENToolStripMenuItem.PerformClick()
             End Try
@@ -147,10 +138,7 @@ Public Class MainWindowTests
         Lab.Run(Sub()
             Lab.Open()
             Catalogue.Seed()
-            Dim Desktop As String = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)
-            Directory.CreateDirectory(Desktop)
-            Dim Pdf As String = Path.Combine(Desktop, "Price-List-" & Format(Now.Date, "dd-MM-yyyy") & ".pdf")
-            File.Delete(Pdf)
+            Dim Pdf As String = Printed.OnDesktop("Price-List-" & Format(Now.Date, "dd-MM-yyyy") & ".pdf")
             Using Answers As New Dialogs("Yes", "OK")
                 Lab.Frm.mdiform.EXPORTPRICELISTToolStripMenuItem.PerformClick()
             End Using

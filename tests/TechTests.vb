@@ -85,11 +85,7 @@ Public Class TechTests
             Assert.Contains(Lab.Frm.frmStatus.DGW1.Rows.Cast(Of DataGridViewRow), Function(r) r.Cells("BillNo").Value.ToString = "100002")
             Lab.Close(Lab.Frm.frmStatus)
             Lab.Invoke(Main, "WebTimer_Tick", Main.WebTimer, EventArgs.Empty)
-            Dim Until As Date = Now.AddSeconds(20)
-            While CLng(Lab.Sql("SELECT count(*) FROM commands WHERE BillNo='100002'")) > 0 And Now < Until
-                Application.DoEvents()
-                Threading.Thread.Sleep(100)
-            End While
+            Lab.WaitFor(Function() CLng(Lab.Sql("SELECT count(*) FROM commands WHERE BillNo='100002'")) = 0, 20)
             Assert.Equal(0L, CLng(Lab.Sql("SELECT count(*) FROM commands WHERE BillNo='100002'")))
             Using Answers As New Dialogs("Yes")
                 Form.BtnUpload.PerformClick()
@@ -136,10 +132,7 @@ Public Class TechTests
             Dim Page As String = Printed.Since(Before, 1)
             Assert.Contains("Total Cholesterol", Page)
             Assert.Contains("250", Page)
-            Dim Desktop As String = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)
-            Directory.CreateDirectory(Desktop)
-            Dim Pdf As String = Path.Combine(Desktop, "Anil Kumar_100002.pdf")
-            File.Delete(Pdf)
+            Dim Pdf As String = Printed.OnDesktop("Anil Kumar_100002.pdf")
             Using Answers As New Dialogs("Yes", "OK")
                 Form.Button7.PerformClick()
             End Using
