@@ -30,7 +30,7 @@ Partial Public Class mdiform
     Public rptFontsize As Integer = "10"
     Public PrintEosin As Boolean = False
     Public EmpDetails As New Dictionary(Of String, String)
-    Public FilePath As String = Application.StartupPath & " \ employees.txt"
+    Public FilePath As String = Application.StartupPath & "\employees.txt"
     Public folderpath As String = Application.StartupPath
     Private Uploading As Boolean = False
     Public Branches As New Dictionary(Of String, String)

@@ -61,9 +61,7 @@ Friend Module Lab
         ' The first bill number is asked for on an empty bill table.
         Sql("INSERT INTO bill (BillNo, CID, `Date`, RepDate, `Status`) VALUES (100001, 0, '2000-01-01', '2000-01-01', -1)")
         Dim Main = Frm.mdiform
-        Dim Employees As String = Path.Combine(Path.GetTempPath(), "employees.txt")
-        File.WriteAllText(Employees, "{1$Staff}")
-        Main.FilePath = Employees
+        File.WriteAllText(Main.FilePath, "{1$Staff}")
         If Not Ready Then
             ' The window is shown without its Load, which holds the licence check: the tests
             ' begin behind it and do below what the start does after it.

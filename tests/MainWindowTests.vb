@@ -21,6 +21,24 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub EmployeeListDownloadedAtTheStartIsSavedBesideTheProgramAndReadNextTime()
+        Lab.Run(Sub()
+            Lab.Open()
+            Dim Main = Lab.Frm.mdiform
+            File.Delete(Main.FilePath)
+            Using Answers As New Dialogs("Yes")
+                Main.LoadSettings()
+            End Using
+            Assert.True(File.Exists(Path.Combine(Application.StartupPath, "employees.txt")))
+            ' The next start reads the saved list and asks nothing (a box would fail the test).
+            Main.EmpDetails.Clear()
+            Main.LoadSettings()
+            Assert.Equal({"E001", "E002", "E003"}, Main.EmpDetails.Keys)
+            Assert.StartsWith("{E001$Asha Nair$", Main.EmpDetails("E001"))
+        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub AnalyserResultsReachTheReport()
         Lab.Run(Sub()
             Lab.Open()
