@@ -8,7 +8,6 @@ Partial Public Class FrmBill
     ''' otherwise it starts checked.
     ''' </summary>
     Private Sub EditBill_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        MdiParent = mdiform
         Me.Left = 0 : Me.Top = 0
         If mdiform.AutoCBC = "yes" Then
             ChkCbc.Checked = False

@@ -152,6 +152,7 @@ Partial Public Class FrmBill
         ' This call is required by the Windows Form Designer.
         InitializeComponent()
         ' Add any initialization after the InitializeComponent() call.
+        MdiParent = mdiform
     End Sub
 
     'Form overrides dispose to clean up the component list.

@@ -13,16 +13,13 @@ Public Class FrmCBC
     Friend WithEvents BtnApply As New Button With {.Text = "&Apply", .Location = New Point(297, 352)}
 
     Public Sub New()
+        MdiParent = mdiform
         Text = "CBC Results"
         ClientSize = New Size(384, 386)
         DGW1.Columns.Add("TestName", "Test")
         DGW1.Columns.Add("Value", "Value")
         DGW1.Columns(0).Width = 220
         Controls.AddRange({TxtBill, DGW1, BtnApply})
-    End Sub
-
-    Private Sub FrmCBC_Load(sender As Object, e As EventArgs) Handles Me.Load
-        MdiParent = mdiform
     End Sub
 
     Private Sub TxtBill_TextChanged(sender As Object, e As EventArgs) Handles TxtBill.TextChanged

@@ -60,8 +60,12 @@ Public Class FrmDia
     Dim PrintCode As String
     Dim PrintTests As String
 
-    Private Sub FrmDia_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Public Sub New()
+        InitializeComponent()
         Me.MdiParent = mdiform
+    End Sub
+
+    Private Sub FrmDia_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Left = 50
         Me.Top = 50
 

@@ -13,6 +13,7 @@ Public Class FrmLabSettings
     Friend WithEvents BtnSave As New Button With {.Text = "&Save"}
 
     Public Sub New()
+        MdiParent = mdiform
         Text = "LAB Details"
         ClientSize = New Size(460, 40 + Items.Length * 30 + 40)
         For i = 0 To Items.Length - 1
@@ -25,7 +26,6 @@ Public Class FrmLabSettings
     End Sub
 
     Private Sub FrmLabSettings_Load(sender As Object, e As EventArgs) Handles Me.Load
-        MdiParent = mdiform
         Try
             cn.Open()
             Dim cmd As New MySqlCommand("SELECT `Item`, `Value` FROM `" & mdiform.ClientID & "`.`settings`", cn)

@@ -20,6 +20,7 @@ Public Class FrmOutStt
     Dim PrintRow As Integer
 
     Public Sub New()
+        MdiParent = mdiform
         Text = "Out Sourcing"
         ClientSize = New Size(784, 456)
         For Each Column In {"Date", "Bill No", "Patient", "Test", "Lab", "Rate"}
@@ -28,10 +29,6 @@ Public Class FrmOutStt
         DataGridView1.Columns(2).Width = 180
         DataGridView1.Columns(3).Width = 200
         Controls.AddRange({DtpFromDate, DtpToDate, BtnView, BtnPrint, lblCount, DataGridView1})
-    End Sub
-
-    Private Sub FrmOutStt_Load(sender As Object, e As EventArgs) Handles Me.Load
-        MdiParent = mdiform
     End Sub
 
     Private Sub BtnView_Click(sender As Object, e As EventArgs) Handles BtnView.Click

@@ -8,6 +8,7 @@ Partial Public Class FrmPayments
 
     Public Sub New()
         InitializeComponent()
+        Me.MdiParent = mdiform
         cn = New MySqlConnection("server=" & mdiform.IPAddress & ";Port=" & mdiform.MySQLPort & ";user id=laboratory;password=YOUR_DB_PASSWORD;database=Obratec")
     End Sub
 

@@ -37,7 +37,6 @@ Partial Public Class FrmPayments
     End Sub
 
     Private Sub FrmPayments_Load(sender As Object, e As EventArgs) Handles Me.Load
-        Me.MdiParent = mdiform
         Me.Left = (50)
         Me.Top = (50)
         ' If this changes the value, it raises DtpDate_ValueChanged, and that handler loads the

@@ -1,8 +1,12 @@
 Imports System.Drawing.Printing
 Public Class FrmPrinterSetting
 
-    Private Sub FrmPrinterSetting_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Public Sub New()
+        InitializeComponent()
         MdiParent = mdiform
+    End Sub
+
+    Private Sub FrmPrinterSetting_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Left = 50
         Me.Top = 50
 

@@ -1,8 +1,12 @@
 Public Class FrmResignationRequest
     Public Property stringpass As String
     Private raw() As String
-    Private Sub FrmResignation_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Public Sub New()
+        InitializeComponent()
         Me.MdiParent = mdiform
+    End Sub
+
+    Private Sub FrmResignation_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.Left = 0
         Me.Top = 0
 

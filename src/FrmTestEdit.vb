@@ -165,8 +165,12 @@ Public Class FrmTestEdit
         End Try
     End Sub
 
-    Private Sub FrmTestEdit_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Public Sub New()
+        InitializeComponent()
         Me.MdiParent = mdiform
+    End Sub
+
+    Private Sub FrmTestEdit_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         Me.Left = 0
         Me.Top = 0
         ' The form is sized to fit left of mdiform.Panel1 and above its status strip.

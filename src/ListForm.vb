@@ -18,6 +18,7 @@ Public Class ListForm
     Friend WithEvents BtnSave As New Button With {.Text = "&Save"}
 
     Public Sub New()
+        MdiParent = mdiform
         ClientSize = New Size(640, 420)
         PnlButtons.Controls.AddRange({BtnAdd, BtnDelete, BtnSave})
         Controls.AddRange({DGW1, PnlButtons})
@@ -32,7 +33,6 @@ Public Class ListForm
     End Sub
 
     Private Sub ListForm_Load(sender As Object, e As EventArgs) Handles Me.Load
-        If mdiform.IsMdiContainer And Not Modal Then MdiParent = mdiform
         LoadList()
     End Sub
 

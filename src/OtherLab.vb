@@ -58,8 +58,12 @@ Public Class OtherLab
     Private Sub OtherLab_GotFocus(sender As Object, e As System.EventArgs) Handles Me.GotFocus
 
     End Sub
-    Private Sub OtherLab_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Public Sub New()
+        InitializeComponent()
         Me.MdiParent = mdiform
+    End Sub
+
+    Private Sub OtherLab_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         Me.Left = 50
         Me.Top = 50
         DtpFromDate.Value = Date.Today

@@ -73,8 +73,12 @@ Public Class TestGroup
         End Try
     End Sub
 
-    Private Sub TestGroup_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Public Sub New()
+        InitializeComponent()
         Me.MdiParent = mdiform
+    End Sub
+
+    Private Sub TestGroup_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Left = 0
         Me.Top = 0
         ' The search panel is placed at the top left so it covers the form when shown.

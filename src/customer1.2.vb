@@ -53,7 +53,6 @@ Partial Public Class customer1
     End Sub
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.MdiParent = mdiform
         Me.Left = 0
         Me.Top = 0
         pnlEdit.Left = 0

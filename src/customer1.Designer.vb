@@ -716,7 +716,6 @@ Partial Class customer1
         Me.GroupBox2.Controls.Add(Me.txtAdv)
         Me.GroupBox2.Controls.Add(Me.TxtBill)
         Me.GroupBox2.Controls.Add(Me.TxtBalance)
-        Me.GroupBox2.Controls.Add(Me.Label6)
         Me.GroupBox2.Controls.Add(Me.TxtDiscount)
         Me.GroupBox2.Controls.Add(Me.btnSaveBill)
         Me.GroupBox2.Controls.Add(Me.DGW1)

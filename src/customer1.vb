@@ -18,6 +18,7 @@ Partial Public Class customer1
     ''' </summary>
     Public Sub New()
         InitializeComponent()
+        Me.MdiParent = mdiform
     End Sub
 
     'Form overrides dispose to clean up the component list.

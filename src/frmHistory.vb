@@ -12,6 +12,7 @@ Public Class frmHistory
     Friend WithEvents DGW1 As New DataGridView With {.Location = New Point(12, 36), .Size = New Size(600, 360), .AllowUserToAddRows = False, .ReadOnly = True, .RowHeadersVisible = False, .SelectionMode = DataGridViewSelectionMode.FullRowSelect}
 
     Public Sub New()
+        MdiParent = mdiform
         Text = "Patient Review"
         ClientSize = New Size(624, 408)
         DGW1.Columns.Add("BillNo", "Bill No")
@@ -20,10 +21,6 @@ Public Class frmHistory
         DGW1.Columns.Add("Value", "Value")
         DGW1.Columns(2).Width = 240
         Controls.AddRange({LblCid, DGW1})
-    End Sub
-
-    Private Sub frmHistory_Load(sender As Object, e As EventArgs) Handles Me.Load
-        MdiParent = mdiform
     End Sub
 
     Private Sub LblCid_TextChanged(sender As Object, e As EventArgs) Handles LblCid.TextChanged

@@ -15,8 +15,12 @@ Public Class frmOutLabs
     Dim AutoAgents As AutoCompleteStringCollection = New AutoCompleteStringCollection()
     Dim YesNo As AutoCompleteStringCollection = New AutoCompleteStringCollection()
 
-    Private Sub frmOutLabs_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Public Sub New()
+        InitializeComponent()
         Me.MdiParent = mdiform
+    End Sub
+
+    Private Sub frmOutLabs_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.Left = 50
         Me.Top = 50
         LoadLabs()

@@ -24,8 +24,12 @@ Public Class frmRegister
 
     Dim AppFlag As String = "0"
 
-    Private Sub frmRegister_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Public Sub New()
+        InitializeComponent()
         Me.MdiParent = mdiform
+    End Sub
+
+    Private Sub frmRegister_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.Left = 0
         Me.Top = 0
         LoadBioline()

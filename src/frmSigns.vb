@@ -6,8 +6,12 @@ Public Class frmSigns
     Dim read As MySqlDataReader
     Dim da As MySqlDataAdapter
     Dim DT As New DataTable
-    Private Sub frmSigns_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Public Sub New()
+        InitializeComponent()
         Me.MdiParent = mdiform
+    End Sub
+
+    Private Sub frmSigns_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.Left = 50
         Me.Top = 50
 

@@ -11,8 +11,12 @@ Public Class frmTestLocks
     Dim DT As New DataTable
     Dim raw() As String
 
-    Private Sub frmTestLocks_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Public Sub New()
+        InitializeComponent()
         MdiParent = mdiform
+    End Sub
+
+    Private Sub frmTestLocks_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         Left = 0
         Top = 0
         LoadTests()

@@ -147,12 +147,16 @@ Partial Public Class mdiform
 
     Private Sub CheckReminders()
         If DlgReminder.Visible = False Then
+            Dim InUse As Control = ActiveControl
             SnoozeTimer.Enabled = False
             DlgReminder.PnlReminders.Dock = DockStyle.Fill
             DlgReminder.PnlReminders.Visible = True
             DlgReminder.DGW1.Visible = False
             DlgReminder.Panel1.Visible = False
             DlgReminder.ShowDialog()
+            ' With nothing due the dialog closes in its own Load, after which Mono leaves the
+            ' keyboard with no control: the one in use gets it back.
+            If InUse IsNot Nothing Then InUse.Focus()
         End If
     End Sub
 

@@ -41,7 +41,6 @@ Partial Public Class tech
 
 #Region "Loading a sample"
     Private Sub tech_Load(sender As Object, e As EventArgs) Handles Me.Load
-        MdiParent = mdiform
         Left = 0
         Top = 0
         chkWhatsapp.Checked = My.Settings.UseWAPP

@@ -269,6 +269,7 @@ Partial Public Class tech
     ''' </summary>
     Public Sub New()
         InitializeComponent()
+        MdiParent = mdiform
     End Sub
 
 End Class

@@ -11,6 +11,33 @@ Public Class Customer1Tests
         Return Form
     End Function
 
+    ''' <summary>Whether Upper's window lies above Lower's on the display (xwininfo lists from the top).</summary>
+    Private Shared Function Above(ByVal Upper As Control, ByVal Lower As Control) As Boolean
+        Application.DoEvents()
+        Dim Tool As New Process With {.StartInfo = New ProcessStartInfo("xwininfo", "-tree -id " & Upper.Parent.Handle.ToString) With {.UseShellExecute = False, .RedirectStandardOutput = True}}
+        Tool.Start()
+        Dim Tree As String = Tool.StandardOutput.ReadToEnd()
+        Tool.WaitForExit()
+        Return Tree.IndexOf("0x" & Upper.Handle.ToString("x") & " ") < Tree.IndexOf("0x" & Lower.Handle.ToString("x") & " ")
+    End Function
+
+    <Fact>
+    Public Sub TestTypedIsPickedFromTheListShownOverTheBill()
+        Lab.Run(Sub()
+            Lab.Open()
+            Catalogue.Seed()
+            Dim Form = NewPatient()
+            Form.TxtTests.Text = "Haemo"
+            Lab.Invoke(Form, "TxtTests_KeyUp", Form.TxtTests, New KeyEventArgs(Keys.O))
+            Assert.True(Form.DgwTests.Visible)
+            Assert.True(Above(Form.TxtTests, Form.DGW1), "The test box lies under the bill's grid")
+            Assert.True(Above(Form.DgwTests, Form.DGW1), "The list of tests lies under the bill's grid")
+            Lab.Invoke(Form, "TxtTests_KeyDown", Form.TxtTests, New KeyEventArgs(Keys.Enter))
+            Assert.Equal("Haemoglobin", Form.DGW1.Rows(0).Cells(2).Value)
+            Lab.Close(Form)
+        End Sub)
+    End Sub
+
     <Fact>
     Public Sub NewPatientBillIsSavedWithItsTestsReceiptAndOrders()
         Lab.Run(Sub()

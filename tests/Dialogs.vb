@@ -1,8 +1,8 @@
 ''' <summary>
 ''' Answers the message boxes and input boxes that a job raises, in order, as a user would: a
 ''' button's text ("OK", "Yes", "No", "Cancel"), or "=text" typed or chosen in the box's first
-''' text or list box and accepted. What each box said is kept in Seen. A box that no test
-''' expected is closed and reported.
+''' text or list box and accepted, or "" to leave a box that closes itself. What each box said is
+''' kept in Seen. A box that no test expected is closed and reported.
 ''' </summary>
 Friend Class Dialogs
     Implements IDisposable
@@ -58,6 +58,7 @@ Friend Class Dialogs
     End Sub
 
     Private Shared Sub Press(ByVal Box As Form, ByVal Inside As List(Of Control), ByVal Reply As String)
+        If Reply = "" Then Return
         If Reply.StartsWith("=") Then
             ' A text box, else a box that takes typing (a file dialog's name), else a list.
             Dim Typed = Inside.Where(Function(c) TypeOf c Is TextBox OrElse (TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle <> ComboBoxStyle.DropDownList))

@@ -378,6 +378,24 @@ Public Class FormsTests
             Main.SnoozeTimer.Enabled = False
         End Sub)
     End Sub
+
+    <Fact>
+    Public Sub ReminderCheckWithNothingDueLeavesTheKeyboardInTheBoxInUse()
+        Lab.Run(Sub()
+            Lab.Open()
+            Dim Main = Lab.Frm.mdiform
+            Dim Billing = Lab.Frm.customer1
+            Billing.Show()
+            Billing.CusName.Focus()
+            ' On Mono the reminder that closes in its own Load is still seen for a moment.
+            Using Answers As New Dialogs("")
+                Lab.Invoke(Main, "SnoozeTimer_Tick", Main.SnoozeTimer, EventArgs.Empty)
+            End Using
+            Assert.True(Billing.CusName.Focused)
+            Main.SnoozeTimer.Enabled = False
+            Lab.Close(Billing)
+        End Sub)
+    End Sub
 End Class
 
 Public Class CatalogueTests

@@ -5,9 +5,14 @@ Public Class StartTests
             Lab.Open()
             Assert.Equal("DL", Frm.mdiform.LabCode)
             Assert.Equal(Format(Now, "dd-MM-yyyy"), Frm.mdiform.DayStartDate)
-            For Each Form As Form In {CType(Frm.customer1, Form), Frm.FrmBill, Frm.tech}
+            ' Each is a child of the main window before its handle is made: one made later, in
+            ' Load, is made twice on Mono, and the first window stays behind.
+            For Each Form As Form In {CType(Frm.customer1, Form), Frm.FrmBill, Frm.tech, Frm.FrmPayments, Frm.TestGroup, Frm.FrmTestEdit, Frm.OtherLab, Frm.FrmDia, Frm.FrmDrList}
+                Dim Made As Integer = 0
+                AddHandler Form.HandleCreated, Sub() Made += 1
                 Form.Show()
                 Assert.Same(Frm.mdiform, Form.MdiParent)
+                Assert.True(Made = 1, Form.Name & " was made " & Made & " times")
                 Lab.Close(Form)
             Next
                 End Sub)
