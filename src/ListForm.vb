@@ -57,7 +57,7 @@ Public Class ListForm
     Private Sub BtnAdd_Click(sender As Object, e As EventArgs) Handles BtnAdd.Click
         If DGW1.DataSource Is Nothing Then Exit Sub
         DT.Rows.Add(DT.NewRow())
-        DGW1.CurrentCell = DGW1.Rows(DGW1.Rows.Count - 1).Cells(DGW1.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.Visible).Index)
+        DGW1.CurrentCell = DGW1.Rows(DGW1.Rows.Count - 1).Cells(DGW1.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.Visible And c.ValueType Is GetType(String)).Index)
         DGW1.BeginEdit(True)
     End Sub
 

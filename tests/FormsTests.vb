@@ -35,10 +35,10 @@ Public Class FormsTests
             Dim Users = Lab.Frm.FrmUsers
             Users.BtnAdd.PerformClick()
             Dim Row = Users.DGW1.Rows(Users.DGW1.Rows.Count - 1)
-            Row.Cells("USER").Value = "ravi"
-            Row.Cells("PASSWORD").Value = "ravi123"
-            Row.Cells("MODE").Value = "T"
-            Row.Cells("UserName").Value = "Ravi Nair"
+            Lab.TypeInto(Row.Cells("USER"), "ravi")
+            Lab.TypeInto(Row.Cells("PASSWORD"), "ravi123")
+            Lab.TypeInto(Row.Cells("MODE"), "T")
+            Lab.TypeInto(Row.Cells("UserName"), "Ravi Nair")
             Users.BtnSave.PerformClick()
             Lab.Close(Users)
             ' The lab server cannot be reached: the login falls back to the lab's own users.
@@ -68,7 +68,7 @@ Public Class FormsTests
             Dim List = Lab.Frm.FrmDrList
             Assert.Equal("Doctors", List.Text)
             List.BtnAdd.PerformClick()
-            List.DGW1.Rows(List.DGW1.Rows.Count - 1).Cells("Name").Value = "Dr. Sunil Menon"
+            Lab.TypeInto(List.DGW1.Rows(List.DGW1.Rows.Count - 1).Cells("Name"), "Dr. Sunil Menon")
             List.BtnSave.PerformClick()
             Lab.Close(List)
             Assert.Contains("Dr. Sunil Menon", Main.AutoDr.Cast(Of String))
@@ -76,7 +76,7 @@ Public Class FormsTests
             List = Lab.Frm.FrmDrList
             Assert.Equal("Locations", List.Text)
             List.BtnAdd.PerformClick()
-            List.DGW1.Rows(List.DGW1.Rows.Count - 1).Cells("Location").Value = "Harbour Road"
+            Lab.TypeInto(List.DGW1.Rows(List.DGW1.Rows.Count - 1).Cells("Location"), "Harbour Road")
             List.BtnSave.PerformClick()
             Lab.Close(List)
             Assert.Contains("Harbour Road", Main.AutoLoc.Cast(Of String))

@@ -145,6 +145,13 @@ Friend Module Lab
         Form.Close()
     End Sub
 
+    ''' <summary>Types Text into a grid's cell as a user does, through the cell's editing box.</summary>
+    Public Sub TypeInto(ByVal Cell As DataGridViewCell, ByVal Text As String)
+        Cell.DataGridView.CurrentCell = Cell
+        Cell.DataGridView.BeginEdit(True)
+        Cell.DataGridView.EditingControl.Text = Text
+    End Sub
+
     ''' <summary>A private or friend member of a form, as the form's own code calls it.</summary>
     Public Function Invoke(ByVal Target As Object, ByVal Name As String, ParamArray Args() As Object) As Object
         Dim Method = Target.GetType().GetMethod(Name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
