@@ -12,7 +12,7 @@ Public Class StartTests
                 AddHandler Form.HandleCreated, Sub() Made += 1
                 Form.Show()
                 Assert.Same(Frm.mdiform, Form.MdiParent)
-                Assert.True(Made = 1, Form.Name & " was made " & Made & " times")
+                Assert.True(Made = 1, Form.GetType.Name & " was made " & Made & " times")
                 Lab.Close(Form)
             Next
                 End Sub)
