@@ -14,10 +14,7 @@ Public Class Customer1Tests
     ''' <summary>Whether Upper's window lies above Lower's on the display (xwininfo lists from the top).</summary>
     Private Shared Function Above(ByVal Upper As Control, ByVal Lower As Control) As Boolean
         Application.DoEvents()
-        Dim Tool As New Process With {.StartInfo = New ProcessStartInfo("xwininfo", "-tree -id " & Upper.Parent.Handle.ToString) With {.UseShellExecute = False, .RedirectStandardOutput = True}}
-        Tool.Start()
-        Dim Tree As String = Tool.StandardOutput.ReadToEnd()
-        Tool.WaitForExit()
+        Dim Tree As String = Printed.Output("xwininfo", "-tree -id " & Upper.Parent.Handle.ToString)
         Return Tree.IndexOf("0x" & Upper.Handle.ToString("x") & " ") < Tree.IndexOf("0x" & Lower.Handle.ToString("x") & " ")
     End Function
 

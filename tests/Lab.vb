@@ -209,10 +209,15 @@ Friend Module Printed
 
     ''' <summary>The text of a PDF file.</summary>
     Public Function Text(ByVal Pdf As String) As String
-        Dim Tool As New Process With {.StartInfo = New ProcessStartInfo("pdftotext", """" & Pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}}
-        Tool.Start()
-        Dim Output As String = Tool.StandardOutput.ReadToEnd()
-        Tool.WaitForExit()
-        Return Output
+        Return Output("pdftotext", """" & Pdf & """ -")
+    End Function
+
+    ''' <summary>What a tool of this machine prints.</summary>
+    Public Function Output(ByVal Tool As String, ByVal Arguments As String) As String
+        Dim Run As New Process With {.StartInfo = New ProcessStartInfo(Tool, Arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True}}
+        Run.Start()
+        Dim Printed As String = Run.StandardOutput.ReadToEnd()
+        Run.WaitForExit()
+        Return Printed
     End Function
 End Module
