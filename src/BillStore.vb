@@ -10,6 +10,16 @@ Public Module BillStore
         Return "`" & mdiform.ClientID & "`.`" & Table & "`"
     End Function
 
+    ''' <summary>
+    ''' A bill's status as paid in full or not: each stage has an unpaid and a paid form (new 0/1,
+    ''' saved 2/5, half approved 3/6 and 4/7, approved 8/9); other statuses stay.
+    ''' </summary>
+    Public Function PaidStatus(ByVal Status As String, ByVal Paid As Boolean) As String
+        Dim Unpaid() As String = {"0", "2", "3", "4", "8"}, PaidForms() As String = {"1", "5", "6", "7", "9"}
+        Dim i As Integer = Math.Max(Array.IndexOf(Unpaid, Status), Array.IndexOf(PaidForms, Status))
+        Return If(i < 0, Status, If(Paid, PaidForms(i), Unpaid(i)))
+    End Function
+
     ''' <summary>The tests and nested groups of a group, as the bill grid names them ("12", "G7").</summary>
     Public Function GroupMembers(ByVal GroupId As String, ByVal cn As MySqlConnection) As List(Of String)
         Dim Members As New List(Of String)

@@ -605,9 +605,10 @@ Partial Public Class FrmBill
         End If
         ActBillNumber = TxtBill.Text
         Dim Notes As String = txtNotes.Text
-        RunCommand("UPDATE `" & mdiform.ClientID & "`.`bill` SET `Discount`=@Discount, `Amount`=@Amount, `Doctor`=@Doctor, `Notes`=@Notes, `Agent`=@Agent WHERE `BillNo`=@BillNo",
+        mdiform.BillStatus = BillStore.PaidStatus(mdiform.BillStatus, Val(TxtBalance.Text.Replace(",", "")) <= 0)
+        RunCommand("UPDATE `" & mdiform.ClientID & "`.`bill` SET `Discount`=@Discount, `Amount`=@Amount, `Doctor`=@Doctor, `Notes`=@Notes, `Agent`=@Agent, `Status`=@Status WHERE `BillNo`=@BillNo",
                    "@Discount", Val(TxtDiscount.Text.Replace(",", "")), "@Amount", Val(TxtTotal.Text.Replace(",", "")), "@Doctor", cbodr.Text,
-                   "@Notes", Notes, "@Agent", cboCollected.Text & "|" & txtIP.Text, "@BillNo", TxtBill.Text)
+                   "@Notes", Notes, "@Agent", cboCollected.Text & "|" & txtIP.Text, "@Status", mdiform.BillStatus, "@BillNo", TxtBill.Text)
         For Each Removed As String In TestsRemoved.Split("|")
             If Removed <> "" Then BillStore.RemoveTest(TxtBill.Text, Removed, cn)
         Next

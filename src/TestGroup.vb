@@ -415,7 +415,6 @@ Public Class TestGroup
                 LoadGroup(TestId)
             End If
             i = InStr(i, TestString, ",")
-            i = i + 1
         Next
     End Sub
 
@@ -651,7 +650,6 @@ Public Class TestGroup
                     If (GetTestsFromGroup(Mid(NewTestStr, 2, Len(NewTestStr))).Contains(GroupID & ",")) Then IsDuplicate = True
                 End If
                 i = InStr(i, gTests, ",")
-                i = i + 1
             Next
         End If
         Return IsDuplicate

@@ -28,7 +28,8 @@ Partial Public Class customer1
         TxtBill.Text = NextBill
         Dim Total As Decimal = Val(TxtTotal.Text.Replace(",", ""))
         Dim Discount As Decimal = Val(TxtDiscount.Text.Replace(",", ""))
-        Query = "INSERT INTO `" & mdiform.ClientID & "`.`Bill` (`BillNo`,`CID`,`Date`,`Doctor`,`Discount`,`Amount`,`Status`,`Notes`,`Agent`,`RepDate`) VALUES (@BillNo,@CID,@Date,@Doctor,@Discount,@Amount,'0',@Notes,@Agent,@RepDate)"
+        mdiform.BillStatus = BillStore.PaidStatus("0", Val(TxtBalance.Text.Replace(",", "")) <= 0)
+        Query = "INSERT INTO `" & mdiform.ClientID & "`.`Bill` (`BillNo`,`CID`,`Date`,`Doctor`,`Discount`,`Amount`,`Status`,`Notes`,`Agent`,`RepDate`) VALUES (@BillNo,@CID,@Date,@Doctor,@Discount,@Amount,@Status,@Notes,@Agent,@RepDate)"
         Query1 = "INSERT INTO `" & mdiform.ClientID & "`.`billreceipt` (`BillNo`,`CID`,`Date`,`Amount`,`Discount`,`Recieved`,`Balance`) VALUES (@BillNo,@CID,@Date,@Amount,@Discount,@Recieved,@Balance)"
         Try
             cn.Open()
@@ -40,6 +41,7 @@ Partial Public Class customer1
                 .AddWithValue("@Doctor", Trim(cbodr.Text))
                 .AddWithValue("@Discount", Discount)
                 .AddWithValue("@Amount", Total)
+                .AddWithValue("@Status", mdiform.BillStatus)
                 .AddWithValue("@Notes", DiscountReason)
                 .AddWithValue("@Agent", cboCollected.Text & "|" & txtRSBY.Text)
                 .AddWithValue("@RepDate", Now)

@@ -203,12 +203,12 @@ Partial Public Class tech
         End Try
     End Sub
 
-    ''' <summary>Save: results back into the bill; a new bill becomes saved (2) and goes to the server.</summary>
+    ''' <summary>Save: results back into the bill; a new bill becomes saved (2, or 5 when paid) and goes to the server.</summary>
     Private Sub BtnSave_Click(sender As Object, e As EventArgs) Handles BtnSave.Click
         If TxtSid.Text = "" Or DGW1.Rows.Count = 0 Then Exit Sub
         DGW1.EndEdit()
         UpdateTests(TxtSid.Text)
-        If mdiform.BillStatus = "0" Or mdiform.BillStatus = "1" Then UpdateBill(TxtSid.Text, "2") Else UpdateBill(TxtSid.Text, mdiform.BillStatus)
+        If mdiform.BillStatus = "0" Or mdiform.BillStatus = "1" Then UpdateBill(TxtSid.Text, BillStore.PaidStatus("2", mdiform.BillStatus = "1")) Else UpdateBill(TxtSid.Text, mdiform.BillStatus)
         UpdateToServer(mdiform.BillStatus)
         LoadStatus()
         btnPrint.Enabled = True

@@ -404,25 +404,36 @@ Public Class CatalogueTests
         Lab.Run(Sub()
             Lab.Open()
             Catalogue.Seed()
-            Lab.Sql("INSERT INTO testgroup (ID, GroupName, Tests, Rate, GroupCode, Section) VALUES (1,'CBC','T1,',350,'CBC','HAEMATOLOGY'), (12,'Renal Profile','T13,',400,'RFT','BIOCHEMISTRY')")
+            Lab.Sql("INSERT INTO testgroup (ID, GroupName, Tests, Rate, GroupCode, Section) VALUES (1,'CBC','T1,T17,',350,'CBC','HAEMATOLOGY'), (12,'Renal Profile','T13,',400,'RFT','BIOCHEMISTRY'), (3,'Panel','G1,',900,'PNL','BIOCHEMISTRY')")
             Lab.Frm.mdiform.TestGroupEditer.PerformClick()
             Dim Form = Lab.Frm.TestGroup
             Dim Row = Form.DGW1.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = "1")
             Form.DGW1.CurrentCell = Row.Cells(1)
-            Assert.Equal(1, Form.DgwTestList.Rows.Count)
-            Form.BtnAdd.PerformClick()
-            Form.TxtTests.Text = "Renal"
-            Lab.Invoke(Form, "loadTestsAndGroups")
-            Form.DgwTests.CurrentCell = Form.DgwTests.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = "Renal Profile").Cells(1)
-            Form.BtnAddTest.PerformClick()
-            ' The member group goes first.
-            Form.DgwTestList.CurrentCell = Form.DgwTestList.Rows(1).Cells(1)
+            ' Every member is listed, not the first alone.
+            Assert.Equal({"1", "17"}, Form.DgwTestList.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
+            Dim Add = Sub(Name As String)
+                          Form.BtnAdd.PerformClick()
+                          Form.TxtTests.Text = Name
+                          Lab.Invoke(Form, "loadTestsAndGroups")
+                          Form.DgwTests.CurrentCell = Form.DgwTests.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = Name).Cells(1)
+                          Form.BtnAddTest.PerformClick()
+                      End Sub
+            Add("Renal Profile")
+            ' The member group goes second.
+            Form.DgwTestList.CurrentCell = Form.DgwTestList.Rows(2).Cells(1)
             Form.BtnUp.PerformClick()
             Using Answers As New Dialogs("OK")
                 Form.BtnSave.PerformClick()
                 Assert.Equal({"torreBex: Group Successfully Updated"}, Answers.Seen)
             End Using
-            Assert.Equal("G12,T1,", Lab.Sql("SELECT Tests FROM testgroup WHERE ID=1"))
+            Assert.Equal("T1,G12,T17,", Lab.Sql("SELECT Tests FROM testgroup WHERE ID=1"))
+            ' A member group that lists this group is refused, wherever it stands.
+            Add("Panel")
+            Using Answers As New Dialogs("OK")
+                Form.BtnSave.PerformClick()
+                Assert.Equal({"torreBex: Group Repeats. Please correct and continue..."}, Answers.Seen)
+            End Using
+            Assert.Equal("T1,G12,T17,", Lab.Sql("SELECT Tests FROM testgroup WHERE ID=1"))
             Lab.Close(Form)
             ' Billed, the group brings its member group's test and its own.
             Dim Bill = Customer1Tests.NewPatient()
@@ -430,7 +441,7 @@ Public Class CatalogueTests
             Lab.Invoke(Bill, "updateTotal")
             Bill.ChkPrint.Checked = False
             Bill.btnSaveBill.PerformClick()
-            Assert.Equal("1,13,G1,G12", Lab.Sql("SELECT group_concat(TestID ORDER BY TestID) FROM tests WHERE BillNo=100002"))
+            Assert.Equal("1,13,17,G1,G12", Lab.Sql("SELECT group_concat(TestID ORDER BY TestID) FROM tests WHERE BillNo=100002"))
             Lab.Close(Bill)
         End Sub)
     End Sub

@@ -115,4 +115,46 @@ Public Class FrmBillTests
             Lab.Close(Form)
         End Sub)
     End Sub
+    <Fact>
+    Public Sub BillPaidInFullTakesThePaidFormOfItsStatus()
+        Lab.Run(Sub()
+            Lab.Open()
+            Catalogue.Seed()
+            Dim Status = Function() CInt(Lab.Sql("SELECT `Status` FROM bill WHERE BillNo=100002"))
+            Dim Billing = Customer1Tests.NewPatient()
+            Lab.Invoke(Billing, "AddTests", "1", "Test")
+            Lab.Invoke(Billing, "updateTotal")
+            Billing.txtAdv.Text = "100"
+            Billing.ChkPrint.Checked = False
+            Billing.btnSaveBill.PerformClick()
+            Lab.Close(Billing)
+            Assert.Equal(1, Status())
+            Lab.Frm.mdiform.PopulateTree()
+            Assert.Equal(Color.Green, Lab.Frm.mdiform.DGW1.Rows(0).Cells(0).Style.ForeColor)
+            ' Saving the results keeps it paid.
+            Dim Results = Lab.Frm.tech
+            Results.Show()
+            Results.TxtSid.Text = "100002"
+            Results.DGW1.Rows(0).Cells(2).Value = "14"
+            Results.BtnSave.PerformClick()
+            Lab.Close(Results)
+            Assert.Equal(5, Status())
+            ' A test added leaves a balance; paying it clears it again.
+            Dim Form = Open("100002")
+            Lab.Invoke(Form, "AddTests", "17", "Test")
+            Lab.Invoke(Form, "updateTotal")
+            Using Answers As New Dialogs("OK")
+                Form.BtnSave.PerformClick()
+            End Using
+            Assert.Equal(2, Status())
+            Dim Pay As Integer = Form.DgPAY.Rows.Count - 2
+            Form.DgPAY.Rows(Pay).Cells(1).Value = "350"
+            Lab.Invoke(Form, "DgPAY_CellEndEdit", Form.DgPAY, New DataGridViewCellEventArgs(1, Pay))
+            Using Answers As New Dialogs("OK")
+                Form.BtnSave.PerformClick()
+            End Using
+            Assert.Equal(5, Status())
+            Lab.Close(Form)
+        End Sub)
+    End Sub
 End Class

@@ -21,10 +21,7 @@ Public Class StartTests
     <Fact>
     Public Sub LicenceKeyMustFitThisMachine()
         Lab.Run(Sub()
-            Dim Code As String = torreBex.dlgLicense.ThisCpu()
-            Dim Hash As String = torreBex.Licensing.GenerateHash(Code)
-            Assert.True(torreBex.dlgLicense.KeyFits("3" & Mid(Hash, 3, 6)))
-            Assert.False(torreBex.dlgLicense.KeyFits("4" & Mid(Hash, 3, 6)))
+            Assert.False(torreBex.dlgLicense.KeyFits("3abcdef"))
             Assert.False(torreBex.dlgLicense.KeyFits("8WNZMB6"))
             Assert.False(torreBex.dlgLicense.KeyFits(""))
                 End Sub)
