@@ -107,7 +107,7 @@ Partial Public Class customer1
         Dim iWidth As Integer = 0
         Dim iHeight As Integer = 0
         Dim CellRect As Rectangle
-        CellRect = DGW1.GetCellDisplayRectangle(1, iRowIndex, False)
+        CellRect = DGW1.GetRowDisplayRectangle(iRowIndex, False)
         iYValue = CellRect.Y + DGW1.Top + 21
         If CellRect.Y > 260 Then
             iYValue = 489

@@ -143,6 +143,8 @@ Partial Public Class tech
         CBCPrinted = False
         HasCBC = False
         PageSE.Clear()
+        ' The preview leaves its own controller on the document; the print goes to the printer.
+        PrintDocument1.PrintController = New System.Drawing.Printing.StandardPrintController
         ' The dialog appears only when chkPrinter is checked. Otherwise the saved ReportPrinter is
         ' used, or the default printer if none is saved.
         If chkPrinter.Checked = True Then
@@ -363,6 +365,7 @@ Partial Public Class tech
         ' PrintSingle prints only the page under preview. The preview is then put back on that
         ' page, because PrintPage is one-based.
         PrintSingle = True
+        PrintDocument1.PrintController = New System.Drawing.Printing.StandardPrintController
         If chkPrinter.Checked = True Then
             PrintDialog1.Document = PrintDocument1
 

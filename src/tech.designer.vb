@@ -219,6 +219,7 @@ Partial Class tech
         Me.DGW1.RowHeadersVisible = False
         DataGridViewCellStyle19.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.DGW1.RowsDefaultCellStyle = DataGridViewCellStyle19
+        Me.DGW1.RowTemplate.Height = 32
         Me.DGW1.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
         Me.DGW1.Size = New System.Drawing.Size(1233, 495)
         Me.DGW1.TabIndex = 58

@@ -24,13 +24,17 @@ Public Class Customer1Tests
             Lab.Open()
             Catalogue.Seed()
             Dim Form = NewPatient()
-            Form.TxtTests.Text = "Haemo"
-            Lab.Invoke(Form, "TxtTests_KeyUp", Form.TxtTests, New KeyEventArgs(Keys.O))
-            Assert.True(Form.DgwTests.Visible)
-            Assert.True(Above(Form.TxtTests, Form.DGW1), "The test box lies under the bill's grid")
-            Assert.True(Above(Form.DgwTests, Form.DGW1), "The list of tests lies under the bill's grid")
-            Lab.Invoke(Form, "TxtTests_KeyDown", Form.TxtTests, New KeyEventArgs(Keys.Enter))
-            Assert.Equal("Haemoglobin", Form.DGW1.Rows(0).Cells(2).Value)
+            ' The box stays over the grid after the first test, when the grid has moved to its rate.
+            For Each Typed As String In {"Haemo", "TSH"}
+                Form.TxtTests.Text = Typed
+                Lab.Invoke(Form, "TxtTests_KeyUp", Form.TxtTests, New KeyEventArgs(Keys.O))
+                Assert.True(Form.DgwTests.Visible)
+                Assert.True(Form.DGW1.Bounds.Contains(Form.TxtTests.Bounds), "The test box lies off the bill's grid")
+                Assert.True(Above(Form.TxtTests, Form.DGW1), "The test box lies under the bill's grid")
+                Assert.True(Above(Form.DgwTests, Form.DGW1), "The list of tests lies under the bill's grid")
+                Lab.Invoke(Form, "TxtTests_KeyDown", Form.TxtTests, New KeyEventArgs(Keys.Enter))
+            Next
+            Assert.Equal({"Haemoglobin", "TSH"}, Form.DGW1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(2).Value)))
             Lab.Close(Form)
         End Sub)
     End Sub

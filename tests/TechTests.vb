@@ -28,6 +28,20 @@ Public Class TechTests
         Lab.Invoke(Form, "PrintDocument1_PrintPage", Form.PrintDocument1, Ev)
     End Sub
 
+    ''' <summary>Whether a cell of the grid shows any dark (text) pixel as it is drawn.</summary>
+    Private Shared Function Shows(ByVal Grid As DataGridView, ByVal Column As Integer, ByVal Row As Integer) As Boolean
+        Dim Cell As Rectangle = Grid.GetCellDisplayRectangle(Column, Row, False)
+        Using Picture As New Bitmap(Grid.Width, Grid.Height)
+            Grid.DrawToBitmap(Picture, New Rectangle(0, 0, Grid.Width, Grid.Height))
+            For x As Integer = Cell.Left + 1 To Cell.Right - 2
+                For y As Integer = Cell.Top + 1 To Cell.Bottom - 2
+                    If Picture.GetPixel(x, y).GetBrightness < 0.3 Then Return True
+                Next
+            Next
+        End Using
+        Return False
+    End Function
+
     <Fact>
     Public Sub ResultsAreCalculatedColouredSavedAndApproved()
         Lab.Run(Sub()
@@ -36,6 +50,8 @@ Public Class TechTests
             Assert.Equal(Color.DarkSeaGreen, Form.DGW1.Rows(0).DefaultCellStyle.BackColor)
             Assert.Equal("mg/dL", Form.DGW1.Rows(1).Cells(4).Value)
             Enter(Form, 1, "250")
+            ' Each row is tall enough for its padded text: the name and the value are drawn.
+            Assert.True(Shows(Form.DGW1, 1, 1) And Shows(Form.DGW1, 2, 1))
             Enter(Form, 2, "50")
             Enter(Form, 3, "100")
             ' Out of range (above 200) is coloured, in range is not.
@@ -127,11 +143,16 @@ Public Class TechTests
             Form.BtnSave.PerformClick()
             Form.btnPrint.PerformClick()
             Assert.True(Form.Panel1.Visible)
-            Dim Before As Integer = Printed.Count()
-            Form.Button2.PerformClick()
-            Dim Page As String = Printed.Since(Before, 1)
-            Assert.Contains("Total Cholesterol", Page)
-            Assert.Contains("250", Page)
+            ' PRINT and Print This Page, each after the preview is drawn as on screen.
+            For Each Print As Button In {Form.Button3, Form.Button2}
+                Form.PrintPreviewControl1.Refresh()
+                Dim Before As Integer = Printed.Count()
+                Print.PerformClick()
+                Dim Page As String = Printed.Since(Before, 1)
+                Assert.Contains("Total Cholesterol", Page)
+                Assert.Contains("250", Page)
+            Next
+            Form.PrintPreviewControl1.Refresh()
             Dim Pdf As String = Printed.OnDesktop("Anil Kumar_100002.pdf")
             Using Answers As New Dialogs("Yes", "OK")
                 Form.Button7.PerformClick()
