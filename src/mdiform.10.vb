@@ -230,7 +230,8 @@ Partial Public Class mdiform
     End Sub
 
     Private Sub TlsCustomer_LostFocus(sender As Object, e As EventArgs) Handles TlsCustomer.LostFocus
-        If Not DataGridView1.Focused Then PnlSearch.Visible = False
+        ' Decided once the keyboard has moved: on Mono the list taking it is not Focused yet here.
+        BeginInvoke(New MethodInvoker(Sub() If Not DataGridView1.Focused Then PnlSearch.Visible = False))
         If TlsCustomer.Text = "" Then TlsCustomer.Text = "Search Customer"
     End Sub
 

@@ -146,7 +146,8 @@ Partial Public Class mdiform
 
 
     Private Sub CheckReminders()
-        If DlgReminder.Visible = False Then
+        ' Not while the customer search is open: the check's dialog takes the keyboard from it.
+        If DlgReminder.Visible = False And Not PnlSearch.Visible Then
             Dim InUse As Control = ActiveControl
             SnoozeTimer.Enabled = False
             DlgReminder.PnlReminders.Dock = DockStyle.Fill

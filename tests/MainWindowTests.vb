@@ -179,10 +179,15 @@ Public Class MainWindowTests
             Lab.Invoke(Main, "TlsCustomer_KeyUp", Main.TlsCustomer, New KeyEventArgs(Keys.D4))
             Assert.Equal(1, Main.DataGridView1.Rows.Count)
             Assert.Equal("Sunita Rao", Main.DataGridView1(1, 0).Value)
+            Main.TlsCustomer.Focus()
             Main.TlsCustomer.Text = "Anil"
             Lab.Invoke(Main, "TlsCustomer_KeyUp", Main.TlsCustomer, New KeyEventArgs(Keys.L))
             Assert.Equal("500001", Main.DataGridView1(0, 0).Value.ToString)
-            Main.DataGridView1.CurrentCell = Main.DataGridView1(0, 0)
+            ' The list stays open through the reminder check, and Down takes the keyboard into it.
+            Lab.Invoke(Main, "CheckReminders")
+            Lab.Invoke(Main, "TlsCustomer_KeyUp", Main.TlsCustomer, New KeyEventArgs(Keys.Down))
+            Application.DoEvents()
+            Assert.True(Main.PnlSearch.Visible And Main.DataGridView1.Focused)
             Lab.Invoke(Main, "DataGridView1_KeyDown", Main.DataGridView1, New KeyEventArgs(Keys.Enter))
             Assert.False(Main.PnlSearch.Visible)
             Dim Patient = Lab.Frm.customer1
