@@ -165,12 +165,31 @@ Partial Public Class FrmPayments
             ' captured at screen size.
             bmp = New Bitmap(pnlAccounts.Width, pnlAccounts.Height)
             thisControl.DrawToBitmap(bmp, New Rectangle(0, 0, pnlAccounts.Width, pnlAccounts.Height))
+            DrawLabels(thisControl, bmp)
             ' The file name is the two-digit day of the month, so a second export for the same
             ' date writes to the same path.
             path = My.Computer.FileSystem.SpecialDirectories.Desktop & "\Accounts\" & Format(DtpDate.Value, "MMM-yyyy") & "\ " & Format(DtpDate.Value, "dd") & ".jpg"
-            bmp.Save(path)
+            bmp.Save(path.Replace("\", IO.Path.DirectorySeparatorChar))
             Me.pnlAccounts.Visible = False
             MsgBox("File Saved to - " & My.Computer.FileSystem.SpecialDirectories.Desktop & "\Accounts\" & Format(DtpDate.Value, "MMM-yyyy"))
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Draws the labels of a voucher panel onto its picture, each where it stands: Mono's
+    ''' DrawToBitmap draws the panel alone.
+    ''' </summary>
+    Private Sub DrawLabels(ByVal Voucher As Control, ByVal Picture As Bitmap)
+        Using g As Graphics = Graphics.FromImage(Picture)
+            For i As Integer = Voucher.Controls.Count - 1 To 0 Step -1
+                Dim Child As Control = Voucher.Controls(i)
+                If Child.Visible And Child.Width > 0 And Child.Height > 0 Then
+                    Using Part As New Bitmap(Child.Width, Child.Height)
+                        Child.DrawToBitmap(Part, New Rectangle(0, 0, Child.Width, Child.Height))
+                        g.DrawImage(Part, Child.Location)
+                    End Using
+                End If
+            Next
+        End Using
     End Sub
 End Class

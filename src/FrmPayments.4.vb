@@ -194,10 +194,11 @@ Partial Public Class FrmPayments
         ' image is saved.
         Dim bmp5 As New Bitmap(pnlWeely.Width, pnlWeely.Height)
         AccRef.DrawToBitmap(bmp5, New Rectangle(0, 0, pnlWeely.Width, pnlWeely.Height))
+        DrawLabels(AccRef, bmp5)
         ' The file name uses the From date only. A second export with the same From date writes to
         ' the same path.
         Dim savePath As String = My.Computer.FileSystem.SpecialDirectories.Desktop & "\Accounts\" & Format(dtpFrom.Value, "MMM-yyyy") & "\Weekly Accounts_" & Format(dtpFrom.Value, "dd_MMM_yyyy") & ".jpg"
-        bmp5.Save(savePath)
+        bmp5.Save(savePath.Replace("\", IO.Path.DirectorySeparatorChar))
         pnlWeely.Visible = False
         MsgBox("File Saved to - " & My.Computer.FileSystem.SpecialDirectories.Desktop & "\Accounts\" & Format(dtpFrom.Value, "MMM-yyyy"), MsgBoxStyle.OkOnly)
     End Sub

@@ -47,14 +47,17 @@ Public Class AccountsTests
             End Using
             Assert.Equal(0L, Lab.Sql("SELECT count(*) FROM payments WHERE PartyName='Courier'"))
             ' The day's voucher image.
-            Dim Desktop As String = My.Computer.FileSystem.SpecialDirectories.Desktop
+            Dim Voucher As String = Path.Combine(My.Computer.FileSystem.SpecialDirectories.Desktop, "Accounts", Format(Now, "MMM-yyyy"), " " & Format(Now, "dd") & ".jpg")
+            File.Delete(Voucher)
             Using Answers As New Dialogs("=Desk", "OK")
                 Form.btnExportDaily.PerformClick()
                 Assert.Contains(Answers.Seen, Function(s) s.Contains("File Saved to"))
             End Using
-            Dim Voucher As String = "Accounts\" & Format(Now, "MMM-yyyy") & "\ " & Format(Now, "dd") & ".jpg"
-            Assert.True(File.Exists(Path.Combine(Desktop, "Accounts", Format(Now, "MMM-yyyy"), " " & Format(Now, "dd") & ".jpg")) Or
-                        Directory.GetFiles(Path.GetDirectoryName(Desktop)).Any(Function(f) f.EndsWith(Voucher)))
+            Assert.True(File.Exists(Voucher))
+            ' The voucher's figures are drawn in it, not a blank page.
+            Using Picture As New Bitmap(Voucher)
+                Assert.True(Lab.Ink(Picture, New Rectangle(Point.Empty, Picture.Size)) > 1000)
+            End Using
             Lab.Close(Form)
         End Sub)
     End Sub

@@ -145,6 +145,17 @@ Friend Module Lab
         Form.Close()
     End Sub
 
+    ''' <summary>How many dark (ink) pixels a picture holds inside an area.</summary>
+    Public Function Ink(ByVal Picture As Bitmap, ByVal Area As Rectangle) As Integer
+        Dim Count As Integer = 0
+        For x As Integer = Area.Left To Area.Right - 1
+            For y As Integer = Area.Top To Area.Bottom - 1
+                If Picture.GetPixel(x, y).GetBrightness < 0.3 Then Count += 1
+            Next
+        Next
+        Return Count
+    End Function
+
     ''' <summary>Types Text into a grid's cell as a user does, through the cell's editing box.</summary>
     Public Sub TypeInto(ByVal Cell As DataGridViewCell, ByVal Text As String)
         Cell.DataGridView.CurrentCell = Cell

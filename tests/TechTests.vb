@@ -33,13 +33,8 @@ Public Class TechTests
         Dim Cell As Rectangle = Grid.GetCellDisplayRectangle(Column, Row, False)
         Using Picture As New Bitmap(Grid.Width, Grid.Height)
             Grid.DrawToBitmap(Picture, New Rectangle(0, 0, Grid.Width, Grid.Height))
-            For x As Integer = Cell.Left + 1 To Cell.Right - 2
-                For y As Integer = Cell.Top + 1 To Cell.Bottom - 2
-                    If Picture.GetPixel(x, y).GetBrightness < 0.3 Then Return True
-                Next
-            Next
+            Return Lab.Ink(Picture, Rectangle.Inflate(Cell, -1, -1)) > 0
         End Using
-        Return False
     End Function
 
     <Fact>
