@@ -177,13 +177,14 @@ Partial Public Class FrmPayments
 
     ''' <summary>
     ''' Draws the labels of a voucher panel onto its picture, each where it stands: Mono's
-    ''' DrawToBitmap draws the panel alone.
+    ''' DrawToBitmap draws the panel alone, and no text in a label no taller than its font's line.
     ''' </summary>
     Private Sub DrawLabels(ByVal Voucher As Control, ByVal Picture As Bitmap)
         Using g As Graphics = Graphics.FromImage(Picture)
             For i As Integer = Voucher.Controls.Count - 1 To 0 Step -1
                 Dim Child As Control = Voucher.Controls(i)
                 If Child.Visible And Child.Width > 0 And Child.Height > 0 Then
+                    If Child.Text <> "" And Child.ClientSize.Height <= Child.Font.Height Then Child.Height += Child.Font.Height + 1 - Child.ClientSize.Height
                     Using Part As New Bitmap(Child.Width, Child.Height)
                         Child.DrawToBitmap(Part, New Rectangle(0, 0, Child.Width, Child.Height))
                         g.DrawImage(Part, Child.Location)

@@ -63,6 +63,30 @@ Public Class AccountsTests
     End Sub
 
     <Fact>
+    Public Sub WeeklyVoucherIsSavedWithEachDaysDateAndBalance()
+        Lab.Run(Sub()
+            Day()
+            Lab.Sql("INSERT INTO billreceipt (BillNo, `Date`, Amount, Discount, Recieved, Balance) VALUES (100002, now() - interval 1 day, 600, 0, 100, 500)")
+            Lab.Frm.mdiform.tlsAcc.PerformClick()
+            Dim Form = Lab.Frm.FrmPayments
+            Form.dtpFrom.Value = Now.AddDays(-3)
+            Form.dtpTo.Value = Now
+            Dim Voucher As String = Path.Combine(My.Computer.FileSystem.SpecialDirectories.Desktop, "Accounts", Format(Form.dtpFrom.Value, "MMM-yyyy"), "Weekly Accounts_" & Format(Form.dtpFrom.Value, "dd_MMM_yyyy") & ".jpg")
+            File.Delete(Voucher)
+            Using Answers As New Dialogs("=Asha", "OK")
+                Form.btnExportWeekly.PerformClick()
+            End Using
+            Assert.Equal({"100.00", "750.00"}, {Form.TotalDate1.Text, Form.TotalDate2.Text})
+            Using Picture As New Bitmap(Voucher)
+                For Each Slot As Label In {Form.lblDate1, Form.TotalDate1, Form.lblDate2, Form.TotalDate2}
+                    Assert.True(Lab.Ink(Picture, Slot.Bounds) > 0, Slot.Name & " is blank in the picture")
+                Next
+            End Using
+            Lab.Close(Form)
+        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub DailyCollectionReportsAndClosesTheDay()
         Lab.Run(Sub()
             Day()
