@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Shown by the main window when no valid licence key is kept. It shows this machine's code and
-''' takes a key; only a key that passes the main window's rule is kept. Cancel or a wrong key
-''' ends the program.
+''' takes a key; only a key that passes the main window's rule is kept. Cancel, a wrong key or
+''' closing the dialog in any other way ends the program.
 ''' </summary>
 Public Class dlgLicense
     Inherits System.Windows.Forms.Form
@@ -46,5 +46,9 @@ Public Class dlgLicense
 
     Private Sub Cancel_Button_Click(sender As Object, e As EventArgs) Handles Cancel_Button.Click
         End
+    End Sub
+
+    Private Sub dlgLicense_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        If DialogResult <> DialogResult.OK Then End
     End Sub
 End Class
