@@ -31,9 +31,9 @@ Public Class DlgReminder
             cn.Open()
             Dim cmd As New MySqlCommand(Query, cn)
             read = cmd.ExecuteReader
+            DGW1.Rows.Clear()
+            DGW2.Rows.Clear()
             If read.HasRows Then
-                DGW1.Rows.Clear()
-                DGW2.Rows.Clear()
                 While read.Read
                     ' The same array fills both grids. Cell 0 is the ID that the update and delete
                     ' statements use, and cell 2 is read back by EDIT into the date picker.
