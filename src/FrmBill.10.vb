@@ -84,7 +84,7 @@ Partial Public Class FrmBill
         ' The image is disposed before any file is deleted, so the file handle it holds is
         ' released first.
         img.Dispose()
-        File.Delete(Application.StartupPath & "\SampleID.jpg")
+        File.Delete(Application.UserAppDataPath & "\SampleID.jpg")
         ' The notes are printed below the 50-pixel-high barcode image: the first line at +45 and
         ' the second line at +55.
         e.Graphics.DrawString(txtNotes.Text.Split(vbLf)(0), sbFont, Brushes.Black, Xpos + 20, Ypos + 45)
@@ -109,8 +109,8 @@ Partial Public Class FrmBill
         dat.AppendLine("DIRECTION " & 1)
         dat.AppendLine("CLS")
         dat.AppendLine("BARCODE 20,105,""128"",60,0,0,2.5,1,""" & txtNotes.Text.Split(vbCrLf)(0) & """")
-        dat.AppendLine("TEXT 30,50,""3"",0,1,1,""" & txtNotes.Text.Split(vbLf)(0) & """")
-        dat.AppendLine("TEXT 30,185,""2"",0,1,1,""" & txtNotes.Text.Split(vbLf)(1) & """")
+        dat.AppendLine("TEXT 30,50,""3"",0,1,1,""" & txtNotes.Text.Replace(vbCr, "").Split(vbLf)(0) & """")
+        dat.AppendLine("TEXT 30,185,""2"",0,1,1,""" & txtNotes.Text.Replace(vbCr, "").Split(vbLf)(1) & """")
         ' Str puts a leading space before a positive number, so 3 becomes "PRINT 3".
         dat.AppendLine("PRINT" & Str(sCount))
 
@@ -186,16 +186,18 @@ Partial Public Class FrmBill
             End With
 
             ' Start a connection with the Winspool driver and start your printer
-            OpenPrinter(printerNameAsDescribedByPrintManager, hPrinter, 0)
+            If OpenPrinter(printerNameAsDescribedByPrintManager, hPrinter, 0) = 0 Then
+                Throw New InvalidOperationException("Could not open printer " & printerNameAsDescribedByPrintManager)
+            End If
 
             ' Begin the print job
-            StartDocPrinter(hPrinter, 1, di)
+            Dim ok As Boolean = StartDocPrinter(hPrinter, 1, di) <> 0
 
             ' Begin a print page operation
-            StartPagePrinter(hPrinter)
+            ok = ok AndAlso StartPagePrinter(hPrinter) <> 0
 
             ' Write your printer-specific bytes to the printer
-            WritePrinter(hPrinter, rawStringToSendToThePrinter, rawStringToSendToThePrinter.Length, pdWritten)
+            ok = ok AndAlso WritePrinter(hPrinter, rawStringToSendToThePrinter, rawStringToSendToThePrinter.Length, pdWritten) <> 0
 
             ' End the current page
             EndPagePrinter(hPrinter)
@@ -205,6 +207,10 @@ Partial Public Class FrmBill
 
             ' Close the Winspool's connection
             ClosePrinter(hPrinter)
+
+            If Not ok Then
+                Throw New InvalidOperationException("Printing to " & printerNameAsDescribedByPrintManager & " failed")
+            End If
 
         End Sub
 
