@@ -45,8 +45,8 @@ Partial Public Class FrmBill
     End Sub
 
     ''' <summary>
-    ''' Returns True when any saved coupon row matches. After a database error it returns False, the
-    ''' default for a Boolean function.
+    ''' Returns True when any saved coupon row matches. After a database error it also returns True,
+    ''' so the coupon is not accepted.
     ''' </summary>
     Private Function CouponUsed(ByVal Coupon As String) As Boolean
 
@@ -72,6 +72,7 @@ Partial Public Class FrmBill
 
         Catch myerror As MySqlException
 
+            CouponUsed = True
             MessageBox.Show("Cannot connect to database: " & myerror.Message, "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Warning)
 
         Finally
