@@ -282,7 +282,9 @@ Partial Public Class FrmBill
                             Using pic As New IO.MemoryStream( _
                                imgData, 0, imgData.Length)
                                 pic.Write(imgData, 0, imgData.Length)
-                                CusPhoto.Image = Image.FromStream(pic, True)
+                                Using img As Image = Image.FromStream(pic, True)
+                                    CusPhoto.Image = New Bitmap(img)
+                                End Using
                             End Using
                             ' The Tag records whether a stored photo was shown or the placeholder
                             ' was used.
@@ -393,7 +395,7 @@ Partial Public Class FrmBill
                     ThisRptDate = read.Item("RepDate")
                     ' A bill dated on or before the closed day gets its discount and tests locked,
                     ' whatever the user's status.
-                    If mdiform.DayEndDate >= read.Item("DATE") Then
+                    If mdiform.DayEndDate >= CDate(read.Item("DATE")).Date Then
                         TxtDiscount.ReadOnly = True
                         TxtTests.ReadOnly = True
                         DGW1.ReadOnly = True

@@ -46,6 +46,12 @@ Public Class FrmBillTests
             Assert.Equal("TSH", Form.DGW1.Rows(1).Cells(2).Value)
             Assert.Equal("500.00", Form.txtAdv.Text)
             Lab.Close(Form)
+            ' A bill of a closed day keeps its test rows, for an administrator too.
+            Lab.Sql("UPDATE bill SET `Date`=concat(curdate() - interval 1 day, ' 10:00:00') WHERE BillNo=100002")
+            torreBex.mdiform.DayEndDate = Format(Now.AddDays(-1), "yyyy-MM-dd")
+            Form = Open("100002")
+            Assert.True(Form.DGW1.ReadOnly)
+            Lab.Close(Form)
                 End Sub)
     End Sub
 
