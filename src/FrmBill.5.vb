@@ -157,17 +157,17 @@ Partial Public Class FrmBill
             For i = 0 To sTurkishString.Length - 1
                 Select Case AscW(sTurkishString.Chars(i))
 
-                    Case 253
+                    Case 305
                         sReturnString = sReturnString & "i"
-                    Case 221
+                    Case 304
                         sReturnString = sReturnString & "I"
                     Case 231 'LATIN SMALL LETTER C WITH CEDILLA
                         sReturnString = sReturnString & "c"
                     Case 199
                         sReturnString = sReturnString & "C"
-                    Case 254
+                    Case 351
                         sReturnString = sReturnString & "s"
-                    Case 222
+                    Case 350
                         sReturnString = sReturnString & "S"
                     Case 246
                         sReturnString = sReturnString & "o"
@@ -177,9 +177,9 @@ Partial Public Class FrmBill
                         sReturnString = sReturnString & "u"
                     Case 220
                         sReturnString = sReturnString & "U"
-                    Case 240
+                    Case 287
                         sReturnString = sReturnString & "g"
-                    Case 208
+                    Case 286
                         sReturnString = sReturnString & "G"
                     Case Else
                         sReturnString = sReturnString & sTurkishString.Chars(i)
