@@ -77,7 +77,7 @@ Partial Public Class FrmBill
                 TestMargin = 25
             ElseIf (DGW1.RowCount > 6) And (DGW1.RowCount < 10) Then
                 TestMargin = 18
-            ElseIf (DGW1.RowCount > 10) And (DGW1.RowCount < 30) Then
+            ElseIf DGW1.RowCount > 10 Then
                 TestMargin = 15
             Else
                 TestMargin = 25
@@ -93,7 +93,7 @@ Partial Public Class FrmBill
                 e.Graphics.DrawString(DGW1.Rows(z).Cells(3).Value, pFont, Brushes.Black, 500 - e.Graphics.MeasureString(DGW1.Rows(z).Cells(3).Value, pFont).Width, TestReady)
                 ' Allows 31 rows per page. StartTest keeps the next row index across PrintPage
                 ' calls. For example, 70 rows print as rows 0-30, 31-61 and 62-69.
-                If counter > 30 Then
+                If counter > 30 AndAlso z < DGW1.RowCount - 1 Then
                     counter = 0
                     StartTest = z + 1
                     e.HasMorePages = True
@@ -104,28 +104,28 @@ Partial Public Class FrmBill
 
             Yaxis = 680
             e.Graphics.DrawString("Total", bFont, Brushes.Black, 320, Yaxis)
-            e.Graphics.DrawString(TxtTotal.Text, bFont, Brushes.Black, 500 - e.Graphics.MeasureString(TxtTotal.Text, pFont).Width, Yaxis)
+            e.Graphics.DrawString(TxtTotal.Text, bFont, Brushes.Black, 500 - e.Graphics.MeasureString(TxtTotal.Text, bFont).Width, Yaxis)
             ' Val gives 0 for blank or non-numeric text, so the discount layout is then skipped.
             ' With a discount, Advance and Balance move to a left column right-aligned at x = 280.
             If Val(TxtDiscount.Text) > 0 Then
                 e.Graphics.DrawString("Discount", bFont, Brushes.Black, 320, Yaxis + 20)
-                e.Graphics.DrawString(TxtDiscount.Text, bFont, Brushes.Black, 500 - e.Graphics.MeasureString(TxtDiscount.Text, pFont).Width, Yaxis + 20)
+                e.Graphics.DrawString(TxtDiscount.Text, bFont, Brushes.Black, 500 - e.Graphics.MeasureString(TxtDiscount.Text, bFont).Width, Yaxis + 20)
 
                 e.Graphics.DrawString("G.Total", bFont, Brushes.Black, 320, Yaxis + 40)
-                e.Graphics.DrawString(Gtotal.Text, bFont, Brushes.Black, 500 - e.Graphics.MeasureString(Gtotal.Text, pFont).Width, Yaxis + 40)
+                e.Graphics.DrawString(Gtotal.Text, bFont, Brushes.Black, 500 - e.Graphics.MeasureString(Gtotal.Text, bFont).Width, Yaxis + 40)
 
 
                 e.Graphics.DrawString("Advance", bFont, Brushes.Black, 100, Yaxis + 20)
-                e.Graphics.DrawString(txtAdv.Text, bFont, Brushes.Black, 280 - e.Graphics.MeasureString(txtAdv.Text, pFont).Width, Yaxis + 20)
+                e.Graphics.DrawString(txtAdv.Text, bFont, Brushes.Black, 280 - e.Graphics.MeasureString(txtAdv.Text, bFont).Width, Yaxis + 20)
 
                 e.Graphics.DrawString("Balance", bFont, Brushes.Black, 100, Yaxis + 40)
-                e.Graphics.DrawString(TxtBalance.Text, bFont, Brushes.Black, 280 - e.Graphics.MeasureString(TxtBalance.Text, pFont).Width, Yaxis + 40)
+                e.Graphics.DrawString(TxtBalance.Text, bFont, Brushes.Black, 280 - e.Graphics.MeasureString(TxtBalance.Text, bFont).Width, Yaxis + 40)
             Else
                 e.Graphics.DrawString("Advance", bFont, Brushes.Black, 320, Yaxis + 20)
-                e.Graphics.DrawString(txtAdv.Text, bFont, Brushes.Black, 500 - e.Graphics.MeasureString(txtAdv.Text, pFont).Width, Yaxis + 20)
+                e.Graphics.DrawString(txtAdv.Text, bFont, Brushes.Black, 500 - e.Graphics.MeasureString(txtAdv.Text, bFont).Width, Yaxis + 20)
 
                 e.Graphics.DrawString("Balance", bFont, Brushes.Black, 320, Yaxis + 40)
-                e.Graphics.DrawString(TxtBalance.Text, bFont, Brushes.Black, 500 - e.Graphics.MeasureString(TxtBalance.Text, pFont).Width, Yaxis + 40)
+                e.Graphics.DrawString(TxtBalance.Text, bFont, Brushes.Black, 500 - e.Graphics.MeasureString(TxtBalance.Text, bFont).Width, Yaxis + 40)
             End If
 
             e.Graphics.PageUnit = GraphicsUnit.Inch
