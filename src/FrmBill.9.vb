@@ -81,13 +81,16 @@ Partial Public Class FrmBill
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
-        On Error Resume Next
-        Bcc1.Data = txtNotes.Text.Split(vbCr)(0)
-        Bcc1.SaveToFile(Application.UserAppDataPath & "\SampleID.jpg")
-        PrintRBarcode.PrinterSettings.PrinterName = My.Settings.BarcodePrinter
-        PrintRBarcode.DefaultPageSettings.Landscape = False
-        PrintRBarcode.DefaultPageSettings.PaperSize = New System.Drawing.Printing.PaperSize("custom", 200, 100)
-        PrintRBarcode.Print()
+        Try
+            Bcc1.Data = txtNotes.Text.Split(vbCr)(0)
+            Bcc1.SaveToFile(Application.UserAppDataPath & "\SampleID.jpg")
+            PrintRBarcode.PrinterSettings.PrinterName = My.Settings.BarcodePrinter
+            PrintRBarcode.DefaultPageSettings.Landscape = False
+            PrintRBarcode.DefaultPageSettings.PaperSize = New System.Drawing.Printing.PaperSize("custom", 200, 100)
+            PrintRBarcode.Print()
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Information)
+        End Try
     End Sub
 
     Private Sub btnGLBarcode_Click(sender As Object, e As EventArgs) Handles btnGLBarcode.Click
@@ -262,7 +265,7 @@ Partial Public Class FrmBill
         Dim newImage As Image = Image.FromFile(Application.UserAppDataPath & "\SampleID.jpg")
         e.Graphics.DrawImage(newImage, LeftMargin, topMargin + 30, 170, 40)
         newImage.Dispose()
-        File.Delete(Application.StartupPath & "\SampleID.jpg")
+        File.Delete(Application.UserAppDataPath & "\SampleID.jpg")
         e.Graphics.DrawString("Sample ID : ", sFont, Brushes.Black, LeftMargin + 10, topMargin + 65)
         e.Graphics.DrawString(PrintCode, sbFont, Brushes.Black, LeftMargin + 70, topMargin + 65)
         e.Graphics.DrawString(Mid(PrintTests, 1, 25), sFont, Brushes.Black, LeftMargin + 10, topMargin + 75)
@@ -272,7 +275,7 @@ Partial Public Class FrmBill
         If TxtBill.Text <> "" And Val(TxtBalance.Text.Replace(",", "")) > 0 Then
             If mdiform.UPI <> "" And mdiform.UPI.Contains("@") Then
 
-                Dim QrData As String = "upi://pay?pa=" & mdiform.UPI & "&pn=CITY DIAGNOSTICS&am=" & TxtBalance.Text & "&cu=INR&tn=BILL NO : " & mdiform.LabCode & TxtBill.Text & "&"
+                Dim QrData As String = "upi://pay?pa=" & mdiform.UPI & "&pn=CITY DIAGNOSTICS&am=" & TxtBalance.Text.Replace(",", "") & "&cu=INR&tn=BILL NO : " & mdiform.LabCode & TxtBill.Text & "&"
                 Dim qrEncoder As QRCodeEncoder = New QRCodeEncoder()
                 Dim scale As Integer
                 Dim version As Integer
