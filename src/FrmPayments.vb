@@ -188,6 +188,7 @@ Partial Public Class FrmPayments
     Private Sub BtnSave_Click(sender As Object, e As EventArgs) Handles BtnSave.Click
         Dim Amount As String
         Dim Type As String = "0"
+        Dim Dec As Decimal
         Amount = "0.00"
 
 
@@ -196,10 +197,18 @@ Partial Public Class FrmPayments
         If Val(TxtLabExp.Text.Replace(",", "")) <> 0 Then
             ' Str always writes a period as the decimal point and puts a leading space before
             ' positive numbers, e.g. " 1234.5".
-            Amount = Str(Convert.ToDecimal(TxtLabExp.Text.Replace(",", "")))
+            If Not Decimal.TryParse(TxtLabExp.Text.Replace(",", ""), Dec) Then
+                MsgBox("Please Enter Correct Data")
+                Exit Sub
+            End If
+            Amount = Str(Dec)
             Type = 0
         ElseIf Val(TxtOtherExp.Text.Replace(",", "")) <> 0 Then
-            Amount = Str(Convert.ToDecimal(TxtOtherExp.Text.Replace(",", "")))
+            If Not Decimal.TryParse(TxtOtherExp.Text.Replace(",", ""), Dec) Then
+                MsgBox("Please Enter Correct Data")
+                Exit Sub
+            End If
+            Amount = Str(Dec)
             Type = 1
         Else
             MsgBox("Please Enter The Amount", vbInformation)
@@ -294,6 +303,7 @@ Partial Public Class FrmPayments
     End Sub
 
     Private Sub DataGridView1_CellDoubleClick(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
-        LoadData(DataGridView1.CurrentRow.Cells(0).Value)
+        If e.RowIndex < 0 Then Exit Sub
+        LoadData(DataGridView1.Rows(e.RowIndex).Cells(0).Value)
     End Sub
 End Class
