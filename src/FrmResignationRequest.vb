@@ -75,8 +75,12 @@ Public Class FrmResignationRequest
         Dim res As String = ""
         If e.KeyCode = Keys.Enter Then
             If cboempEmpid.Text <> "" Then
-                res = mdiform.EmpDetails.Item(cboempEmpid.Text)
-                TxtName.Text = res.Split("|")(2)
+                Try
+                    res = mdiform.EmpDetails.Item(cboempEmpid.Text)
+                    TxtName.Text = res.Split("|")(2)
+                Catch ex As Exception
+                    TxtName.Text = ""
+                End Try
             End If
             DtpResDate.Focus()
         End If
