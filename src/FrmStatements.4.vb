@@ -49,21 +49,21 @@ Partial Public Class FrmStatements
 
             If StartBillNo <> "" And EndBillNo <> "" Then
                 Query = "SELECT `Date`,`BillNo`, `Doctor`, `Discount`,`Amount`,`Cid`, (Select `Name` from Customer where `Customer`.`Cid`=`Bill`.`Cid`) as `Name`, "
-                ' Only one receipt is counted, and only if it is dated the same calendar day as
-                ' the bill. IFNULL turns "no receipt" into 0 so the totals stay numeric.
-                Query += " IFNULL((Select `Recieved` from labsoft.billreceipt where `Bill`.`BillNo`=`BillReceipt`.`BillNo` and Date(`Bill`.`Date`)=Date(`BillReceipt`.`Date`) limit 1),0) as `Received` "
+                ' The receipts dated the same calendar day as the bill are added together.
+                ' IFNULL turns "no receipt" into 0 so the totals stay numeric.
+                Query += " IFNULL((Select sum(`Recieved`) from labsoft.billreceipt where `Bill`.`BillNo`=`BillReceipt`.`BillNo` and Date(`Bill`.`Date`)=Date(`BillReceipt`.`Date`)),0) as `Received` "
                 Query += " FROM labsoft.bill where `BillNo` between @StartBillNo and @EndBillNo and `status` <>'-1';"
             ElseIf StartBillNo <> "" And EndBillNo = "" Then
                 Query = "SELECT `Date`,`BillNo`, `Doctor`, `Discount`,`Amount`,`Cid`, (Select `Name` from Customer where `Customer`.`Cid`=`Bill`.`Cid`) as `Name`, "
-                Query += " IFNULL((Select `Recieved` from labsoft.billreceipt where `Bill`.`BillNo`=`BillReceipt`.`BillNo` and Date(`Bill`.`Date`)=Date(`BillReceipt`.`Date`) limit 1),0) as `Received` "
+                Query += " IFNULL((Select sum(`Recieved`) from labsoft.billreceipt where `Bill`.`BillNo`=`BillReceipt`.`BillNo` and Date(`Bill`.`Date`)=Date(`BillReceipt`.`Date`)),0) as `Received` "
                 Query += " FROM labsoft.bill where `BillNo` >= @StartBillNo and date(`Date`) between date('" & Format(DtpFromDate.Value, "yyyy-MM-dd") & "') and date('" & Format(DtpToDate.Value, "yyyy-MM-dd") & "') and `status` <>'-1';"
             ElseIf StartBillNo = "" And EndBillNo <> "" Then
                 Query = "SELECT `Date`,`BillNo`, `Doctor`, `Discount`,`Amount`,`Cid`, (Select `Name` from Customer where `Customer`.`Cid`=`Bill`.`Cid`) as `Name`, "
-                Query += " IFNULL((Select `Recieved` from labsoft.billreceipt where `Bill`.`BillNo`=`BillReceipt`.`BillNo` and Date(`Bill`.`Date`)=Date(`BillReceipt`.`Date`) limit 1),0) as `Received` "
+                Query += " IFNULL((Select sum(`Recieved`) from labsoft.billreceipt where `Bill`.`BillNo`=`BillReceipt`.`BillNo` and Date(`Bill`.`Date`)=Date(`BillReceipt`.`Date`)),0) as `Received` "
                 Query += " FROM labsoft.bill where `BillNo` <= @EndBillNo and date(`Date`) between date('" & Format(DtpFromDate.Value, "yyyy-MM-dd") & "') and date('" & Format(DtpToDate.Value, "yyyy-MM-dd") & "') and `status` <>'-1';"
             Else
                 Query = "SELECT `Date`,`BillNo`, `Doctor`, `Discount`,`Amount`,`Cid`, (Select `Name` from Customer where `Customer`.`Cid`=`Bill`.`Cid`) as `Name`, "
-                Query += " IFNULL((Select `Recieved` from labsoft.billreceipt where `Bill`.`BillNo`=`BillReceipt`.`BillNo` and Date(`Bill`.`Date`)=Date(`BillReceipt`.`Date`) limit 1),0) as `Received` "
+                Query += " IFNULL((Select sum(`Recieved`) from labsoft.billreceipt where `Bill`.`BillNo`=`BillReceipt`.`BillNo` and Date(`Bill`.`Date`)=Date(`BillReceipt`.`Date`)),0) as `Received` "
                 Query += " FROM labsoft.bill where date(`Date`) between date('" & Format(DtpFromDate.Value, "yyyy-MM-dd") & "') and date('" & Format(DtpToDate.Value, "yyyy-MM-dd") & "') and `status` <>'-1';"
             End If
             Dim cmd As MySqlCommand = New MySqlCommand(Query, cn)
@@ -189,7 +189,7 @@ Partial Public Class FrmStatements
 
             ' date(`Date`) drops the time part, so the first column shows only the day.
             Query = "SELECT date(`Date`) as `Date`,`BillNo`, `Doctor`, `Discount`,`Amount`,`Cid`, (Select `Name` from Customer where `Customer`.`Cid`=`Bill`.`Cid`) as `Name`, "
-            Query += " IFNULL((Select `Recieved` from labsoft.billreceipt where `Bill`.`BillNo`=`BillReceipt`.`BillNo` and Date(`Bill`.`Date`)=Date(`BillReceipt`.`Date`) limit 1),0) as `Received` "
+            Query += " IFNULL((Select sum(`Recieved`) from labsoft.billreceipt where `Bill`.`BillNo`=`BillReceipt`.`BillNo` and Date(`Bill`.`Date`)=Date(`BillReceipt`.`Date`)),0) as `Received` "
             Query += " FROM labsoft.bill where date(`Date`) between date('" & Format(DtpFromDate.Value, "yyyy-MM-dd") & "') and date('" & Format(DtpToDate.Value, "yyyy-MM-dd") & "') and `status` ='-1';"
 
             Dim cmd As MySqlCommand = New MySqlCommand(Query, cn)
@@ -207,7 +207,7 @@ Partial Public Class FrmStatements
                     If Not chkDetailed.Checked Then
                         ' The short row leaves out bill number, patient and doctor. It gives date,
                         ' amount, discount, received and balance.
-                        raw = New String() {Format(read("Date"), "dd-MMM-yyyy"), read("Amount"), read("Discount"), read("Received"), read("Amount") - read("Discount") - read("Received")}
+                        raw = New String() {Format(read("Date"), "dd-MMM-yyyy"), "", "", "", read("Amount"), read("Discount"), read("Received"), read("Amount") - read("Discount") - read("Received")}
                     Else
                         ' Balance is Amount minus Discount minus Received. For example, 1000 - 100
                         ' - 500 gives 400.
