@@ -111,7 +111,7 @@ Partial Public Class FrmStatements
             If DailySTTSuccess Then
                 ' A past day that is already day-ended cannot be e-mailed again unless Status is
                 ' 1.
-                If DtpToDate.Value < Now.Date And mdiform.Status <> 1 And CDate(mdiform.DayEndDate) = DtpToDate.Value Then
+                If DtpToDate.Value < Now.Date And mdiform.Status <> 1 And CDate(mdiform.DayEndDate) = DtpToDate.Value.Date Then
                     btnEmailAcc.Enabled = False
                 ElseIf CDate(mdiform.DayEndDate) > DtpToDate.Value And mdiform.Status <> 1 Then
                     btnEmailAcc.Enabled = False
@@ -181,6 +181,13 @@ Partial Public Class FrmStatements
             yPos = yPos + 15
             Dim textSize As XSize
             Dim pozX As Single
+            ' A4 is 842 points tall. At 820 a new page starts and the rows continue from y = 40.
+            If yPos >= 820 Then
+                yPos = 40
+                pg = pdf.AddPage()
+                pg.Size = PageSize.A4
+                gfx = XGraphics.FromPdfPage(pg)
+            End If
             If DataGridView1.Rows(RowNo).DefaultCellStyle.BackColor = Color.DimGray Then
                 FONT = New XFont(fontName, fontSize, XFontStyle.Bold)
                 gfx.DrawRectangle(Pens.Silver, 25, yPos - 10, 565, 15)
@@ -198,13 +205,6 @@ Partial Public Class FrmStatements
                 FONT = New XFont(fontName, fontSize)
                 gfx.DrawRectangle(Pens.Silver, 25, yPos - 10, 565, 15)
                 BottomText = ""
-            End If
-            ' A4 is 842 points tall. At 820 a new page starts and the rows continue from y = 40.
-            If yPos >= 820 Then
-                yPos = 40
-                pg = pdf.AddPage()
-                pg.Size = PageSize.A4
-                gfx = XGraphics.FromPdfPage(pg)
             End If
             For ColumnNo As Integer = 0 To DataGridView1.ColumnCount - 1
                 If BottomText <> "" Then
