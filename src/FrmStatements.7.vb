@@ -128,6 +128,7 @@ Partial Public Class FrmStatements
 
             ' Row back colours set on the grid mark special rows. DimGray and AliceBlue rows print
             ' bold over a shaded 780×18 band, and others get only the border.
+            If pFont IsNot Nothing Then pFont.Dispose()
             If DataGridView1.Rows(i).DefaultCellStyle.BackColor = Color.DimGray Then
                 pFont = New Font(FontName, FontSize, FontStyle.Bold)
                 Dim rect As New Rectangle(40, yPos - 2, 780, 18)
@@ -201,7 +202,7 @@ Partial Public Class FrmStatements
 
                     If cboType.Text = "DAILY STATEMENT" Then
                         xPos = 520
-                    ElseIf cboType.Text = "DAILY STATEMENT" Then
+                    ElseIf cboType.Text = "DAILY LEDGER" Then
                         xPos = 480
                     Else
                         xPos = 550
