@@ -21,10 +21,12 @@ Public Class FrmTestEdit
             read = cmd.ExecuteReader
             If read.HasRows Then
                 While read.Read
-                    AutoSection.Add(read("Section"))
-                    ' Items are appended without clearing CboSection, and this runs once, from
-                    ' Load.
-                    CboSection.Items.Add(read("Section"))
+                    If Not IsDBNull(read("Section")) Then
+                        AutoSection.Add(read("Section"))
+                        ' Items are appended without clearing CboSection, and this runs once, from
+                        ' Load.
+                        CboSection.Items.Add(read("Section"))
+                    End If
                 End While
             End If
             cn.Close()
@@ -157,11 +159,10 @@ Public Class FrmTestEdit
                 Next
             Next
             da.Update(DT)
-        Catch myerror As MySqlException
-            MessageBox.Show("Cannot connect to database: " & myerror.Message, "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation)
-        Finally
             MsgBox("Data saved Successfully")
             DataChanged = False
+        Catch myerror As MySqlException
+            MessageBox.Show("Cannot connect to database: " & myerror.Message, "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation)
         End Try
     End Sub
 
@@ -325,7 +326,12 @@ Public Class FrmTestEdit
         Dim testName = InputBox("Please Enter New Test Name", "Add New Test")
         If Trim(testName) <> "" Then
             AddTest(testName)
-            DGW1.FirstDisplayedScrollingRowIndex = DGW1.Rows.Count - 1
+            For Each row As DataGridViewRow In DGW1.Rows
+                If Not row.IsNewRow AndAlso Convert.ToString(row.Cells(1).Value) = testName Then
+                    DGW1.FirstDisplayedScrollingRowIndex = row.Index
+                    Exit For
+                End If
+            Next
         End If
     End Sub
 
@@ -335,10 +341,16 @@ Public Class FrmTestEdit
         ' Cancel, both leave the test in place.
         If Trim(ans).ToLower = "YES".ToLower Then
             ' On a bound grid, removing the row marks the matching DataRow as deleted.
+            Dim delRow As DataRow = CType(DGW1.CurrentRow.DataBoundItem, DataRowView).Row
             DGW1.Rows.Remove(DGW1.CurrentRow)
             ' da.Update sends every pending change in DT, so unsaved grid edits are written
             ' together with this delete.
-            da.Update(DT)
+            Try
+                da.Update(DT)
+            Catch myerror As MySqlException
+                delRow.RejectChanges()
+                MessageBox.Show("Cannot connect to database: " & myerror.Message, "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation)
+            End Try
         End If
     End Sub
 
@@ -350,13 +362,13 @@ Public Class FrmTestEdit
             TxtRef.Width = 309
             TxtRef.Top = DGW1.Bottom - TxtRef.Height - 30
             TxtRef.Visible = True
-            TxtRef.Text = DGW1.CurrentCell.Value
+            TxtRef.Text = Convert.ToString(DGW1.CurrentCell.Value)
         ElseIf DGW1.CurrentCell.ColumnIndex = 24 Then
             TxtRef.Height = 300
             TxtRef.Width = 758
             TxtRef.Top = DGW1.Bottom - TxtRef.Height - 30
             TxtRef.Visible = True
-            TxtRef.Text = DGW1.CurrentCell.Value
+            TxtRef.Text = Convert.ToString(DGW1.CurrentCell.Value)
         Else
             TxtRef.Visible = False
         End If
@@ -384,9 +396,14 @@ Public Class FrmTestEdit
     Private Sub save_Click(sender As System.Object, e As System.EventArgs) Handles save.Click
         ' This relies on the grid row index matching the DataTable row index, which holds only
         ' while sorting is off.
+        If DGW1.CurrentRow.IsNewRow Then Exit Sub
         DT.Rows(DGW1.CurrentRow.Index).SetField(Of String)(DGW1.CurrentCell.ColumnIndex, TxtRef.Text)
-        da.Update(DT)
-        TxtRef.Visible = False
+        Try
+            da.Update(DT)
+            TxtRef.Visible = False
+        Catch myerror As MySqlException
+            MessageBox.Show("Cannot connect to database: " & myerror.Message, "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation)
+        End Try
     End Sub
 
     Private Sub DGW1_EditingControlShowing(sender As System.Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles DGW1.EditingControlShowing
