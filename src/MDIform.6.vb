@@ -280,11 +280,14 @@ Partial Public Class mdiform
         Try
             Dim url As String = My.Settings.OnlineServer & "/chk_log?Api_key=YOUR_API_KEY&data=" & Uri.EscapeDataString(User & "¦" & Pass)
             Dim request As WebRequest = WebRequest.Create(url)
-            Dim response As WebResponse = request.GetResponse()
-            Dim dataStream As Stream = response.GetResponseStream()
-            Dim reader As New StreamReader(dataStream)
-            Dim Responsefromserver As String = reader.ReadToEnd()
-            reader.Close()
+            Dim Responsefromserver As String
+            Using response As WebResponse = request.GetResponse()
+                Using dataStream As Stream = response.GetResponseStream()
+                    Using reader As New StreamReader(dataStream)
+                        Responsefromserver = reader.ReadToEnd()
+                    End Using
+                End Using
+            End Using
             If Responsefromserver <> "0" Then
                 message2 = Responsefromserver.Replace("{", "").Replace("}", "")
             Else
