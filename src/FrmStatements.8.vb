@@ -27,7 +27,7 @@ Partial Public Class FrmStatements
         End Try
         If mdiform.AutoSendSMS.ToLower = "yes" Then
             mdiform.SMSType = "ACCOUNTS"
-            SMSStatus.AccountsData = "mobile=" & My.Settings.AdminPhone & "&text=" & SMSAmounts
+            SMSStatus.AccountsData = "mobile=" & Uri.EscapeDataString(My.Settings.AdminPhone) & "&text=" & Uri.EscapeDataString(SMSAmounts)
             SMSStatus.Show()
         End If
         SaveDayEnd()

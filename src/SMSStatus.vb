@@ -18,7 +18,7 @@ Public Class SMSStatus
 
     Private Function GenerateSMSFormat(ByVal BillNumber As String) As String
 
-        Dim PhoneNumber, CustomerName, PatientID As String
+        Dim PhoneNumber, PatientID As String, CustomerName As String = ""
 
         Query = "SELECT cID, Status FROM `" + mdiform.ClientID + "`.`bill` WHERE (BillNo like @BillNo )"
 
@@ -80,9 +80,9 @@ Public Class SMSStatus
             txt = InputBox("Please Enter Phone Number...", "ENTER PHONE NUMBER", PhoneNumber)
             If txt <> "" Then
                 If mdiform.SMSType = "ALERT" Then
-                    Return ("mobile=" + txt + "&text=" + "Dear " + CustomerName.Replace(".", " ").Replace("/", " ") + ", Your Test Report is ready. Please Visit  " + mdiform.LabName + "  to Collect Your Reports.")
+                    Return ("mobile=" + Uri.EscapeDataString(txt) + "&text=" + Uri.EscapeDataString("Dear " + CustomerName.Replace(".", " ").Replace("/", " ") + ", Your Test Report is ready. Please Visit  " + mdiform.LabName + "  to Collect Your Reports."))
                 ElseIf mdiform.SMSType = "THANKS" Then
-                    Return ("mobile=" + txt + "&text=" + "Dear " + CustomerName.Replace(".", " ").Replace("/", " ") + ", Your SID No is : " + mdiform.LabCode + SMSBillNo + "; Total Amount is : Rs." + SMSBillAmount + "; Thank you for visiting " + mdiform.LabName)
+                    Return ("mobile=" + Uri.EscapeDataString(txt) + "&text=" + Uri.EscapeDataString("Dear " + CustomerName.Replace(".", " ").Replace("/", " ") + ", Your SID No is : " + mdiform.LabCode + SMSBillNo + "; Total Amount is : Rs." + SMSBillAmount + "; Thank you for visiting " + mdiform.LabName))
                 ElseIf mdiform.SMSType = "LINK" Then
                     Dim BillHash As String
                     Dim ClientHash As String
@@ -107,9 +107,9 @@ Public Class SMSStatus
                     ClientHash = Mid(sbclient.ToString, 1, 10)
 
                     ResultUrl = "http://reports.example/verify.php?fld=" + ClientHash + "-" + Mid(BillHash, 1, 10)
-                    Return ("mobile=" + txt + "&text=" + "Dear " + CustomerName.Replace(".", " ").Replace("/", " ") + ", Your Test Report is ready. View Result Online " + ResultUrl)
+                    Return ("mobile=" + Uri.EscapeDataString(txt) + "&text=" + Uri.EscapeDataString("Dear " + CustomerName.Replace(".", " ").Replace("/", " ") + ", Your Test Report is ready. View Result Online " + ResultUrl))
                 Else
-                    Return ("mobile=" + txt + "&text=" + "Dear " + CustomerName.Replace(".", " ").Replace("/", " ") + ", Your " + mdiform.SMSResult)
+                    Return ("mobile=" + Uri.EscapeDataString(txt) + "&text=" + Uri.EscapeDataString("Dear " + CustomerName.Replace(".", " ").Replace("/", " ") + ", Your " + mdiform.SMSResult))
                 End If
             Else
                 Return "notel"
