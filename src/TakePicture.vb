@@ -129,6 +129,7 @@ Public Class TakePicture
             capImage.Dispose()
         End Using
         customer1.CusPhoto.Image = New Bitmap(capImageCrop, customer1.CusPhoto.ClientSize)
+        capImageCrop.Dispose()
         customer1.CusPhoto.Tag = "ImageSaved"
         If customer1.CusPhoto.Tag <> "ImageSaved" Then
             customer1.CusPhoto.Tag = "Cancel"
