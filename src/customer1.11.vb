@@ -130,6 +130,7 @@ Partial Public Class customer1
 
 
             For Each line As String In (TestsToRequest).Split("|")
+                If line.Replace("^G", "").Replace("^T", "") = "" Then Continue For
                 ' Each entry is "name^G" or "name^T". "G" entries use suFont, all others use
                 ' sFont. An entry without "^" throws.
                 If line.Split("^")(1) = "G" Then
@@ -137,7 +138,7 @@ Partial Public Class customer1
                 Else
                     e.Graphics.DrawString(line.Split("^")(0), sFont, Brushes.Black, PLineLeft, PLineNo)
                 End If
-                e.Graphics.DrawLine(Pens.Silver, 15, PLineNo + 20, 560, PLineNo + 15)
+                e.Graphics.DrawLine(Pens.Silver, 15, PLineNo + 20, 560, PLineNo + 20)
                 PLineNo = PLineNo + PLineHeight
                 'Check if PLineNo is more than Max Line, then create a new Line on the same page
                 If PLineNo > PLineNoMax Then
