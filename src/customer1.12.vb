@@ -95,15 +95,23 @@ Partial Public Class customer1
             lRawBytesSent = 0
             di.DocumentName = printerJobName
             '// Tell the Spooler the type of data we are sending:
-            di.DataType = Nothing
-            ' With no output file the job goes to the printer, and with no datatype the spooler
-            ' uses the printer's default.
+            di.DataType = "RAW"
+            ' With no output file the job goes to the printer.
             di.OutputFile = Nothing
             '// open the printer:
-            OpenPrinter(printerNameAsDescribedByPrintManager, hPrinter, 0)
+            If (OpenPrinter(printerNameAsDescribedByPrintManager, hPrinter, 0) And &HFFFFFFFFL) = 0 Then
+                Throw New InvalidOperationException("The printer could not be opened.")
+            End If
             '// Start a document:
-            StartDocPrinter(hPrinter, 1, di)
-            StartPagePrinter(hPrinter)
+            If (StartDocPrinter(hPrinter, 1, di) And &HFFFFFFFFL) = 0 Then
+                ClosePrinter(hPrinter)
+                Throw New InvalidOperationException("The print document could not be started.")
+            End If
+            If (StartPagePrinter(hPrinter) And &HFFFFFFFFL) = 0 Then
+                EndDocPrinter(hPrinter)
+                ClosePrinter(hPrinter)
+                Throw New InvalidOperationException("The print page could not be started.")
+            End If
             '// Write the document:
             WritePrinter(hPrinter, rawStringToSendToThePrinter, rawStringToSendToThePrinter.Length, lRawBytesSent)
             '// end the physical page and document:
