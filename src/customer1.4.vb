@@ -8,9 +8,9 @@ Partial Public Class customer1
     Private Sub loadData(ByVal FieldID As String, ByVal FieldValue As String)
         OldUser = True
         Dim customerID As String
-        Dim searchValue As String = "%" & FieldValue & "%"
+        Dim searchValue As String = FieldValue
         If FieldID = "CiD" Then
-            Query = "SELECT * FROM `" + mdiform.ClientID + "`.`customer` WHERE (cID like @search )"
+            Query = "SELECT * FROM `" + mdiform.ClientID + "`.`customer` WHERE (cID = @search )"
         ElseIf FieldID = "iPoP" Then
             Query = "SELECT cID FROM `" + mdiform.ClientID + "`.`customer` WHERE (Whatsapp =@whatsapp)"
 
@@ -32,11 +32,12 @@ Partial Public Class customer1
                 cn.Close()
             Catch myerror As MySqlException
                 MessageBox.Show("Cannot connect to database: " & myerror.Message, "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation)
+                Exit Sub
             Finally
                 cn.Dispose()
             End Try
-            Query = "SELECT * FROM `" + mdiform.ClientID + "`.`customer` WHERE (CID like @search )"
-            searchValue = "%" & customerID & "%"
+            Query = "SELECT * FROM `" + mdiform.ClientID + "`.`customer` WHERE (CID = @search )"
+            searchValue = customerID
         End If
         Try
             cn.Open()
@@ -76,7 +77,10 @@ Partial Public Class customer1
                         If Not ByteImg Is Nothing Then
                             Using ms As New IO.MemoryStream(ByteImg, 0, ByteImg.Length)
                                 ms.Write(ByteImg, 0, ByteImg.Length)
-                                Me.CusPhoto.Image = Image.FromStream(ms, True)
+                                ms.Position = 0
+                                Using img As Image = Image.FromStream(ms, True)
+                                    Me.CusPhoto.Image = New Bitmap(img)
+                                End Using
                             End Using
                             Me.CusPhoto.Tag = "ImageSaved"
                         Else
@@ -112,7 +116,7 @@ Partial Public Class customer1
     Function IsValidEmailFormat() As Boolean
         Dim pattern As String
         pattern = ""
-        Dim emailAddressPattern As New Regex("([a-zA-Z0-9_\-\.]+)@((\[[0-9]{1,3}\.[0-9]{1,3}\.[0-9]{1,3}\.)|(([a-zA-Z0-9\-]+\.)+))([a-zA-Z]{2,4}|[0-9]{1,3})", RegexOptions.IgnoreCase Or RegexOptions.Compiled Or RegexOptions.IgnorePatternWhitespace Or RegexOptions.CultureInvariant)
+        Dim emailAddressPattern As New Regex("([a-zA-Z0-9_\-\.]+)@((\[[0-9]{1,3}\.[0-9]{1,3}\.[0-9]{1,3}\.)|(([a-zA-Z0-9\-]+\.)+))([a-zA-Z]{2,}|[0-9]{1,3})", RegexOptions.IgnoreCase Or RegexOptions.Compiled Or RegexOptions.IgnorePatternWhitespace Or RegexOptions.CultureInvariant)
         Dim emailMatch As Match = emailAddressPattern.Match(CusEmail.Text)
 
         If emailMatch.Success Then

@@ -80,6 +80,8 @@ Public Class Customer1Tests
         Lab.Run(Sub()
             Lab.Open()
             Lab.Sql("INSERT INTO customer (CID, `Date`, NAME, AGE, Month, Sex, Phone, Email, Location, Whatsapp) VALUES (500001, now(), 'Anil Kumar', '45', '', 'True', '9876543210', '', 'Town', 'OP77'), (500002, now(), 'Sunita Rao', '30', '', 'False', '9123456789', '', 'Town', '')")
+            ' A patient whose number holds another's in it is not taken for that one.
+            Lab.Sql("INSERT INTO customer (CID, `Date`, NAME, AGE, Month, Sex, Phone, Email, Location, Whatsapp) VALUES (5000010, now(), 'Ravi Nair', '52', '', 'True', '9000000000', '', 'Town', '')")
             Lab.Sql("INSERT INTO bill (BillNo, CID, `Date`, RepDate, Doctor, Amount, `Status`, Agent) VALUES (100002, 500001, now(), now(), 'Dr. Rao', 100, 0, '|')")
             Dim Form = Lab.Frm.customer1
             Form.Show()
