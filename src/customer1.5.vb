@@ -323,7 +323,7 @@ Partial Public Class customer1
                 MsgBox("The Email ID entered Seems Wrong. Please Correct")
                 CusEmail.BackColor = Color.OrangeRed
                 CusEmail.Focus()
-                VerifyData = False
+                Return False
             Else
                 VerifyData = True
             End If
