@@ -16,7 +16,7 @@ Partial Public Class customer1
             If read.HasRows Then
                 While read.Read
                     ' The account balance is the sum of Total_Collection for this customer.
-                    Msg &= Trim(read("TotalCollection"))
+                    If Not IsDBNull(read("TotalCollection")) Then Msg &= Trim(read("TotalCollection"))
                 End While
             End If
             Msg &= ". For Details Call 04900000000"
@@ -219,7 +219,7 @@ Partial Public Class customer1
     Private Sub DGW1_CellEndEdit(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DGW1.CellEndEdit
         If DGW1.CurrentCell.ColumnIndex = 3 And DGW1.CurrentCell.RowIndex < DGW1.RowCount Then
             ' An empty rate becomes 0.00 so that updateTotal can still add the column.
-            If DGW1.CurrentCell.Value <> "" Then
+            If IsNumeric(DGW1.CurrentCell.Value) Then
                 DGW1.CurrentCell.Value = FormatNumber(CDbl(DGW1.CurrentCell.Value), 2)
             Else
                 DGW1.CurrentCell.Value = "0.00"
@@ -237,7 +237,7 @@ Partial Public Class customer1
                 CameFromUP = True
             Else
             End If
-        ElseIf e.KeyCode = Keys.Delete Then
+        ElseIf e.KeyCode = Keys.Delete AndAlso DGW1.CurrentRow IsNot Nothing Then
             DGW1.Rows.Remove(DGW1.CurrentRow)
             ' After a delete, the serial column is renumbered 1..n.
             For i = 0 To DGW1.Rows.Count - 1
@@ -254,7 +254,7 @@ Partial Public Class customer1
             ' With auto-receive on, the advance is set to total minus discount, so the balance
             ' becomes 0.
             If mdiform.AutoRecieve.ToLower = "yes" Then
-                txtAdv.Text = FormatNumber(CDbl(TxtTotal.Text) - CDbl(TxtDiscount.Text), 2)
+                txtAdv.Text = FormatNumber(CDbl(TxtTotal.Text) - CDbl(If(Trim(TxtDiscount.Text) = "", "0", TxtDiscount.Text)), 2)
                 updateBalance()
             End If
         ElseIf e.KeyCode = Keys.Down Then
@@ -311,10 +311,11 @@ Partial Public Class customer1
             cn.Close()
         Catch myerror As MySqlException
             MessageBox.Show("Cannot connect to database: " & myerror.Message, "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation)
+            used = True
         Finally
             cn.Dispose()
         End Try
-        ' If the query fails, used keeps its default False and the coupon counts as unused.
+        ' If the query fails, used is set to True and the coupon counts as used.
         Return used
     End Function
     Private Sub SearchTestsNGroups(ByVal Name As String)
@@ -469,7 +470,7 @@ Partial Public Class customer1
         If Val(TxtDiscount.Text) > 0 Then d = Convert.ToDecimal(TxtDiscount.Text)
         ' When the total is 0, GTotal and TxtBalance keep their previous values.
         If Val(TxtTotal.Text) > 0 Then
-            a = Convert.ToDecimal(txtAdv.Text)
+            If Trim(txtAdv.Text) <> "" Then a = Convert.ToDecimal(txtAdv.Text)
             GTotal.Text = FormatNumber(CDbl(Trim(Str(Convert.ToDecimal(TxtTotal.Text) - d))), 2)
             ' For example, a total of 500, a discount of 50 and an advance of 200 give a grand
             ' total of 450 and a balance of 250.
