@@ -190,7 +190,7 @@ Partial Public Class customer1
     Dim hFont As New Font(FontName, FontSize + 6, FontStyle.Bold)
     Dim sFont As New Font(FontName, FontSize - 2)
     Dim sbFont As New Font(FontName, FontSize - 2, FontStyle.Bold)
-    Dim suFont As New Font(FontName, FontSize - 2, FontStyle.Bold)
+    Dim suFont As New Font(FontName, FontSize - 2, FontStyle.Underline)
     Dim bFont As New Font(FontName, FontSize, FontStyle.Bold)
     Dim uFont As New Font(FontName, FontSize, FontStyle.Underline)
 
