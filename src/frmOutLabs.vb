@@ -112,6 +112,7 @@ Public Class frmOutLabs
 
     Private Sub BtnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDelete.Click
         ' This needs a current row; with an empty grid CurrentRow is Nothing.
+        If DGW1.CurrentRow Is Nothing Then Exit Sub
         Dim result0 As Object = InputBox("Type ""YES"" to delete the Name: " & vbNewLine & vbNewLine & DGW1.CurrentRow.Cells(1).Value, "Delete " & Me.Text, "NO")
         ' The check ignores case, so "yes" confirms too. The default "NO", an empty entry and
         ' Cancel all leave the row alone.
@@ -140,13 +141,12 @@ Public Class frmOutLabs
                 Next
             Next
             da.Update(DT)
-        Catch myerror As MySqlException
-            MessageBox.Show("Cannot connect to database: " & myerror.Message, "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation)
-        Finally
-            ' This runs in Finally, so the message shows and dataChanged resets whether or not
-            ' Update raised a MySqlException.
+            ' This runs only after Update succeeds, so the message shows and dataChanged resets
+            ' only when the data was stored.
             MsgBox("Data saved Successfully")
             dataChanged = False
+        Catch myerror As MySqlException
+            MessageBox.Show("Cannot connect to database: " & myerror.Message, "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation)
         End Try
     End Sub
 
