@@ -629,7 +629,7 @@ Public Class frmRegister
                         If roast1(6).Split(",")(1) = "IN" Then
                             Timein = Convert.ToDateTime(roast1(6).Split(",")(0).ToString)
 
-                            If roast1(7) <> "" Or roast1(7) <> "00:00:00" Then
+                            If roast1(7) <> "" And roast1(7) <> "00:00:00" Then
 
                                 BeforHour = Convert.ToDateTime(roast1(7).ToString)
                             Else
@@ -637,7 +637,7 @@ Public Class frmRegister
                             End If
                         Else
                             TimeOut = Convert.ToDateTime(roast1(6).Split(",")(0).ToString)
-                            If roast1(7) <> "" Or roast1(7) <> "00:00:00" Then
+                            If roast1(7) <> "" And roast1(7) <> "00:00:00" Then
                                 TimeOutHalf = Convert.ToDateTime(roast1(7).ToString)
 
                             Else
@@ -686,6 +686,11 @@ Public Class frmRegister
                 End If
                 ' reset To fix The same timein error
 
+                Timein = Nothing
+                BeforHour = DateTime.Today + TimeSpan.Zero
+                TimeOutHalf = DateTime.Today + TimeSpan.Zero
+                STimeIn = Nothing
+                ETimein = Nothing
                 sTimeOUtHalf = ""
                 eTimeOutHalf = ""
                 TimeOut = Nothing
