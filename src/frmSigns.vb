@@ -77,6 +77,7 @@ Public Class frmSigns
     Private Sub BntUpload_Click(sender As Object, e As EventArgs) Handles BntUpload.Click
         ' The ID comes from the first column of the selected row, so a row must be selected. Str
         ' puts a leading space before non-negative numbers, so 12 becomes ' 12'.
+        If DGW1.CurrentRow Is Nothing Then Return
         Query = "UPDATE `" & mdiform.ClientID & "`.`Sign` SET `Signature`= @Picture WHERE `ID` = '" & Str(CDbl(DGW1.CurrentRow.Cells(0).Value)) & "';"
         Try
             Dim found As Integer
@@ -92,7 +93,7 @@ Public Class frmSigns
                         ' The chosen file is decoded and saved again as JPEG before the bytes are
                         ' stored.
                         img.Save(ms, System.Drawing.Imaging.ImageFormat.Jpeg)
-                        Cmd.Parameters.AddWithValue("@Picture", ms.GetBuffer())
+                        Cmd.Parameters.AddWithValue("@Picture", ms.ToArray())
                     End Using
                 End Using
             Else
@@ -119,6 +120,7 @@ Public Class frmSigns
     End Sub
 
     Private Sub BtnRemove_Click(sender As Object, e As EventArgs) Handles BtnRemove.Click
+        If DGW1.CurrentRow Is Nothing Then Return
         Query = "UPDATE `" & mdiform.ClientID & "`.`Sign` SET `Signature`=Null WHERE `ID` = '" & Str(CDbl(DGW1.CurrentRow.Cells(0).Value)) & "';"
         Try
             Dim found As Integer
@@ -147,17 +149,22 @@ Public Class frmSigns
     End Sub
 
     Private Sub DGW1_CellEnter(sender As Object, e As DataGridViewCellEventArgs) Handles DGW1.CellEnter
-        ' The preview reads DT by the grid's row index, so it assumes grid rows are in the same
-        ' order as DT rows.
-        If Not IsDBNull(DT.Rows(DGW1.CurrentRow.Index)("Signature")) Then
-            Dim buf As Byte() = DT.Rows(DGW1.CurrentRow.Index)("Signature")
+        ' The preview reads the DT row bound to the current grid row, so it follows the grid's
+        ' sort order.
+        Dim oldImage As Image = PctSign.Image
+        Dim row As DataRow = DirectCast(DGW1.CurrentRow.DataBoundItem, DataRowView).Row
+        If Not IsDBNull(row("Signature")) Then
+            Dim buf As Byte() = row("Signature")
             Dim ms As New MemoryStream(buf)
-            PctSign.Image = Image.FromStream(ms)
+            Using img As Image = Image.FromStream(ms)
+                PctSign.Image = New Bitmap(img)
+            End Using
             PctSign.SizeMode = PictureBoxSizeMode.StretchImage
             ms.Close()
         Else
             PctSign.Image = Nothing
         End If
+        If oldImage IsNot Nothing Then oldImage.Dispose()
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
