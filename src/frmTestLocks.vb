@@ -172,16 +172,22 @@ Public Class frmTestLocks
     End Sub
     Private Sub BtnDelete_Click(sender As System.Object, e As System.EventArgs) Handles BtnDelete.Click
         Query = "Delete From  `" & mdiform.ClientID & "`.`Locks` Where `TestCode`=@TestCode;"
-        cn.Open()
-        Dim Cmd As MySqlCommand = New MySqlCommand(Query, cn)
-        ' Column 0 already carries the G/T prefix, so it matches the stored TestCode as is.
-        Cmd.Parameters.AddWithValue("@TestCode", "" & DGW1.CurrentRow.Cells(0).Value)
-        Dim i As Integer = Cmd.ExecuteNonQuery()
-        If i > 0 Then
-        Else
-            MsgBox("Record is not Inserted")
-        End If
-        cn.Close()
+        Try
+            cn.Open()
+            Dim Cmd As MySqlCommand = New MySqlCommand(Query, cn)
+            ' Column 0 already carries the G/T prefix, so it matches the stored TestCode as is.
+            Cmd.Parameters.AddWithValue("@TestCode", "" & DGW1.CurrentRow.Cells(0).Value)
+            Dim i As Integer = Cmd.ExecuteNonQuery()
+            If i > 0 Then
+            Else
+                MsgBox("Record is not Inserted")
+            End If
+            cn.Close()
+        Catch myerror As MySqlException
+            MessageBox.Show("Cannot connect to database: " & myerror.Message, "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation)
+        Finally
+            cn.Dispose()
+        End Try
         LoadTests()
     End Sub
     ''' <summary>
