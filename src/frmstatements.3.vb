@@ -23,15 +23,15 @@ Partial Public Class FrmStatements
             cn.Open()
             If chkDetailed.Checked = False Then
                 Query = "SELECT date(`Date`) as `Date`, sum(`Discount`) as `Discount`,sum(`Amount`) as `Amount`,  "
-                ' Only one receipt dated the same day as the bill is counted, because of limit 1.
+                ' All receipts dated the same day as the bill are added together.
                 ' Receipts on other days appear in the receipts section below.
-                Query &= " sum(IFNULL((Select `Recieved` from obratec.billreceipt where `Bill`.`BillNo`=`BillReceipt`.`BillNo` and Date(`Bill`.`Date`)=Date(`BillReceipt`.`Date`) limit 1),0)) as `Received` "
+                Query &= " sum(IFNULL((Select sum(`Recieved`) from obratec.billreceipt where `Bill`.`BillNo`=`BillReceipt`.`BillNo` and Date(`Bill`.`Date`)=Date(`BillReceipt`.`Date`)),0)) as `Received` "
                 ' Bills with status -1 are left out of both the listing and the totals.
                 Query &= " FROM obratec.bill where date(`Date`) between date(@FromDate) and date(@ToDate) " &
                          " and `status` <>'-1' group by date(`Date`) asc;"
             Else
                 Query = "SELECT `Date`,`BillNo`, `Doctor`, `Discount`,`Amount`,`Notes`,`Cid`, (Select `Name` from Customer where `Customer`.`Cid`=`Bill`.`Cid`) as `Name`, "
-                Query &= " IFNULL((Select `Recieved` from obratec.billreceipt where `Bill`.`BillNo`=`BillReceipt`.`BillNo` and Date(`Bill`.`Date`)=Date(`BillReceipt`.`Date`) limit 1),0) as `Received` "
+                Query &= " IFNULL((Select sum(`Recieved`) from obratec.billreceipt where `Bill`.`BillNo`=`BillReceipt`.`BillNo` and Date(`Bill`.`Date`)=Date(`BillReceipt`.`Date`)),0) as `Received` "
                 Query &= " FROM obratec.bill where date(`Date`) between date(@FromDate) and date(@ToDate)" &
                          " and `status` <>'-1';"
             End If

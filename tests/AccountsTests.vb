@@ -127,6 +127,10 @@ Public Class AccountsTests
             Assert.Equal(1L, Lab.Sql("SELECT count(*) FROM closing WHERE date(`Date`)=curdate() and Receipt=750"))
             Assert.Equal(Format(Now, "yyyy-MM-dd"), torreBex.mdiform.DayEndDate)
             Assert.False(Form.btnEmailAcc.Enabled)
+            ' A second payment on a bill's own day counts with the first.
+            Lab.Sql("INSERT INTO billreceipt (BillNo, `Date`, Amount, Discount, Recieved, Balance) VALUES (100002, now(), 600, 0, 100, 0)")
+            Form.BtnView.PerformClick()
+            Assert.Contains("850.00", Cells())
             Lab.Close(Form)
         End Sub)
     End Sub
