@@ -47,14 +47,14 @@ Partial Public Class mdiform
         ' "True" and "Not Found!" are treated as no data, so the file and the stored download time
         ' stay unchanged.
         If Not DId = "True" And Not DId = "Not Found!" Then
-            My.Settings.DownloadDate = Format(Now, "yyyy-MM-dd HH:mm:ss")
-            My.Settings.Save()
             Dim content As String = DId
             ' Check if there is content to save
             If Not String.IsNullOrEmpty(content) Then
                 ' Write the content to the file
                 Try
                     File.WriteAllText(FilePath, content)
+                    My.Settings.DownloadDate = Format(Now, "yyyy-MM-dd HH:mm:ss")
+                    My.Settings.Save()
                 Catch ex As Exception
                     MessageBox.Show("An error occurred while saving the data: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     MsgBox("")
@@ -97,74 +97,79 @@ Partial Public Class mdiform
     Sub UpLoadToWeb()
         If Not Uploading Then
             Uploading = True
-            Dim Allupdates As String = ""
-            Dim Quary As String = "SELECT * FROM labsoft.commands;"
             Try
-                CNServer.Open()
-                Dim CMDList As New MySqlCommand(Quary, CNServer)
-                ReadServer = CMDList.ExecuteReader()
-                If ReadServer.HasRows Then
-                    While ReadServer.Read
-                        ' Rows are packed as "$Id#Command". An Id or Command that contains "$" or
-                        ' "#" would be split wrongly below.
-                        Allupdates = Allupdates & "$" & ReadServer.Item("Id") & "#" & ReadServer.Item("Command")
-                    End While
-                End If
-                CNServer.Close()
-            Catch ex As MySqlException
-                MessageBox.Show("Cannot connect to database: " & ex.Message, "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Warning)
-            Finally
-                CNServer.Dispose()
-            End Try
-
-            'sending dispense update
-            Dim returnMsg = ""
-            ' The leading "$" makes the first element empty, and the check below skips it.
-            For Each Crecord As String In Allupdates.Split("$")
-                If Not Crecord = "" Then
-                    Dim webReceived As String = ""
-                    Try
-                        ' The Command column is used as the address. A record without "#" throws
-                        ' here, and the row is kept.
-                        Dim request As WebRequest = WebRequest.Create(Crecord.Split("#")(1))
-                        Dim response As WebResponse = request.GetResponse()
-                        Dim stream As Stream = response.GetResponseStream()
-                        Dim reader As New StreamReader(stream)
-                        Dim responseString As String = reader.ReadToEnd()
-                        webReceived = responseString
-                        reader.Close()
-                        response.Close()
-                    Catch ex As Exception
-                        ' The error is matched on its message text. A 500 counts as success, the
-                        ' same as a "0" reply. A 403 opens the OnlineServer setting and keeps the
-                        ' row.
-                        If ex.Message = "The remote server returned an error: (500) Internal Server Error." Then
-                            webReceived = "0"
-                        ElseIf ex.Message = "The remote server returned an error: (403) Forbidden." Then
-                            Dim errorpg = My.Settings.OnlineServer
-                            Process.Start("chrome.exe", errorpg)
-                        End If
-                    End Try
-                    ' Only a "0" result deletes the command. Every other row stays for the next
-                    ' run.
-                    If webReceived = "0" Then
-                        Try
-                            CNServer.Open()
-                            Quary = "Delete FROM labsoft.commands where ID = @Id;"
-                            Dim CMDListrm As New MySqlCommand(Quary, CNServer)
-                            CMDListrm.Parameters.AddWithValue("@Id", Crecord.Split("#")(0))
-                            Dim count As Integer
-                            count = CMDListrm.ExecuteNonQuery()
-                            CNServer.Close()
-                        Catch ex As MySqlException
-                            MessageBox.Show("Cannot connect to database: " & ex.Message, "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Warning)
-                        Finally
-                            CNServer.Dispose()
-                        End Try
+                Dim Allupdates As String = ""
+                Dim Quary As String = "SELECT * FROM labsoft.commands;"
+                Try
+                    CNServer.Open()
+                    Dim CMDList As New MySqlCommand(Quary, CNServer)
+                    ReadServer = CMDList.ExecuteReader()
+                    If ReadServer.HasRows Then
+                        While ReadServer.Read
+                            ' Rows are packed as "$Id#Command". An Id or Command that contains "$" or
+                            ' "#" would be split wrongly below.
+                            Allupdates = Allupdates & "$" & ReadServer.Item("Id") & "#" & ReadServer.Item("Command")
+                        End While
                     End If
-                End If
-            Next Crecord
-            Uploading = False
+                    CNServer.Close()
+                Catch ex As MySqlException
+                    MessageBox.Show("Cannot connect to database: " & ex.Message, "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Warning)
+                Finally
+                    CNServer.Dispose()
+                End Try
+
+                'sending dispense update
+                Dim returnMsg = ""
+                ' The leading "$" makes the first element empty, and the check below skips it.
+                For Each Crecord As String In Allupdates.Split("$")
+                    If Not Crecord = "" Then
+                        Dim webReceived As String = ""
+                        Try
+                            ' The Command column is used as the address. A record without "#" throws
+                            ' here, and the row is kept.
+                            Dim request As WebRequest = WebRequest.Create(Crecord.Split("#")(1))
+                            Using response As WebResponse = request.GetResponse()
+                                Dim stream As Stream = response.GetResponseStream()
+                                Using reader As New StreamReader(stream)
+                                    Dim responseString As String = reader.ReadToEnd()
+                                    webReceived = responseString
+                                    reader.Close()
+                                    response.Close()
+                                End Using
+                            End Using
+                        Catch ex As Exception
+                            ' The error is matched on its message text. A 500 counts as success, the
+                            ' same as a "0" reply. A 403 opens the OnlineServer setting and keeps the
+                            ' row.
+                            If ex.Message = "The remote server returned an error: (500) Internal Server Error." Then
+                                webReceived = "0"
+                            ElseIf ex.Message = "The remote server returned an error: (403) Forbidden." Then
+                                Dim errorpg = My.Settings.OnlineServer
+                                Process.Start("chrome.exe", errorpg)
+                            End If
+                        End Try
+                        ' Only a "0" result deletes the command. Every other row stays for the next
+                        ' run.
+                        If webReceived = "0" Then
+                            Try
+                                CNServer.Open()
+                                Quary = "Delete FROM labsoft.commands where ID = @Id;"
+                                Dim CMDListrm As New MySqlCommand(Quary, CNServer)
+                                CMDListrm.Parameters.AddWithValue("@Id", Crecord.Split("#")(0))
+                                Dim count As Integer
+                                count = CMDListrm.ExecuteNonQuery()
+                                CNServer.Close()
+                            Catch ex As MySqlException
+                                MessageBox.Show("Cannot connect to database: " & ex.Message, "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Warning)
+                            Finally
+                                CNServer.Dispose()
+                            End Try
+                        End If
+                    End If
+                Next Crecord
+            Finally
+                Uploading = False
+            End Try
         End If
 
     End Sub
