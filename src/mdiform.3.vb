@@ -187,6 +187,8 @@ Partial Public Class mdiform
             Dim dataStream As Stream = response.GetResponseStream()
             Dim reader As New StreamReader(dataStream)
             Dim data As String = reader.ReadToEnd()
+            reader.Close()
+            response.Close()
             Dim Parts As Object
             ' A reply of "1" is treated like an empty reply, and the saved name is left unchanged.
             If data <> "" And data <> "1" Then
@@ -205,8 +207,6 @@ Partial Public Class mdiform
 
                 Next
             End If
-            reader.Close()
-            response.Close()
 
         Catch Ex As Exception
             ' Only this exact message text counts as no connection. Every other failure shows the
