@@ -19,7 +19,7 @@ Partial Public Class mdiform
         Dim TID As String = KK.Split("¦")(0)
 
 
-        Dim Str As String = ((TestData.Replace("~", ",")).Replace("¢", "=")).Replace("'", "\'")
+        Dim Str As String = (((TestData.Replace("~", ",")).Replace("¢", "=")).Replace("\", "\\")).Replace("'", "\'")
         Dim Data As String() = Str.Split("¦")
 
         If Country <> "" And Country <> "india" Then
@@ -34,9 +34,9 @@ Partial Public Class mdiform
                 Q1 = Q1 & "',`Field1`='" & Data(28) & "',`Field2`='" & Data(29) & "',`Field3`='" & Data(30)
 
                 If TestExists(TID) = True Then
-                    Query1 = "UPDATE `" & ClientID & "`.`testdetails` SET " & Q1 & "',`UDate`='" & Format(Now, "yyyy-MM-dd") & "' where `TestID`='" & TID & "';"
+                    Query1 = "UPDATE `" & ClientID & "`.`testdetails` SET " & Q1 & "',`UDate`='" & Format(Now, "yyyy-MM-dd") & "' where `TestID`='" & Data(0) & "';"
                 Else
-                    Query1 = "INSERT INTO `" & ClientID & "`.`testdetails` Values ('" & (((TestData.Replace("~", ",")).Replace("'", "\'")).Replace("¦", "','")) & "','" & Format(Now, "yyyy-MM-dd") & "');"
+                    Query1 = "INSERT INTO `" & ClientID & "`.`testdetails` Values ('" & Str.Replace("¦", "','") & "','" & Format(Now, "yyyy-MM-dd") & "');"
                 End If
                 Try
                     cn1.Open()
@@ -67,9 +67,9 @@ Partial Public Class mdiform
                 Q1 = Q1 & "',`Field1`='" & Data(28) & "',`Field2`='" & Data(29) & "',`Field3`='" & Data(30)
 
                 If TestExists(TID) = True Then
-                    Query1 = "UPDATE `" & ClientID & "`.`testdetails` SET " & Q1 & "',`UDate`='" & Format(Now, "yyyy-MM-dd") & "' where `TestID`='" & TID & "';"
+                    Query1 = "UPDATE `" & ClientID & "`.`testdetails` SET " & Q1 & "',`UDate`='" & Format(Now, "yyyy-MM-dd") & "' where `TestID`='" & Data(0) & "';"
                 Else
-                    Query1 = "INSERT INTO `" & ClientID & "`.`testdetails` Values ('" & (((TestData.Replace("~", ",")).Replace("'", "\'")).Replace("¦", "','")) & "','" & Format(Now, "yyyy-MM-dd") & "');"
+                    Query1 = "INSERT INTO `" & ClientID & "`.`testdetails` Values ('" & Str.Replace("¦", "','") & "','" & Format(Now, "yyyy-MM-dd") & "');"
                 End If
 
                 Try
@@ -272,8 +272,10 @@ Partial Public Class mdiform
             read = scmd.ExecuteReader
             If read.HasRows Then
                 While read.Read
-                    UserDetail = Trim(read.Item("USER"))
-                    Passwrd = Trim(read.Item("PASSWORD"))
+                    If Trim(read.Item("USER")) = UsrName And Trim(read.Item("PASSWORD")) = Passwd Then
+                        UserDetail = Trim(read.Item("USER"))
+                        Passwrd = Trim(read.Item("PASSWORD"))
+                    End If
                 End While
             Else
                 If Tries < 3 Then
@@ -323,13 +325,15 @@ Partial Public Class mdiform
 
             Dim request1 As WebRequest
             Dim response1 As WebResponse
-            Dim Url As String = (My.Settings.OnlineServer & "/reset_pwd?Api_key=YOUR_API_KEY&data=" & UserID & "¦" & UName & "¦" & OldPasswd & "¦" & NewPasswd)
+            Dim Url As String = (My.Settings.OnlineServer & "/reset_pwd?Api_key=YOUR_API_KEY&data=" & Uri.EscapeDataString(UserID) & "¦" & Uri.EscapeDataString(UName) & "¦" & Uri.EscapeDataString(OldPasswd) & "¦" & Uri.EscapeDataString(NewPasswd))
             request1 = WebRequest.Create(Url)
             response1 = request1.GetResponse()
             st = response1.GetResponseStream()
             sr = New StreamReader(st)
 
             Dim ResetDetails As String = sr.ReadToEnd()
+            sr.Close()
+            response1.Close()
 
             If ResetDetails = "1" Then
                 ResetInfo = ResetDetails
@@ -345,6 +349,7 @@ Partial Public Class mdiform
                 ResetMessage = ex.Message
                 ResetInfo = "0"
             End If
+            MsgBox(ResetMessage, vbInformation)
         End Try
         Return ResetInfo
     End Function
