@@ -38,7 +38,7 @@ Partial Public Class mdiform
                 MsgBox("User Name or Password incorrect, Please try again")
                 state = "Fail"
                 UpdateLog(Mid(UserName.Text, 1, 10), TechID, 54)
-                Save_Password_Offline(UserName.Text, "@#%#23$%dd#$^", "T", fullName, TechID)
+                Save_Password_Offline(UserName.Text, Guid.NewGuid().ToString("N"), "T", fullName, TechID)
                 UserName.Text = ""
                 Password.Text = ""
                 UserName.Focus()
@@ -52,12 +52,12 @@ Partial Public Class mdiform
         End Try
 
         If state = "Error" Then
-            Query = "SELECT * FROM `" & ClientID & "`.`login` WHERE (USER like @user AND PASSWORD like @password )"
+            Query = "SELECT * FROM `" & ClientID & "`.`login` WHERE (USER = @user AND PASSWORD = @password )"
             Try
                 cn.Open()
                 Dim cmd As New MySqlCommand(Query, cn)
-                cmd.Parameters.AddWithValue("@user", "%" & UserName.Text & "%")
-                cmd.Parameters.AddWithValue("@password", "%" & Password.Text & "%")
+                cmd.Parameters.AddWithValue("@user", UserName.Text)
+                cmd.Parameters.AddWithValue("@password", Password.Text)
                 read = cmd.ExecuteReader
                 If read.HasRows Then
                     While read.Read
