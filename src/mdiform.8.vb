@@ -72,9 +72,11 @@ Partial Public Class mdiform
                         gfx = PdfSharp.Drawing.XGraphics.FromPdfPage(page)
                         If xx = vbYes Then
                             If Not IsNothing(Header) Then
+                                Header.Position = 0
                                 gfx.DrawImage(PdfSharp.Drawing.XImage.FromGdiPlusImage(System.Drawing.Image.FromStream(Header)), 0, 0, 600, PDFTopMargin)
                             End If
                             If Not IsNothing(Footer) Then
+                                Footer.Position = 0
                                 gfx.DrawImage(PdfSharp.Drawing.XImage.FromGdiPlusImage(System.Drawing.Image.FromStream(Footer)), 0, 820 - PDFBottomMargin, 600, 90)
                             End If
                         End If
@@ -107,9 +109,11 @@ Partial Public Class mdiform
                         gfx = PdfSharp.Drawing.XGraphics.FromPdfPage(page)
                         If xx = vbYes Then
                             If Not IsNothing(Header) Then
+                                Header.Position = 0
                                 gfx.DrawImage(PdfSharp.Drawing.XImage.FromGdiPlusImage(System.Drawing.Image.FromStream(Header)), 0, 0, 600, PDFTopMargin)
                             End If
                             If Not IsNothing(Footer) Then
+                                Footer.Position = 0
                                 gfx.DrawImage(PdfSharp.Drawing.XImage.FromGdiPlusImage(System.Drawing.Image.FromStream(Footer)), 0, 820 - PDFBottomMargin, 600, 90)
                             End If
                         End If
@@ -128,6 +132,7 @@ Partial Public Class mdiform
             cn.Close()
         Catch myerror As MySql.Data.MySqlClient.MySqlException
             System.Windows.Forms.MessageBox.Show("Cannot connect to database: " & (myerror.Message), "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation)
+            Exit Sub
         Finally
             cn.Dispose()
         End Try
@@ -278,6 +283,7 @@ Partial Public Class mdiform
             cn.Close()
         Catch myerror As MySql.Data.MySqlClient.MySqlException
             System.Windows.Forms.MessageBox.Show("Cannot connect to database: " & (myerror.Message), "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation)
+            Throw
         Finally
             cn.Dispose()
         End Try
@@ -300,16 +306,19 @@ Partial Public Class mdiform
                 Dim dataStream As System.IO.Stream = response.GetResponseStream()
                 reader = New System.IO.StreamReader(dataStream)
 
-                Dim responseData As String = reader.ReadToEnd()
-                If responseData <> "" Then
-                    Dim pars As String() = responseData.Replace("}{", "$").Replace("{", "").Replace("}", "").Replace("¤", "+").Split("$")
-                    For Each Kits As String In pars
-                        UpdateDefault(Kits)
-                    Next
-                End If
+                Try
+                    Dim responseData As String = reader.ReadToEnd()
+                    If responseData <> "" Then
+                        Dim pars As String() = responseData.Replace("}{", "$").Replace("{", "").Replace("}", "").Replace("¤", "+").Split("$")
+                        For Each Kits As String In pars
+                            UpdateDefault(Kits)
+                        Next
+                    End If
 
-                reader.Close()
-                response.Close()
+                Finally
+                    reader.Close()
+                    response.Close()
+                End Try
                 MsgBox("Downloading Default Values Completed", MsgBoxStyle.Information)
             Catch ex As Exception
                 If ex.Message = "The remote name could not be resolved: '" & My.Settings.OnlineServer & "'" Then
@@ -345,7 +354,7 @@ Partial Public Class mdiform
             reader = New System.IO.StreamReader(dataStream)
 
             Dim responseData As String = reader.ReadToEnd()
-            Dim Kits1
+            Dim Kits1 As Object = New String() {}
             If responseData <> "" Then
                 Kits1 = responseData.Replace("}{", "$").Replace("{", "").Replace("}", "").Split("$")
 
