@@ -160,7 +160,7 @@ Partial Class mdiform
         Me.dtRpt.BackColor = System.Drawing.Color.MistyRose
         Me.dtRpt.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.dailycollection, Me.BarcodesToolStripMenuItem, Me.OutSourcingToolStripMenuItem, Me.OtherLABToolStripMenuItem})
         Me.dtRpt.Name = "dtRpt"
-        Me.dtRpt.ShortcutKeys = System.Windows.Forms.Keys.F7
+        Me.dtRpt.ShortcutKeys = System.Windows.Forms.Keys.None
         Me.dtRpt.Size = New System.Drawing.Size(80, 25)
         Me.dtRpt.Text = "Reports"
         '
