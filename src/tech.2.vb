@@ -241,13 +241,13 @@ Partial Public Class tech
 
                     ' BioDetails, BscDetails and DrDetails must each hold at least four
                     ' "|"-separated parts, or the index 3 lookups throw. The right column starts
-                    ' at 550 minus the widest part of BioDetails measured in the regular font,
+                    ' at 550 minus the widest part of its own details measured in the regular font,
                     ' with a floor of 100. For example, a widest part of 160 gives x 390.
                     If Not allSigns Then
                         Dim sarray1() As String
                         Dim wid1 As Integer = 100
 
-                        sarray1 = Split(BioDetails, "|")
+                        sarray1 = Split(BscDetails, "|")
 
                         For Each var As String In sarray1
                             If wid1 < grph.MeasureString(var, font).Width Then wid1 = grph.MeasureString(var, font).Width
@@ -313,15 +313,15 @@ Partial Public Class tech
                     pageno += 1
 
                     If ShowHead Then
-                        If Not IsNothing(Header) Then grph.DrawImage(System.Drawing.Image.FromStream(Header), 0, 0, 600, TMargin)
-                        If Not IsNothing(Footer) Then grph.DrawImage(System.Drawing.Image.FromStream(Footer), 0, 820 - BMargin, 600, 90)
+                        If Not IsNothing(Header) Then DrawStreamImage(grph, Header, 0, 0, 600, TMargin)
+                        If Not IsNothing(Footer) Then DrawStreamImage(grph, Footer, 0, 820 - BMargin, 600, 90)
                     End If
 
                     ' On continuation pages the photo layout always prints the Doctor line and the
                     ' DocumentNo/RSBY row. The first page shows PP Number in place of Doctor when
                     ' PPNO is set.
                     If Not IsNothing(CusPhoto) And chkHidePhoto.Checked = False Then
-                        grph.DrawImage(System.Drawing.Image.FromStream(CusPhoto), 25, TMargin - 10, 60, 70)
+                        DrawStreamImage(grph, CusPhoto, 25, TMargin - 10, 60, 70)
                         grph.DrawRectangle(Pens.Gray, 25, TMargin - 10, 60, 70)
                         grph.DrawString("Sample ID", font, Brushes.Black, 90, TMargin)
                         grph.DrawString("Name    ", font, Brushes.Black, 90, TMargin + 15)
@@ -532,7 +532,7 @@ Partial Public Class tech
                                         y = y + 10
                                     End If
 
-                                    If SBPoint > 650 Then
+                                    If SBPoint > 650 AndAlso charx < Len(notetext) - 1 Then
                                         ' Once the line is over the width, a following space,
                                         ' period or comma is drawn on this line, and charx is
                                         ' advanced so the loop skips that character. Any other
@@ -751,7 +751,7 @@ Partial Public Class tech
                                     y = y + 10
                                 End If
 
-                                If SBPoint > 450 Then
+                                If SBPoint > 450 AndAlso charx < Len(notetext) - 1 Then
                                     If notetext(charx + 1) = " " Then
                                         charx = charx + 1
                                         grph.DrawString(notetext(charx), fontobj, Brushes.Black, startpoint, y)
@@ -816,7 +816,7 @@ Partial Public Class tech
                 Dim sarray1() As String
                 Dim wid1 As Integer = 100
 
-                sarray1 = Split(BioDetails, "|")
+                sarray1 = Split(BscDetails, "|")
 
                 For Each var As String In sarray1
                     If wid1 < grph.MeasureString(var, font).Width Then wid1 = grph.MeasureString(var, font).Width
@@ -881,6 +881,12 @@ Partial Public Class tech
         End If
 
 
+    End Sub
+
+    Private Sub DrawStreamImage(ByVal grph As PdfSharp.Drawing.XGraphics, ByVal imgStream As Stream, ByVal x As Double, ByVal y As Double, ByVal w As Double, ByVal h As Double)
+        Using img As System.Drawing.Image = System.Drawing.Image.FromStream(imgStream)
+            grph.DrawImage(img, x, y, w, h)
+        End Using
     End Sub
 
 
