@@ -300,7 +300,7 @@ Partial Public Class tech
             For Each R As Object In DGW1.Rows
                 ' Only empty Value cells of tests listed in CBCTests are filled, so typed results
                 ' are kept.
-                If CBCTests.ContainsKey(R.cells(1).value) And Trim(R.cells(2).value) = "" Then
+                If R.cells(1).value IsNot Nothing AndAlso CBCTests.ContainsKey(R.cells(1).value) And Trim(R.cells(2).value) = "" Then
                     R.cells(2).value = GetCBCValues(CBCTests(R.cells(1).value))
                 End If
             Next
