@@ -180,7 +180,8 @@ Partial Public Class tech
         ' chkNormal and the other option each approve one part of the bill. From 0 or 2, one
         ' approval gives 3 or 4 (6 or 7 in the later branch), or 8 straight away when the Cat flag
         ' is False. Approving the other part after 4 or 3 gives 8, and after 7 or 6 gives 9.
-        ' Statuses 3, 4 and 8 are left unchanged when approved again from the same side.
+        ' Statuses 3, 4 and 8 are left unchanged when approved again from the same side, and 9
+        ' and 10 from either side.
         If chkNormal.Checked = True Then
             If mdiform.BillStatus = "0" Or mdiform.BillStatus = "2" Then
                 If Cat2 = False Then
@@ -193,7 +194,7 @@ Partial Public Class tech
             ElseIf mdiform.BillStatus = "4" Then
                 UpdateBill(TxtSid.Text, "8")
                 UpdateWebStatus(8)
-            ElseIf mdiform.BillStatus <> "3" And mdiform.BillStatus <> "4" And mdiform.BillStatus <> "8" Then
+            ElseIf mdiform.BillStatus <> "3" And mdiform.BillStatus <> "4" And mdiform.BillStatus <> "8" And mdiform.BillStatus <> "9" And mdiform.BillStatus <> "10" Then
                 If mdiform.BillStatus = "7" Then
                     UpdateBill(TxtSid.Text, "9")
                     UpdateWebStatus(9)
@@ -221,7 +222,7 @@ Partial Public Class tech
             ElseIf mdiform.BillStatus = "3" Then
                 UpdateBill(TxtSid.Text, "8")
                 UpdateWebStatus(8)
-            ElseIf mdiform.BillStatus <> "3" And mdiform.BillStatus <> "4" And mdiform.BillStatus <> "8" Then
+            ElseIf mdiform.BillStatus <> "3" And mdiform.BillStatus <> "4" And mdiform.BillStatus <> "8" And mdiform.BillStatus <> "9" And mdiform.BillStatus <> "10" Then
                 If mdiform.BillStatus = "6" Then
                     UpdateBill(TxtSid.Text, "9")
                     UpdateWebStatus(9)
@@ -248,7 +249,7 @@ Partial Public Class tech
     Function IsValidEmailFormat(ByVal EmailID As String) As Boolean
         Dim ok As String
         ok = ""
-        Dim RegexObj As New System.Text.RegularExpressions.Regex("([a-zA-Z0-9_\-\.]+)@((\[[0-9]{1,3}\.[0-9]{1,3}\.[0-9]{1,3}\.)|(([a-zA-Z0-9\-]+\.)+))([a-zA-Z]{2,4}|[0-9]{1,3})", System.Text.RegularExpressions.RegexOptions.IgnoreCase _
+        Dim RegexObj As New System.Text.RegularExpressions.Regex("([a-zA-Z0-9_\-\.]+)@((\[[0-9]{1,3}\.[0-9]{1,3}\.[0-9]{1,3}\.)|(([a-zA-Z0-9\-]+\.)+))([a-zA-Z]{2,}|[0-9]{1,3})", System.Text.RegularExpressions.RegexOptions.IgnoreCase _
             Or System.Text.RegularExpressions.RegexOptions.Compiled Or System.Text.RegularExpressions.RegexOptions.IgnorePatternWhitespace Or System.Text.RegularExpressions.RegexOptions.CultureInvariant)
 
         If RegexObj.IsMatch(EmailID) Then
@@ -271,6 +272,7 @@ Partial Public Class tech
             End If
         End If
         ' SetEmailID fills EmailID from the bill only while ReptoDr is False.
+        ReptoDr = False
         SetEmailID()
         If EmailID <> "" Then
             Dim Email As String = InputBox("Please Enter Email Address...", "ENTER EMAIL ADDRESS", EmailID)
@@ -403,7 +405,7 @@ Partial Public Class tech
         Dim cn As New MySqlConnection("server=" & mdiform.IPAddress & ";Port=" & mdiform.MySQLPort & ";user id=laboratory;password=YOUR_DB_PASSWORD;database=Labsoft")
         Try
             cn.Open()
-            Dim Query As String = "SELECT `Email` FROM `" & mdiform.ClientID & "`.`Doctors` WHERE `name`= (select `Doctor` from labsoft.`bill` where `billno`=@BillNo);"
+            Dim Query As String = "SELECT `Email` FROM `" & mdiform.ClientID & "`.`Doctors` WHERE `name`= (select `Doctor` from `" & mdiform.ClientID & "`.`bill` where `billno`=@BillNo);"
             Dim cmd As New MySqlCommand(Query, cn)
             cmd.Parameters.AddWithValue("@BillNo", TxtSid.Text)
             Dim read As MySqlDataReader = cmd.ExecuteReader

@@ -65,6 +65,12 @@ Public Class TechTests
                 Assert.Contains(Answers.Seen, Function(s) s.Contains("Total Cholesterol : 250"))
             End Using
             Assert.Equal(8, CInt(Lab.Sql("SELECT `Status` FROM bill WHERE BillNo=100002")))
+            ' Approved again once uploaded, the report stays uploaded.
+            Lab.Sql("UPDATE bill SET `Status`=10 WHERE BillNo=100002")
+            torreBex.mdiform.BillStatus = "10"
+            Lab.Frm.mdiform.AbnormalAlert = "no"
+            Form.BtnApprove.PerformClick()
+            Assert.Equal(10, CInt(Lab.Sql("SELECT `Status` FROM bill WHERE BillNo=100002")))
             Lab.Close(Form)
         End Sub)
     End Sub
@@ -86,6 +92,16 @@ Public Class TechTests
             Assert.Equal(Mails + 1, Directory.GetFiles(Mail).Length)
             Assert.Contains("anil@lab.org", Sent)
             Assert.Contains("Anil Kumar_100002.pdf", Sent)
+            ' Mailed to the doctor and then to the patient again: the patient's own address is offered.
+            Lab.Sql("INSERT INTO doctors (Name, Email) VALUES ('Dr. Rao', 'rao@clinic.org')")
+            Using Answers As New Dialogs("No", "OK")
+                Form.btnDrEmail.PerformClick()
+                Assert.Contains("Email Sent Successfully to rao@clinic.org", Answers.Seen(1))
+            End Using
+            Using Answers As New Dialogs("OK", "OK")
+                Form.BtnEmail.PerformClick()
+                Assert.Contains("Email Sent Successfully to anil@lab.local", Answers.Seen(1))
+            End Using
             ' The saved results are still queued: the upload waits for them.
             Using Answers As New Dialogs("OK")
                 Form.BtnUpload.PerformClick()
