@@ -26,6 +26,8 @@ Partial Public Class tech
             Dim ReceiveStream As IO.Stream = myWebResponse.GetResponseStream()
             Dim readStream As New IO.StreamReader(ReceiveStream)
             Dim html As String = readStream.ReadToEnd()
+            readStream.Close()
+            myWebResponse.Close()
             If html <> "" And html <> "1" Then
                 If html.Split("|")(0).Replace("{", "") = "Locked" Then
                     MsgBox("This Result Is Locked By : " & html.Split("|")(1).Replace("}", ""))
@@ -302,9 +304,9 @@ Partial Public Class tech
         Try
             Dim waweblink As String
             If chkWhatsapp.Checked Then
-                waweblink = "whatsapp://send?phone=+91" & ph & "&text=Dear " & CustomerName & " Your Test Report is Ready. View Report Online: " & vrlink
+                waweblink = "whatsapp://send?phone=+91" & ph & "&text=" & Uri.EscapeDataString("Dear " & CustomerName & " Your Test Report is Ready. View Report Online: " & vrlink)
             Else
-                waweblink = "https://web.whatsapp.com/send?phone=+91" & ph & "&text=" & System.Net.WebUtility.HtmlEncode("Dear " & CustomerName & " Your Test Report is Ready. View Report Online: " & vrlink)
+                waweblink = "https://web.whatsapp.com/send?phone=+91" & ph & "&text=" & Uri.EscapeDataString("Dear " & CustomerName & " Your Test Report is Ready. View Report Online: " & vrlink)
             End If
             System.Diagnostics.Process.Start(waweblink.Replace(" ", "%20"))
         Catch ex As Exception
