@@ -32,9 +32,9 @@ Partial Public Class tech
             Try
                 Dim url As String
                 If chkWhatsapp.Checked Then
-                    url = "whatsapp://send?phone=+91" & v & "&text=" & "Dear " + CustomerName + " Please Find Your Test Report Below."
+                    url = "whatsapp://send?phone=+91" & v & "&text=" & System.Uri.EscapeDataString("Dear " + CustomerName + " Please Find Your Test Report Below.")
                 Else
-                    url = "https://web.whatsapp.com/send?phone=+91" & v & "&text=" & WebUtility.HtmlEncode("Dear " + CustomerName + " Please Find Your Test Report Below.")
+                    url = "https://web.whatsapp.com/send?phone=+91" & v & "&text=" & System.Uri.EscapeDataString("Dear " + CustomerName + " Please Find Your Test Report Below.")
 
                 End If
 
@@ -69,6 +69,7 @@ Partial Public Class tech
         ' Only text box cells get the apostrophe filter.
         If TypeOf e.Control Is TextBox AndAlso DGW1.CurrentCell.[GetType]() Is GetType(DataGridViewTextBoxCell) Then
             Dim tb As TextBox = CType(e.Control, TextBox)
+            RemoveHandler tb.KeyPress, AddressOf DGW1TextBox_KeyPress
             AddHandler tb.KeyPress, New KeyPressEventHandler(AddressOf DGW1TextBox_KeyPress)
         End If
     End Sub
