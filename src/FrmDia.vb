@@ -516,7 +516,7 @@ ExitPoint:
         ' Image.FromFile holds the file open until the image is disposed. The next
         ' PrintThisBarcode overwrites the same file, so the image must be disposed first.
         cimg.Dispose()
-        System.IO.File.Delete(Application.StartupPath & "\SampleID.jpg")
+        System.IO.File.Delete(Application.UserAppDataPath & "\SampleID.jpg")
 
         e.Graphics.DrawString("Sample ID : ", sFont, Brushes.Black, LeftM + 10, TopM + 55)
         e.Graphics.DrawString(PrintCode, bFont, Brushes.Black, LeftM + 70, TopM + 55)
