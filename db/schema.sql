@@ -204,7 +204,7 @@ CREATE TABLE otherlabtests (
   VNO INT NOT NULL
 );
 
--- Column order as the server's downloads insert by position (mdiform.5.vb, mdiform.4.vb).
+-- Column order as the server's downloads insert by position (mdiform.TestsAndLogin.vb, mdiform.Downloads.vb).
 CREATE TABLE testdetails (
   TestID INT AUTO_INCREMENT PRIMARY KEY,
   `Name` VARCHAR(200) NOT NULL DEFAULT '',
