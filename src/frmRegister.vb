@@ -77,10 +77,10 @@ Public Class frmRegister
             For Each row In rawitem
                 If row <> "" Then
 
-                    Dim fine_tuned = row.Replace("{", "").Replace("}", "")
-                    Dim roast As String() = fine_tuned.Split("|")
+                    Dim Record = row.Replace("{", "").Replace("}", "")
+                    Dim Fields As String() = Record.Split("|")
 
-                    St = roast(3) & "|" & roast(4)
+                    St = Fields(3) & "|" & Fields(4)
 
                 End If
             Next
@@ -102,8 +102,8 @@ Public Class frmRegister
             For Each rowitem In rawitem
                 If rowitem <> "" Then
                     listData = rowitem.Replace("{", "").Replace("}", "")
-                    Dim roast As String() = listData.Split("|")
-                    cboempEmpid.Items.Add(roast(1))
+                    Dim Fields As String() = listData.Split("|")
+                    cboempEmpid.Items.Add(Fields(1))
                 End If
             Next
         End If
@@ -145,10 +145,10 @@ Public Class frmRegister
             For Each row1 In rowitem
                 If row1 <> "" Then
 
-                    Dim roast1 As String() = row1.Replace("{", "").Replace("}", "").Split("|")
-                    Dim time1 As TimeSpan = TimeSpan.Parse(roast1(3))
+                    Dim RowFields As String() = row1.Replace("{", "").Replace("}", "").Split("|")
+                    Dim time1 As TimeSpan = TimeSpan.Parse(RowFields(3))
                     TimeIn = DateTime.Now.Date.Add(time1)
-                    Dim time2 As TimeSpan = TimeSpan.Parse(roast1(4))
+                    Dim time2 As TimeSpan = TimeSpan.Parse(RowFields(4))
                     TimeOut = DateTime.Now.Date.Add(time2)
                 End If
             Next
@@ -191,8 +191,8 @@ Public Class frmRegister
                 If row <> "" Then
                     Dim count As Integer = row.Length
                     listData = row.Replace("{", "").Replace("}", "")
-                    Dim roast As String() = listData.Split("|")
-                    LateCount = roast(0)
+                    Dim Fields As String() = listData.Split("|")
+                    LateCount = Fields(0)
                 End If
             Next
         End If
@@ -210,9 +210,9 @@ Public Class frmRegister
         rawitem = x.Split("}")
         For Each row In rawitem
             If row <> "" Then
-                Dim fine_tuned = row.Replace("{", "").Replace("}", "")
-                Dim roast As String() = fine_tuned.Split("|")
-                latetime = roast(0)
+                Dim Record = row.Replace("{", "").Replace("}", "")
+                Dim Fields As String() = Record.Split("|")
+                latetime = Fields(0)
             End If
         Next
         Return latetime
@@ -238,20 +238,20 @@ Public Class frmRegister
             rawitem = x.Split("}")
             For Each row In rawitem
                 If row <> "" Then
-                    Dim fine_tuned = row.Replace("{", "").Replace("}", "")
-                    Dim roast As String() = fine_tuned.Split("|")
+                    Dim Record = row.Replace("{", "").Replace("}", "")
+                    Dim Fields As String() = Record.Split("|")
 
-                    Timein2 = Date.Parse(roast(0))
-                    lblAction.Text = roast(2)
-                    LAtedatetime = roast(2)
-                    If roast(3) <> "ID Not Found!" Then
-                        Timein = roast(3)
-                        timeout = roast(4)
+                    Timein2 = Date.Parse(Fields(0))
+                    lblAction.Text = Fields(2)
+                    LAtedatetime = Fields(2)
+                    If Fields(3) <> "ID Not Found!" Then
+                        Timein = Fields(3)
+                        timeout = Fields(4)
                     End If
 
                     lblDate.Text = Format(Now, "dd-MMM-yyyy")
 
-                    dtptime.Value = DateTime.ParseExact(roast(0) & " " & roast(1), "yyyy-MM-dd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture)
+                    dtptime.Value = DateTime.ParseExact(Fields(0) & " " & Fields(1), "yyyy-MM-dd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture)
 
                 End If
             Next
@@ -307,8 +307,8 @@ Public Class frmRegister
             rowitem = result.Split("}")
             For Each row In rowitem
                 If row <> "" Then
-                    Dim fine_tuned = row.Replace("{", "").Replace("}", "")
-                    result2 = fine_tuned.Split("|")
+                    Dim Record = row.Replace("{", "").Replace("}", "")
+                    result2 = Record.Split("|")
                     If result2(0) = "IN" Then
                         Countin = result2(1)
                         ActionIN = result2(1)
@@ -464,12 +464,12 @@ Public Class frmRegister
             rawitem = myfullstring.Split("}")
             For Each row In rawitem
                 If row <> "" Then
-                    Dim fine_tuned = row.Replace("{", "").Replace("}", "")
-                    Dim roast As String() = fine_tuned.Split("|")
+                    Dim Record = row.Replace("{", "").Replace("}", "")
+                    Dim Fields As String() = Record.Split("|")
 
-                    Dim time1 As TimeSpan = TimeSpan.Parse(roast(3))
+                    Dim time1 As TimeSpan = TimeSpan.Parse(Fields(3))
                     LateIN = DateTime.Now.Date.Add(time1)
-                    Dim time2 As TimeSpan = TimeSpan.Parse(roast(4))
+                    Dim time2 As TimeSpan = TimeSpan.Parse(Fields(4))
                     LateOut = DateTime.Now.Date.Add(time2)
                 End If
             Next
@@ -571,35 +571,35 @@ Public Class frmRegister
                 If row1 <> "" Then
                     Dim count As Integer
                     count = Len(row1)
-                    Dim fine_tuned1 = row1.Replace("{", "").Replace("}", "")
+                    Dim RowRecord = row1.Replace("{", "").Replace("}", "")
 
-                    Dim roast1 As String() = fine_tuned1.Split("|")
-                    Dim roast As String = mdiform.EmpDetails(roast1(0))
+                    Dim RowFields As String() = RowRecord.Split("|")
+                    Dim Fields As String = mdiform.EmpDetails(RowFields(0))
 
-                    Dim StrPieces() As String = roast.Split("|")
+                    Dim StrPieces() As String = Fields.Split("|")
                     Dim NameLen As Integer = Len(StrPieces(2))
-                    Dim EmpName As String = roast.Split("|")(2)
+                    Dim EmpName As String = Fields.Split("|")(2)
 
-                    If getEmpIntime(roast1(0)) <> "" Then
+                    If getEmpIntime(RowFields(0)) <> "" Then
 
-                        STimeIn = Convert.ToDateTime((getEmpIntime(roast1(0))).split("|")(0))
-                        ETimein = Convert.ToDateTime((getEmpIntime(roast1(0))).split("|")(1))
+                        STimeIn = Convert.ToDateTime((getEmpIntime(RowFields(0))).split("|")(0))
+                        ETimein = Convert.ToDateTime((getEmpIntime(RowFields(0))).split("|")(1))
 
                     End If
 
                     If count >= 71 Then
-                        If roast1(6).Split(",")(1) = "IN" Then
-                            Timein = Convert.ToDateTime(roast1(6).Split(",")(0).ToString)
+                        If RowFields(6).Split(",")(1) = "IN" Then
+                            Timein = Convert.ToDateTime(RowFields(6).Split(",")(0).ToString)
 
-                            If roast1(7) <> "00:00:00" Then
-                                BeforHour = Convert.ToDateTime(roast1(7).ToString)
+                            If RowFields(7) <> "00:00:00" Then
+                                BeforHour = Convert.ToDateTime(RowFields(7).ToString)
                             Else
                                 sTimeOUtHalf = "00:00:00".ToString
                             End If
                         Else
-                            TimeOut = Convert.ToDateTime(roast1(6).Split(",")(0).ToString)
-                            If roast1(7) <> "00:00:00" Then
-                                TimeOutHalf = Convert.ToDateTime(roast1(7).ToString)
+                            TimeOut = Convert.ToDateTime(RowFields(6).Split(",")(0).ToString)
+                            If RowFields(7) <> "00:00:00" Then
+                                TimeOutHalf = Convert.ToDateTime(RowFields(7).ToString)
 
                             Else
                                 eTimeOutHalf = "00:00:00".ToString
@@ -607,18 +607,18 @@ Public Class frmRegister
                         End If
 
 
-                        If roast1(8).Split(",")(1) = "OUT" Then
-                            TimeOut = Convert.ToDateTime(roast1(8).Split(",")(0).ToString)
+                        If RowFields(8).Split(",")(1) = "OUT" Then
+                            TimeOut = Convert.ToDateTime(RowFields(8).Split(",")(0).ToString)
 
-                            If roast1(9) <> "00:00:00" Then
-                                TimeOutHalf = Convert.ToDateTime(roast1(9).ToString)
+                            If RowFields(9) <> "00:00:00" Then
+                                TimeOutHalf = Convert.ToDateTime(RowFields(9).ToString)
                             Else
                                 eTimeOutHalf = "00:00:00".ToString
                             End If
                         Else
-                            Timein = Convert.ToDateTime(roast1(8).Split(",")(0).ToString)
-                            If roast1(9) <> "00:00:00" Then
-                                BeforHour = Convert.ToDateTime(roast1(9).ToString)
+                            Timein = Convert.ToDateTime(RowFields(8).Split(",")(0).ToString)
+                            If RowFields(9) <> "00:00:00" Then
+                                BeforHour = Convert.ToDateTime(RowFields(9).ToString)
 
                             Else
                                 sTimeOUtHalf = "00:00:00".ToString
@@ -626,19 +626,19 @@ Public Class frmRegister
                         End If
                     Else
 
-                        If roast1(6).Split(",")(1) = "IN" Then
-                            Timein = Convert.ToDateTime(roast1(6).Split(",")(0).ToString)
+                        If RowFields(6).Split(",")(1) = "IN" Then
+                            Timein = Convert.ToDateTime(RowFields(6).Split(",")(0).ToString)
 
-                            If roast1(7) <> "" And roast1(7) <> "00:00:00" Then
+                            If RowFields(7) <> "" And RowFields(7) <> "00:00:00" Then
 
-                                BeforHour = Convert.ToDateTime(roast1(7).ToString)
+                                BeforHour = Convert.ToDateTime(RowFields(7).ToString)
                             Else
                                 sTimeOUtHalf = "00:00:00".ToString
                             End If
                         Else
-                            TimeOut = Convert.ToDateTime(roast1(6).Split(",")(0).ToString)
-                            If roast1(7) <> "" And roast1(7) <> "00:00:00" Then
-                                TimeOutHalf = Convert.ToDateTime(roast1(7).ToString)
+                            TimeOut = Convert.ToDateTime(RowFields(6).Split(",")(0).ToString)
+                            If RowFields(7) <> "" And RowFields(7) <> "00:00:00" Then
+                                TimeOutHalf = Convert.ToDateTime(RowFields(7).ToString)
 
                             Else
                                 eTimeOutHalf = "00:00:00".ToString
