@@ -589,59 +589,59 @@ Public Class frmRegister
 
                     If count >= 71 Then
                         If RowFields(6).Split(",")(1) = "IN" Then
-                            Timein = Convert.ToDateTime(RowFields(6).Split(",")(0).ToString)
+                            Timein = Convert.ToDateTime(RowFields(6).Split(",")(0))
 
                             If RowFields(7) <> "00:00:00" Then
-                                BeforHour = Convert.ToDateTime(RowFields(7).ToString)
+                                BeforHour = Convert.ToDateTime(RowFields(7))
                             Else
-                                sTimeOUtHalf = "00:00:00".ToString
+                                sTimeOUtHalf = "00:00:00"
                             End If
                         Else
-                            TimeOut = Convert.ToDateTime(RowFields(6).Split(",")(0).ToString)
+                            TimeOut = Convert.ToDateTime(RowFields(6).Split(",")(0))
                             If RowFields(7) <> "00:00:00" Then
-                                TimeOutHalf = Convert.ToDateTime(RowFields(7).ToString)
+                                TimeOutHalf = Convert.ToDateTime(RowFields(7))
 
                             Else
-                                eTimeOutHalf = "00:00:00".ToString
+                                eTimeOutHalf = "00:00:00"
                             End If
                         End If
 
 
                         If RowFields(8).Split(",")(1) = "OUT" Then
-                            TimeOut = Convert.ToDateTime(RowFields(8).Split(",")(0).ToString)
+                            TimeOut = Convert.ToDateTime(RowFields(8).Split(",")(0))
 
                             If RowFields(9) <> "00:00:00" Then
-                                TimeOutHalf = Convert.ToDateTime(RowFields(9).ToString)
+                                TimeOutHalf = Convert.ToDateTime(RowFields(9))
                             Else
-                                eTimeOutHalf = "00:00:00".ToString
+                                eTimeOutHalf = "00:00:00"
                             End If
                         Else
-                            Timein = Convert.ToDateTime(RowFields(8).Split(",")(0).ToString)
+                            Timein = Convert.ToDateTime(RowFields(8).Split(",")(0))
                             If RowFields(9) <> "00:00:00" Then
-                                BeforHour = Convert.ToDateTime(RowFields(9).ToString)
+                                BeforHour = Convert.ToDateTime(RowFields(9))
 
                             Else
-                                sTimeOUtHalf = "00:00:00".ToString
+                                sTimeOUtHalf = "00:00:00"
                             End If
                         End If
                     Else
 
                         If RowFields(6).Split(",")(1) = "IN" Then
-                            Timein = Convert.ToDateTime(RowFields(6).Split(",")(0).ToString)
+                            Timein = Convert.ToDateTime(RowFields(6).Split(",")(0))
 
                             If RowFields(7) <> "" And RowFields(7) <> "00:00:00" Then
 
-                                BeforHour = Convert.ToDateTime(RowFields(7).ToString)
+                                BeforHour = Convert.ToDateTime(RowFields(7))
                             Else
-                                sTimeOUtHalf = "00:00:00".ToString
+                                sTimeOUtHalf = "00:00:00"
                             End If
                         Else
-                            TimeOut = Convert.ToDateTime(RowFields(6).Split(",")(0).ToString)
+                            TimeOut = Convert.ToDateTime(RowFields(6).Split(",")(0))
                             If RowFields(7) <> "" And RowFields(7) <> "00:00:00" Then
-                                TimeOutHalf = Convert.ToDateTime(RowFields(7).ToString)
+                                TimeOutHalf = Convert.ToDateTime(RowFields(7))
 
                             Else
-                                eTimeOutHalf = "00:00:00".ToString
+                                eTimeOutHalf = "00:00:00"
                             End If
                         End If
                     End If

@@ -21,7 +21,7 @@ Partial Public Class tech
         Dim NRlineParts() As String
         Dim HasLine2, OnlyLine2, revlock, hasmicro As Boolean
         Try
-            Dim myWebRequest As WebRequest = WebRequest.Create(My.Settings.OnlineServer & "/get_rst?Api_key=YOUR_API_KEY&dt=" & TxtSid.Text & "¦" & mdiform.BioLineCode.Substring(Len(mdiform.BioLineCode) - 4) & "¦" & CStr(Format(BilledDate.Value, "yyyy-MM")))
+            Dim myWebRequest As WebRequest = WebRequest.Create(My.Settings.OnlineServer & "/get_rst?Api_key=YOUR_API_KEY&dt=" & TxtSid.Text & "¦" & mdiform.BioLineCode.Substring(Len(mdiform.BioLineCode) - 4) & "¦" & Format(BilledDate.Value, "yyyy-MM"))
             Dim myWebResponse As WebResponse = myWebRequest.GetResponse()
             Dim ReceiveStream As IO.Stream = myWebResponse.GetResponseStream()
             Dim readStream As New IO.StreamReader(ReceiveStream)
