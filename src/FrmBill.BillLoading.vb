@@ -71,7 +71,7 @@ Partial Public Class FrmBill
         End If
     End Sub
     Private Sub TxtBill_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TxtBill.KeyDown
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             ' Bill numbers of five characters or fewer are not looked up.
             If Len(TxtBill.Text) > 5 Then
                 Dim CusFound, TestsFOund, BillDetailsFound, PayDetailsFound As Boolean

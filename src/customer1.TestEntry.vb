@@ -4,7 +4,7 @@ Partial Public Class customer1
     Inherits System.Windows.Forms.Form
 
     Private Sub TxtTests_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TxtTests.KeyDown
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             ' Enter with no suggestion list open moves on. If the name is empty, focus goes to the
             ' name. With auto-receive the advance is already filled, so focus goes to save;
             ' otherwise it goes to the advance.
@@ -64,7 +64,7 @@ Partial Public Class customer1
     End Sub
 
     Private Sub TxtTests_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TxtTests.KeyUp
-        If e.KeyCode = 40 Then
+        If e.KeyCode = Keys.Down Then
             ' While CameFromUP is set, the next Down release only clears it and does not search.
             If CameFromUP = False Then
                 SearchTestsNGroups(TxtTests.Text)
@@ -235,12 +235,12 @@ outloop2:
     End Function
 
     Private Sub DgwTests_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DgwTests.KeyDown
-        If e.KeyCode = 27 Then
+        If e.KeyCode = Keys.Escape Then
             DgwTests.Visible = False
             TxtTests.Text = ""
             ReposTestText(DGW1.Rows(DGW1.Rows.Count - 1).Index)
         End If
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             If Not FindDuplicateTests(DgwTests.CurrentRow.Cells(0).Value, DgwTests.CurrentRow.Cells(3).Value) Then
                 AddTests(DgwTests.CurrentRow.Cells(0).Value, DgwTests.CurrentRow.Cells(3).Value)
                 updateTotal()
@@ -266,7 +266,7 @@ outloop2:
     End Sub
 
     Private Sub TxtDiscount_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TxtDiscount.KeyDown
-        If e.KeyCode = 13 Then txtAdv.Focus()
+        If e.KeyCode = Keys.Enter Then txtAdv.Focus()
     End Sub
 
     Private Sub TxtDiscount_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtDiscount.KeyPress

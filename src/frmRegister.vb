@@ -828,7 +828,7 @@ Public Class frmRegister
         newForm.Show()
     End Sub
     Private Sub cboempEmpid_KeyDown(sender As Object, e As KeyEventArgs) Handles cboempEmpid.KeyDown
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             lblStatus.Text = ""
             LoadEmployeeDetails()
             txtNote.Focus()
