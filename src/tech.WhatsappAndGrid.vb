@@ -32,9 +32,9 @@ Partial Public Class tech
             Try
                 Dim url As String
                 If chkWhatsapp.Checked Then
-                    url = "whatsapp://send?phone=+91" & v & "&text=" & System.Uri.EscapeDataString("Dear " + CustomerName + " Please Find Your Test Report Below.")
+                    url = "whatsapp://send?phone=+91" & v & "&text=" & Uri.EscapeDataString("Dear " + CustomerName + " Please Find Your Test Report Below.")
                 Else
-                    url = "https://web.whatsapp.com/send?phone=+91" & v & "&text=" & System.Uri.EscapeDataString("Dear " + CustomerName + " Please Find Your Test Report Below.")
+                    url = "https://web.whatsapp.com/send?phone=+91" & v & "&text=" & Uri.EscapeDataString("Dear " + CustomerName + " Please Find Your Test Report Below.")
 
                 End If
 
