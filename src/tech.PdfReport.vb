@@ -61,13 +61,13 @@ Partial Public Class tech
             SetCustomerDetails(TxtSid.Text)
             SetHeaderNFooter()
             If ShowHead Then
-                If Not IsNothing(Header) Then grph.DrawImage(System.Drawing.Image.FromStream(Header), 0, 0, 600, TMargin)
-                If Not IsNothing(Footer) Then grph.DrawImage(System.Drawing.Image.FromStream(Footer), 0, 820 - BMargin, 600, 90)
+                If Not IsNothing(Header) Then DrawStreamImage(grph, Header, 0, 0, 600, TMargin)
+                If Not IsNothing(Footer) Then DrawStreamImage(grph, Footer, 0, 820 - BMargin, 600, 90)
             End If
             ' With a photo, the labels move from x 35 to 90 and the values from 95 to 140 to clear
             ' the 60x70 photo frame at x 25.
             If Not IsNothing(CusPhoto) And chkHidePhoto.Checked = False Then
-                grph.DrawImage(System.Drawing.Image.FromStream(CusPhoto), 25, TMargin - 10, 60, 70)
+                DrawStreamImage(grph, CusPhoto, 25, TMargin - 10, 60, 70)
                 grph.DrawRectangle(Pens.Gray, 25, TMargin - 10, 60, 70)
                 grph.DrawString("Sample ID", font, Brushes.Black, 90, TMargin)
                 grph.DrawString("Name    ", font, Brushes.Black, 90, TMargin + 15)
@@ -253,8 +253,8 @@ Partial Public Class tech
                             If wid1 < grph.MeasureString(var, font).Width Then wid1 = grph.MeasureString(var, font).Width
                         Next
 
-                        If Not IsNothing(BioSign) Then grph.DrawImage(System.Drawing.Image.FromStream(BioSign), 40, y, 90, 40)
-                        If Not IsNothing(BscSign) Then grph.DrawImage(System.Drawing.Image.FromStream(BscSign), 550 - wid1, y, 90, 40)
+                        If Not IsNothing(BioSign) Then DrawStreamImage(grph, BioSign, 40, y, 90, 40)
+                        If Not IsNothing(BscSign) Then DrawStreamImage(grph, BscSign, 550 - wid1, y, 90, 40)
 
                         y = y + 50
                         grph.DrawString(BioDetails.Split("|")(0), hdrfont, Brushes.Black, 40, y)
@@ -278,8 +278,8 @@ Partial Public Class tech
                             If wid1 < grph.MeasureString(var, font).Width Then wid1 = grph.MeasureString(var, font).Width
                         Next
 
-                        If Not IsNothing(BioSign) Then grph.DrawImage(System.Drawing.Image.FromStream(BioSign), 40, y, 90, 40)
-                        If Not IsNothing(DrSign) Then grph.DrawImage(System.Drawing.Image.FromStream(DrSign), 550 - wid1, y, 90, 40)
+                        If Not IsNothing(BioSign) Then DrawStreamImage(grph, BioSign, 40, y, 90, 40)
+                        If Not IsNothing(DrSign) Then DrawStreamImage(grph, DrSign, 550 - wid1, y, 90, 40)
 
                         y = y + 50
                         grph.DrawString(BioDetails.Split("|")(0), hdrfont, Brushes.Black, 40, y)
@@ -822,8 +822,8 @@ Partial Public Class tech
                     If wid1 < grph.MeasureString(var, font).Width Then wid1 = grph.MeasureString(var, font).Width
                 Next
 
-                If Not IsNothing(BioSign) Then grph.DrawImage(System.Drawing.Image.FromStream(BioSign), 40, y, 90, 40)
-                If Not IsNothing(BscSign) Then grph.DrawImage(System.Drawing.Image.FromStream(BscSign), 550 - wid1, y, 90, 40)
+                If Not IsNothing(BioSign) Then DrawStreamImage(grph, BioSign, 40, y, 90, 40)
+                If Not IsNothing(BscSign) Then DrawStreamImage(grph, BscSign, 550 - wid1, y, 90, 40)
 
                 y = y + 50
                 grph.DrawString(BioDetails.Split("|")(0), hdrfont, Brushes.Black, 40, y)
@@ -847,8 +847,8 @@ Partial Public Class tech
                     If wid2 < grph.MeasureString(var, font).Width Then wid2 = grph.MeasureString(var, font).Width
                 Next
 
-                If Not IsNothing(BioSign) Then grph.DrawImage(System.Drawing.Image.FromStream(BioSign), 40, y, 90, 40)
-                If Not IsNothing(DrSign) Then grph.DrawImage(System.Drawing.Image.FromStream(DrSign), 550 - wid2, y, 90, 40)
+                If Not IsNothing(BioSign) Then DrawStreamImage(grph, BioSign, 40, y, 90, 40)
+                If Not IsNothing(DrSign) Then DrawStreamImage(grph, DrSign, 550 - wid2, y, 90, 40)
 
                 y = y + 50
                 grph.DrawString(BioDetails.Split("|")(0), hdrfont, Brushes.Black, 40, y)
