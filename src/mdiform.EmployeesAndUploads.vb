@@ -133,8 +133,6 @@ Partial Public Class mdiform
                                 Using reader As New StreamReader(stream)
                                     Dim responseString As String = reader.ReadToEnd()
                                     webReceived = responseString
-                                    reader.Close()
-                                    response.Close()
                                 End Using
                             End Using
                         Catch ex As Exception
