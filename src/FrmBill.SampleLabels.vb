@@ -85,8 +85,8 @@ Partial Public Class FrmBill
                     End If
                     ' Removing the chosen sample together with its trailing "|" keeps it out of
                     ' the extra samples. If it was the last entry there is no trailing "|", so the
-                    ' check below still excludes it.
-                    Dim GlucoseString As String = Glucoses.Replace(OtherGlucose & "|", "")
+                    ' check below still excludes it. With none chosen, nothing is removed.
+                    Dim GlucoseString As String = If(OtherGlucose = "", Glucoses, Glucoses.Replace(OtherGlucose & "|", ""))
                     For Each Samps As String In GlucoseString.Split("|")
                         If Samps <> OtherGlucose Then
                             ' Only samples whose test id is in GlucoseTests get a separate order.

@@ -57,17 +57,18 @@ Partial Public Class customer1
                     ' The number before the first ":" in the chosen item is its index into
                     ' GlucoseArray, so the item text built above must keep that "index:  name"
                     ' form.
-                    If BioPrint <> "" Then : BioPrint = BioPrint + "|" + Mid(GetTestName("T" + GlucoseArray(CInt(GlucoseSelect.ComboBox1.Text.Split(":"c)(0)))), 1, 4).ToUpper
+                    If BioPrint <> "" Then : BioPrint = BioPrint + "|" + Mid(GetTestName("T" + GlucoseArray(CInt(GlucoseSelect.ComboBox1.Text.Split(":"c)(0))).Split(New Char() {"^"c})(0)), 1, 4).ToUpper
                         DPrint = DPrint + "|" + GlucoseArray(CInt(GlucoseSelect.ComboBox1.Text.Split(":"c)(0)))
-                    Else : BioPrint = Mid(GetTestName("T" + GlucoseArray(CInt(GlucoseSelect.ComboBox1.Text.Split(":"c)(0)))), 1, 4).ToUpper
+                    Else : BioPrint = Mid(GetTestName("T" + GlucoseArray(CInt(GlucoseSelect.ComboBox1.Text.Split(":"c)(0))).Split(New Char() {"^"c})(0)), 1, 4).ToUpper
                         DPrint = GlucoseArray(CInt(GlucoseSelect.ComboBox1.Text.Split(":"c)(0)))
                     End If
                     SaveOrderTrack(GlucoseArray(CInt(GlucoseSelect.ComboBox1.Text.Split(":"c)(0))).Split(New Char() {"^"c})(0), "1")
                     GSelected = GlucoseArray(CInt(GlucoseSelect.ComboBox1.Text.Split(":"c)(0)))
                 End If
                 ' Only the selected entry followed by "|" is removed here, so a selected last
-                ' entry stays in GNew; the check below skips it by exact match.
-                Dim GNew = Glucoses.Replace(GSelected + "|", "")
+                ' entry stays in GNew; the check below skips it by exact match. With none
+                ' selected, nothing is removed.
+                Dim GNew = If(GSelected = "", Glucoses, Glucoses.Replace(GSelected + "|", ""))
                 For Each GSingle In GNew.Split(New Char() {"|"c})
                     If GSingle <> GSelected Then
                         ' Remaining glucose samples fill the four timed slots in list order, with

@@ -151,6 +151,19 @@ Public Class Customer1Tests
             Assert.Equal("1", Lab.Sql("SELECT OrdCode FROM ordtrack WHERE BillNo=100002 and TCode='102'"))
             Assert.Equal("4", Lab.Sql("SELECT OrdCode FROM ordtrack WHERE BillNo=100002 and TCode='101'"))
             Lab.Close(Form)
+            ' Closed without a choice, each sample still waits for its own time.
+            Form = NewPatient()
+            Form.ChkPrint.Checked = False
+            Lab.Invoke(Form, "AddTests", "101", "Test")
+            Lab.Invoke(Form, "AddTests", "102", "Test")
+            Lab.Invoke(Form, "updateTotal")
+            ' A new selection box, so that the answer below is not taken for the one above.
+            Lab.Frm.GlucoseSelect = Nothing
+            Using Answers As New Dialogs("Cancel")
+                Form.btnSaveBill.PerformClick()
+            End Using
+            Assert.Equal("101:4,102:5", Lab.Sql("SELECT group_concat(TCode, ':', OrdCode ORDER BY TCode) FROM ordtrack WHERE BillNo=100003"))
+            Lab.Close(Form)
         End Sub)
     End Sub
     <Fact>
