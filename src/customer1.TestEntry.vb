@@ -195,9 +195,10 @@ outloop2:
     ''' <summary>
     ''' Returns the group's member list with every nested group expanded and appended after it.
     ''' Nested entries keep their "G". For example, "T1,G2" where group 2 is "T3" gives "T1,G2,T3".
-    ''' A group with no row returns "", which splits to one empty entry and adds nothing.
+    ''' A group with no row returns "", which splits to one empty entry and adds nothing. A group
+    ''' already being expanded on the way down (Expanding) is listed but not expanded again.
     ''' </summary>
-    Public Function GetRecurringTestsFromGroup(ByVal GroupId As String) As String
+    Public Function GetRecurringTestsFromGroup(ByVal GroupId As String, Optional ByVal Expanding As String = ",") As String
         Dim strtests As String = ""
         Dim straddtests As String = ""
         Dim listTestID As String
@@ -220,13 +221,15 @@ outloop2:
         End Try
 
         arrlistTestID = strtests.Split(",")
+        Expanding &= GroupId & ","
         For Each listTestID In arrlistTestID
-            ' Any entry containing "G" is treated as a nested group and expanded recursively.
-            If listTestID.Contains("G") Then
+            ' Any entry containing "G" is treated as a nested group and expanded recursively,
+            ' unless it is one of the groups being expanded above it.
+            If listTestID.Contains("G") And Not Expanding.Contains("," & listTestID.Replace("G", "") & ",") Then
                 If straddtests = "" Then
-                    straddtests = GetRecurringTestsFromGroup(listTestID.Replace("G", ""))
+                    straddtests = GetRecurringTestsFromGroup(listTestID.Replace("G", ""), Expanding)
                 Else
-                    straddtests = straddtests + "," + GetRecurringTestsFromGroup(listTestID.Replace("G", ""))
+                    straddtests = straddtests + "," + GetRecurringTestsFromGroup(listTestID.Replace("G", ""), Expanding)
                 End If
             End If
         Next
@@ -297,9 +300,9 @@ outloop2:
 
     Private Sub TxtDiscount_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtDiscount.TextChanged
         If mdiform.AutoRecieve.ToLower = "yes" Then
-            ' Val is used as a Boolean here, so the advance is only recalculated for a non-zero
-            ' discount.
-            If Val(TxtDiscount.Text) Then txtAdv.Text = FormatNumber(TxtTotal.Text - TxtDiscount.Text, 2)
+            ' Val is used as a Boolean here: a non-zero discount is taken from the total, and an
+            ' empty or zero one leaves the whole total as the advance.
+            If Val(TxtDiscount.Text) Then txtAdv.Text = FormatNumber(TxtTotal.Text - TxtDiscount.Text, 2) Else txtAdv.Text = FormatNumber(TxtTotal.Text, 2)
         End If
         updateBalance()
     End Sub

@@ -230,6 +230,11 @@ Public Class Customer1Tests
                 Form.btnSaveBill.PerformClick()
                 Assert.Contains("Minus Balance", Answers.Seen(0))
             End Using
+            ' Taken at once, the advance is the whole total again when the discount is cleared.
+            Lab.Frm.mdiform.AutoRecieve = "yes"
+            Form.TxtDiscount.Text = "20"
+            Form.TxtDiscount.Text = ""
+            Assert.Equal(Form.TxtTotal.Text, Form.txtAdv.Text)
             Form.TxtDiscount.Text = "0"
             Form.DGW1.Rows.Clear()
             Lab.Invoke(Form, "updateTotal")
