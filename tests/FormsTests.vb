@@ -443,6 +443,11 @@ Public Class CatalogueTests
             Bill.btnSaveBill.PerformClick()
             Assert.Equal("1,13,17,G1,G12", Lab.Sql("SELECT group_concat(TestID ORDER BY TestID) FROM tests WHERE BillNo=100002"))
             Lab.Close(Bill)
+            ' A group that comes back to itself through its members is a repeat, and is not
+            ' followed for ever.
+            Lab.Sql("UPDATE testgroup SET Tests='T13,G3,' WHERE ID=12")
+            Assert.True(Lab.Invoke(Customer1Tests.NewPatient(), "FindDuplicateTests", "1", "Group"))
+            Lab.Close(Lab.Frm.customer1)
         End Sub)
     End Sub
     <Fact>
