@@ -408,6 +408,10 @@ Public Class CatalogueTests
             Lab.Frm.mdiform.TestGroupEditer.PerformClick()
             Dim Form = Lab.Frm.TestGroup
             Dim Row = Form.DGW1.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = "1")
+            ' A category typed away is kept as 0.
+            Lab.TypeInto(Row.Cells(8), "")
+            Form.DGW1.EndEdit()
+            Assert.Equal(0, Lab.Sql("SELECT Category FROM testgroup WHERE ID=1"))
             Form.DGW1.CurrentCell = Row.Cells(1)
             ' Every member is listed, not the first alone.
             Assert.Equal({"1", "17"}, Form.DgwTestList.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
