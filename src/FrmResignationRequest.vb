@@ -47,7 +47,7 @@ Public Class FrmResignationRequest
             Dim outpput, s1, msg As String
             ' Fields follow a leading "¦" in this order: employee ID, branch code, date as
             ' yyyy-MM-dd, reason.
-            s1 = "/ad_Resignation?apikey=YOUR_SAVE_API_KEY&data=¦" & cboempEmpid.Text & "¦" & Me.txtBranch.Text.Split("|")(1) & "¦" & Format(DtpResDate.Value, "yyyy-MM-dd") & "¦" & txtResReason.Text
+            s1 = "/ad_Resignation?apikey=YOUR_SAVE_API_KEY&data=¦" & cboempEmpid.Text & "¦" & Me.txtBranch.Text.Split("|")(1) & "¦" & Format(DtpResDate.Value, "yyyy-MM-dd") & "¦" & Uri.EscapeDataString(txtResReason.Text)
 
             outpput = mdiform.RunAPI(s1, "Resignation Request Inserted Successfully")
             ' Only a reply whose text before the first "!" is "Inserted" counts as saved; anything

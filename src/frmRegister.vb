@@ -714,7 +714,7 @@ Public Class frmRegister
 
                 Dim RestUrl = "/adup_attendance?apikey=ADUP_ATTENDANCE_API_KEY"
                 RestUrl &= "&data=¦" & cboempEmpid.Text & "¦" & BioLineCode
-                LeaveResult = mdiform.RunAPI(RestUrl & "¦" & EmpActionName & "¦" & txtNote.Text & "¦" & AppFlag, "Attendance Inserted Successfully")
+                LeaveResult = mdiform.RunAPI(RestUrl & "¦" & EmpActionName & "¦" & Uri.EscapeDataString(txtNote.Text) & "¦" & AppFlag, "Attendance Inserted Successfully")
 
 
                 If LeaveResult = "0" Then
@@ -751,7 +751,7 @@ Public Class frmRegister
                         RestUrls = "/adup_attendance?apikey=ADUP_ATTENDANCE_API_KEY"
 
                         RestUrls &= "&data=¦" & cboempEmpid.Text & "¦" & BioLineCode
-                        responses = mdiform.RunAPI(RestUrls & "¦" & EmpActionName & "¦" & txtNote.Text & "¦" & AppFlag, "Attendance Inserted Successfully")
+                        responses = mdiform.RunAPI(RestUrls & "¦" & EmpActionName & "¦" & Uri.EscapeDataString(txtNote.Text) & "¦" & AppFlag, "Attendance Inserted Successfully")
                         If responses = "3IN" Then
                             MsgBox("If an employee's in-time is greater than their halftime!!. In such cases, the company policy states that the entire day will be considered as a full day of leave for that employee. If you have any questions or need further clarification, it is recommended to reach out to your administrator for assistance.", MsgBoxStyle.Information)
 

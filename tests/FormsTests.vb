@@ -27,6 +27,22 @@ Public Class FormsTests
     End Sub
 
     <Fact>
+    Public Sub ResignationRequestIsSentWithItsWholeReason()
+        Lab.Run(Sub()
+            Lab.Open()
+            Dim Form As New torreBex.FrmResignationRequest()
+            Form.Show()
+            ' As its Load fills them for the branch that frmRegister hands on.
+            Form.txtBranch.Text = "Demo Laboratory|1234"
+            Form.cboempEmpid.Text = "E001"
+            Form.txtResReason.Text = "Relocation & family #2"
+            Form.Btnsave.PerformClick()
+            Assert.EndsWith("Relocation & family #2", File.ReadAllLines(Path.Combine(Lab.Root, "run", "labserver", "ad_Resignation.txt")).Last)
+            Lab.Close(Form)
+        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub UserAddedInManageUsersLogsInOffline()
         Lab.Run(Sub()
             Lab.Open()
