@@ -112,7 +112,7 @@ Partial Public Class FrmPayments
                         MsgBox("Cannot print More than 9 Lab Expenses!!!", MsgBoxStyle.Information)
                     End If
                 ElseIf row.CELLS(2).VALUE = "OTHER EXPENSE (HO)" Then
-                    If h < 7 Then
+                    If h < 5 Then
                         If h = 1 Then
                             OtherExpense1.Text = row.CELLS(1).VALUE
                             lblOth1.Text = row.CELLS(3).VALUE
@@ -128,7 +128,7 @@ Partial Public Class FrmPayments
                         End If
                         h = h + 1
                     Else
-                        MsgBox("Cannot print More than 6 Other Expenses!!!", MsgBoxStyle.Information)
+                        MsgBox("Cannot print More than 4 Other Expenses!!!", MsgBoxStyle.Information)
                     End If
                 End If
             Next

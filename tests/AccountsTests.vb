@@ -58,6 +58,15 @@ Public Class AccountsTests
             Using Picture As New Bitmap(Voucher)
                 Assert.True(Lab.Ink(Picture, New Rectangle(Point.Empty, Picture.Size)) > 1000)
             End Using
+            ' A fifth head-office expense has no place on the voucher, and the user is told.
+            For Each Item In {"Post", "Rent", "Power", "Water", "Phone"}
+                Lab.Sql("INSERT INTO payments (PartyName, `Date`, Amount, `Type`) VALUES (@P, curdate(), 10, '1')", "@P", Item)
+            Next
+            Lab.Invoke(Form, "ShowBalance")
+            Using Answers As New Dialogs("=Desk", "OK", "OK")
+                Form.btnExportDaily.PerformClick()
+                Assert.Contains(Answers.Seen, Function(s) s.Contains("More than 4 Other Expenses"))
+            End Using
             Lab.Close(Form)
         End Sub)
     End Sub
