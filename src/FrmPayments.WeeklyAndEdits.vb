@@ -46,7 +46,7 @@ Partial Public Class FrmPayments
             lblWeekTotal.Visible = False
         End If
 
-        lblAdjAmount.Text = FormatNumber(txtAdj.Text, 2)
+        lblAdjAmount.Text = FormatNumber(Val(txtAdj.Text), 2)
 
         Dim cou = 1
         Dim cou2 = 1
@@ -78,11 +78,12 @@ Partial Public Class FrmPayments
         lblWeekTotal.Text = ""
         Try
             cn.Open()
-            Dim MydateWe As Date = dtpFrom.Value
+            Dim MydateWe As Date = dtpFrom.Value.Date
             Dim MyTotalColWeek As Decimal = 0
             Dim MyTotalExpWeek As Decimal = 0
-            ' The loop runs one calendar day at a time from From to To. Only the date part of each
-            ' day is sent to the queries.
+            ' The loop runs one calendar day at a time from From to To, starting at From's midnight
+            ' so that To's day is reached whatever the times. Only the date part of each day is
+            ' sent to the queries.
             While MydateWe <= dtpTo.Value
                 Dim TotalExpense As Decimal = 0
                 ' The schema name comes from ClientID and is joined into the text because

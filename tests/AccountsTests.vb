@@ -91,6 +91,13 @@ Public Class AccountsTests
                     Assert.True(Lab.Ink(Picture, Slot.Bounds) > 0, Slot.Name & " is blank in the picture")
                 Next
             End Using
+            ' To at midnight still takes in its own day, and a lone minus sign is no adjustment.
+            Form.dtpTo.Value = Now.Date
+            Form.txtAdj.Text = "-"
+            Using Answers As New Dialogs("=Asha", "OK")
+                Form.btnExportWeekly.PerformClick()
+            End Using
+            Assert.Equal({"100.00", "750.00"}, {Form.TotalDate1.Text, Form.TotalDate2.Text})
             Lab.Close(Form)
         End Sub)
     End Sub
