@@ -22,7 +22,7 @@ Partial Public Class FrmStatements
         Try
             cn.Open()
             If chkDetailed.Checked = False Then
-                Query = "SELECT date(`Date`) as `Date`, sum(`Discount`) as `Discount`,sum(`Amount`) as `Amount`,  "
+                Query = "SELECT date(`Date`) as `Date`, count(*) as `Bills`, sum(`Discount`) as `Discount`,sum(`Amount`) as `Amount`,  "
                 ' All receipts dated the same day as the bill are added together.
                 ' Receipts on other days appear in the receipts section below.
                 Query &= " sum(IFNULL((Select sum(`Recieved`) from obratec.billreceipt where `Bill`.`BillNo`=`BillReceipt`.`BillNo` and Date(`Bill`.`Date`)=Date(`BillReceipt`.`Date`)),0)) as `Received` "
@@ -83,9 +83,9 @@ Partial Public Class FrmStatements
                         BillNoList &= read!BillNo & "|"
                     End If
 
-                    ' i counts result rows. In summary mode each row is one day, so PC and TBills
-                    ' then hold the number of days, not bills.
-                    i += 1
+                    ' i counts the bills: one per row in detailed mode, the day's count in summary
+                    ' mode, so PC and TBills hold the number of bills.
+                    i += If(chkDetailed.Checked = False, read!Bills, 1)
                     TotalAmount += read!Amount
                     TotalDiscount += read!Discount
                     TotalReceived += read!Received
@@ -94,7 +94,7 @@ Partial Public Class FrmStatements
                 If chkDetailed.Checked = False Then
                     raw = New String() {"TOTAL : ", CStr(TotalAmount), CStr(TotalDiscount), CStr(TotalReceived), CStr(TotalAmount - TotalDiscount - TotalReceived)}
                     DataGridView1.Rows.Add(raw)
-                    ' PC carries the row count, TC, TD and TR carry the totals, and NP carries the
+                    ' PC carries the bill count, TC, TD and TR carry the totals, and NP carries the
                     ' remaining balance. OT comes from mdiform.DayStartTime, not the opened time
                     ' shown in the grid.
                     SMSAmounts &= vbNewLine & "ID : " & mdiform.LabCode & vbNewLine & _
