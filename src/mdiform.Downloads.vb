@@ -149,9 +149,9 @@ Partial Public Class mdiform
             If Date.Compare(Format(DateAdd(DateInterval.Minute, -5, Convert.ToDateTime(TestUPD)), "yyyy-MM-dd h:mm:ss tt"), (LastTestUpdate)) <= 0 Then
 
                 If AllData = False Then
-                    ' Asks only for tests changed since five minutes before the server's last
-                    ' change. The margin covers clock differences between the stamps.
-                    DWN = WebRequest.Create(My.Settings.OnlineServer & "/d_test_new?Api_key=YOUR_TEST_DOWNLOAD_API_KEY&Date=" & Format(DateAdd(DateInterval.Minute, -5, Convert.ToDateTime(LastTestUpdate)), "yyyy-MM-dd HH:mm:ss"))
+                    ' Asks only for tests changed since five minutes before the local stamp of
+                    ' the last download. The margin covers clock differences between the stamps.
+                    DWN = WebRequest.Create(My.Settings.OnlineServer & "/d_test_new?Api_key=YOUR_TEST_DOWNLOAD_API_KEY&Date=" & Format(DateAdd(DateInterval.Minute, -5, Convert.ToDateTime(TestUPD)), "yyyy-MM-dd HH:mm:ss"))
                 Else
                     DWN = WebRequest.Create(My.Settings.OnlineServer & "/d_test_new?Api_key=YOUR_TEST_DOWNLOAD_API_KEY")
                 End If
