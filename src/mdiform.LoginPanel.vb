@@ -136,9 +136,13 @@ Partial Public Class mdiform
 
                         Dim filenameprim As String = My.Settings.BackupFolder & Format(Now, "dd-MMM-yy") & "-" & ClientID & "-Backup.sql"
                         Try
-                            backupProcess.StartInfo.FileName = "mysqldump.exe"
+                            backupProcess.StartInfo.FileName = Path.Combine(Application.StartupPath, "mysqldump.exe")
                             backupProcess.StartInfo.WorkingDirectory = Application.StartupPath
-                            backupProcess.StartInfo.Arguments = "--host=" & IPAddress & " --port=" & MySQLPort & " --user=laboratory --password=YOUR_DB_PASSWORD  " & ClientID & " -r """ & filenameprim & """"
+                            backupProcess.StartInfo.Arguments = "--host=" & IPAddress & " --port=" & MySQLPort & " --user=laboratory " & ClientID & " -r """ & filenameprim & """"
+                            ' The password goes in the dump's environment, not on its command line.
+                            backupProcess.StartInfo.UseShellExecute = False
+                            backupProcess.StartInfo.CreateNoWindow = True
+                            backupProcess.StartInfo.EnvironmentVariables("MYSQL_PWD") = "YOUR_DB_PASSWORD"
                             backupProcess.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
                             backupProcess.Start()
                             backupProcess.WaitForExit()
@@ -172,9 +176,13 @@ Partial Public Class mdiform
 
                         Dim filenameprim As String = My.Settings.BackupFolder & Format(Now, "dd-MMM-yy") & "-" & ClientID & "-Backup.sql"
                         Try
-                            backupProcess.StartInfo.FileName = "mysqldump.exe"
+                            backupProcess.StartInfo.FileName = Path.Combine(Application.StartupPath, "mysqldump.exe")
                             backupProcess.StartInfo.WorkingDirectory = Application.StartupPath
-                            backupProcess.StartInfo.Arguments = "--host=" & IPAddress & " --port=" & MySQLPort & " --user=laboratory --password=YOUR_DB_PASSWORD  " & ClientID & " -r """ & filenameprim & """"
+                            backupProcess.StartInfo.Arguments = "--host=" & IPAddress & " --port=" & MySQLPort & " --user=laboratory " & ClientID & " -r """ & filenameprim & """"
+                            ' The password goes in the dump's environment, not on its command line.
+                            backupProcess.StartInfo.UseShellExecute = False
+                            backupProcess.StartInfo.CreateNoWindow = True
+                            backupProcess.StartInfo.EnvironmentVariables("MYSQL_PWD") = "YOUR_DB_PASSWORD"
                             backupProcess.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
                             backupProcess.Start()
                             backupProcess.WaitForExit()
