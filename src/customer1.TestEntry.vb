@@ -43,7 +43,7 @@ Partial Public Class customer1
                     MsgBox("The Test already added before", vbOKOnly)
                     TxtTests.Text = ""
                     DgwTests.Visible = False
-                    ReposTestText(DGW1.Rows(DGW1.Rows.Count - 1).Index) 'scroll to the end of the datagrid
+                    If DGW1.Rows.Count > 0 Then ReposTestText(DGW1.Rows(DGW1.Rows.Count - 1).Index) Else TxtTests.Focus() 'scroll to the end of the datagrid
                 End If
             End If
         ElseIf e.KeyCode = Keys.Down Then 'then make arrow down work
@@ -241,7 +241,7 @@ outloop2:
         If e.KeyCode = Keys.Escape Then
             DgwTests.Visible = False
             TxtTests.Text = ""
-            ReposTestText(DGW1.Rows(DGW1.Rows.Count - 1).Index)
+            If DGW1.Rows.Count > 0 Then ReposTestText(DGW1.Rows(DGW1.Rows.Count - 1).Index) Else TxtTests.Focus()
         End If
         If e.KeyCode = Keys.Enter Then
             If Not FindDuplicateTests(DgwTests.CurrentRow.Cells(0).Value, DgwTests.CurrentRow.Cells(3).Value) Then
@@ -259,7 +259,7 @@ outloop2:
                 MsgBox("The Test already added before", vbOKOnly)
                 TxtTests.Text = ""
                 DgwTests.Visible = False
-                ReposTestText(DGW1.Rows(DGW1.Rows.Count - 1).Index) 'scroll to the end of the datagrid
+                If DGW1.Rows.Count > 0 Then ReposTestText(DGW1.Rows(DGW1.Rows.Count - 1).Index) Else TxtTests.Focus() 'scroll to the end of the datagrid
             End If
         End If
     End Sub

@@ -24,6 +24,11 @@ Public Class Customer1Tests
             Lab.Open()
             Catalogue.Seed()
             Dim Form = NewPatient()
+            ' Put away on an empty bill, the list leaves the box to type in again.
+            Form.TxtTests.Text = "Haemo"
+            Lab.Invoke(Form, "TxtTests_KeyUp", Form.TxtTests, New KeyEventArgs(Keys.O))
+            Lab.Invoke(Form, "DgwTests_KeyDown", Form.DgwTests, New KeyEventArgs(Keys.Escape))
+            Assert.False(Form.DgwTests.Visible)
             ' The box stays over the grid after the first test, when the grid has moved to its rate.
             For Each Typed As String In {"Haemo", "TSH"}
                 Form.TxtTests.Text = Typed
