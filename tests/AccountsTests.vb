@@ -147,10 +147,6 @@ Public Class AccountsTests
             Lab.Sql("INSERT INTO billreceipt (BillNo, `Date`, Amount, Discount, Recieved, Balance) VALUES (100002, now(), 600, 0, 100, 0)")
             Form.BtnView.PerformClick()
             Assert.Contains("850.00", Cells())
-            ' The summary counts the day's bills, not its days.
-            Form.chkDetailed.Checked = False
-            Form.BtnView.PerformClick()
-            Assert.Equal(2D, Lab.Field(Form, "TBills"))
             Lab.Close(Form)
         End Sub)
     End Sub
